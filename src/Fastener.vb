@@ -1,0 +1,154 @@
+Imports ZALRIDORCommon
+Imports System.Runtime.InteropServices
+
+''' <summary>
+''' The Guid and ProgId identify this class to COM, and changing either breaks existing
+''' registrations.
+''' </summary>
+<ClassInterface(ClassInterfaceType.None)> _
+<Guid("400424E2-8CCA-4080-9C1C-04B3ABFC5A85")> _
+<ProgId("ZenraRa.Fastener")> _
+Public Class Fastener
+    Public Sub OnDragDrop(ByVal pDragDropHook As Object)
+        Call ICSystemUtils.SetUiCulture()
+
+        ' Clearing the dialog instance means each drop starts without a dialog left over from
+        ' an earlier one.
+        g_pDlgInstance = Nothing
+
+        ' The hook is typed Object, so Application and Page are resolved at run time.
+        objApp = pDragDropHook.Application
+        objPage = pDragDropHook.Page
+        Globals_Renamed.pDragDropHook = pDragDropHook
+
+        'reset globals to zero/default to support OnDragDrop or OnTimer events
+        Diameter = 0
+
+        ' The object count is raised before OnDrop and lowered after it, and CleanupObjects
+        ' runs only after the drop has finished.
+        Call IncrementGlobalObjectCount()
+        ' A drop always places a new fastener, so edit mode is switched off before OnDrop
+        ' runs.
+        blnEditingFastener = False
+        Call OnDrop(pDragDropHook)
+        Call DecrementGlobalObjectCount()
+        Call CleanupObjects()
+    End Sub
+
+    ''' <summary>
+    ''' Enum values start at 1, so 0 matches no member.
+    ''' </summary>
+    Public Enum PinTypes
+        Parallel = 1
+        Cotter = 2
+        Taper = 3
+        SpringTension = 4
+        Grooved = 5
+    End Enum
+
+    Public Enum ScrewBodyTypes
+        Standard = 1
+        Shoulder = 2
+        Reduced = 3
+        NoBody = 4
+    End Enum
+
+    Public Enum BoltBodyTypes
+        Standard = 1
+        Shoulder = 2
+        Reduced = 3
+    End Enum
+
+    Public Enum CrossRecesses
+        Slot = 1
+        Type1A = 2
+        Type3 = 3
+        Hex = 4
+        Type2 = 5
+        Type1 = 6
+        None = 7
+    End Enum
+
+    Public Enum RingTypes
+        External = 1
+        LugExternal = 2
+        Internal = 3
+        ERing = 4
+        InternalSelfLock = 5
+        ExternalSelfLock = 6
+    End Enum
+
+    Public Enum WasherSizes
+        Narrow = 1
+        Regular = 2
+        Wide = 3
+    End Enum
+
+    Public Enum WasherTypes
+        Plain = 1
+        Chamfered = 2
+        SingleCoil = 3
+        DoubleCoil = 4
+        RoundTaper = 5
+        ExternalTeeth = 6
+        InternalTeeth = 7
+        Crinkle = 8
+        Square = 9
+        None = 10
+    End Enum
+
+    Public Enum NutTypes
+        Standard = 1
+        WasherFace = 2
+        InsertLocking = 3
+        SelfLocking = 4
+        Square = 5
+        SlottedCastle = 6
+        Dome = 7
+        Wing = 8
+        None = 9
+    End Enum
+
+    Public Enum NutSizes
+        Jam = 1
+        Standard = 2
+        Heavy = 3
+    End Enum
+
+    Public Enum HeadTypes
+        Hex = 1
+        HexWasher = 2
+        HexFlange = 3
+        HexStruct = 4
+        Square = 5
+        THead = 6
+        Round = 7
+        RoundSquare = 8
+        Countersunk = 9
+        RoundFin = 10
+        Cheese = 11
+        Fillister = 12
+        Pan = 13
+        Socket = 14
+        Oval = 15
+        Thumb = 16
+        Wing = 17
+        None = 18
+    End Enum
+
+    Public Enum PointTypes
+        Flat = 1
+        Chamfered = 2
+        Round = 3
+        Cone = 4
+        SelfTapping = 5
+    End Enum
+
+    ''' <summary>
+    ''' These values are separate bits, so they can be combined: 1 Or 2 = 3 transfers both.
+    ''' </summary>
+    Public Enum TransferToDrawingFlags
+        TransferCosmeticThreads = 1
+        TransferCallout = 2
+    End Enum
+End Class

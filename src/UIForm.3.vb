@@ -1,0 +1,570 @@
+Imports ICAOExpression
+
+Partial Friend Class UIForm
+    Inherits System.Windows.Forms.Form
+
+    ' Flag to indicate form initialisation
+
+    ' Server for each fastener
+    
+    ' MARK:- Server event handlers
+    Private Sub m_cPinServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cPinServer.DependentFieldEvaluationPassed
+        ' ValueOK is ByRef, so this assignment reports back to the raising server whether the
+        ' evaluated value is acceptable for this field ID.
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cPinServer_FieldEvaluatedPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cPinServer.FieldEvaluatedPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cPinServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_cPinServer.FieldFlagImplemented
+        ' Flags other than ExpressionToDisabledField are ignored here.
+        If Flag = ExpressionServer.EFieldFlags.ExpressionToDisabledField Then
+            DisplayValidationError(EValidationErrors.ExpressionToDisabledField)
+        End If
+    End Sub
+    
+    Private Sub m_cScrewServer_DependentFieldEvaluationFailed(ByRef Field As Object, ByRef UserID As Integer, ByRef ErrorDescription As String) Handles m_cScrewServer.DependentFieldEvaluationFailed
+        DisplayValidationMessage(ErrorDescription)
+    End Sub
+    
+    Private Sub m_cScrewServer_FieldEvaluationFailed(ByRef Field As Object, ByRef UserID As Integer, ByRef ErrorDescription As String) Handles m_cScrewServer.FieldEvaluationFailed
+        DisplayValidationMessage(ErrorDescription)
+    End Sub
+    
+    Private Sub m_cWasherServer_CircularDependency(ByRef Field As Object, ByRef UserID As Integer) Handles m_cWasherServer.CircularDependency
+        DisplayValidationError(EValidationErrors.CircularDependency)
+    End Sub
+    
+    Private Sub m_cWasherServer_DependentFieldEvaluationFailed(ByRef Field As Object, ByRef UserID As Integer, ByRef ErrorDescription As String) Handles m_cWasherServer.DependentFieldEvaluationFailed
+        DisplayValidationMessage(ErrorDescription)
+    End Sub
+    
+    Private Sub m_cWasherServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cWasherServer.DependentFieldEvaluationPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cWasherServer_FieldEvaluatedPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cWasherServer.FieldEvaluatedPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cWasherServer_FieldEvaluationFailed(ByRef Field As Object, ByRef UserID As Integer, ByRef ErrorDescription As String) Handles m_cWasherServer.FieldEvaluationFailed
+        DisplayValidationMessage(ErrorDescription)
+    End Sub
+    
+    Private Sub m_cWasherServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_cWasherServer.FieldFlagImplemented
+        If Flag = ExpressionServer.EFieldFlags.ExpressionToDisabledField Then
+            DisplayValidationError(EValidationErrors.ExpressionToDisabledField)
+        End If
+    End Sub
+    
+    Private Sub m_cNutServer_CircularDependency(ByRef Field As Object, ByRef UserID As Integer) Handles m_cNutServer.CircularDependency
+        DisplayValidationError(EValidationErrors.CircularDependency)
+    End Sub
+    
+    Private Sub m_cNutServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cNutServer.DependentFieldEvaluationPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cNutServer_FieldEvaluatedPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cNutServer.FieldEvaluatedPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cNutServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_cNutServer.FieldFlagImplemented
+        If Flag = ExpressionServer.EFieldFlags.ExpressionToDisabledField Then
+            DisplayValidationError(EValidationErrors.ExpressionToDisabledField)
+        End If
+    End Sub
+    
+    Private Sub m_cScrewServer_CircularDependency(ByRef Field As Object, ByRef UserID As Integer) Handles m_cScrewServer.CircularDependency
+        DisplayValidationError(EValidationErrors.CircularDependency)
+    End Sub
+    
+    Private Sub m_cScrewServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cScrewServer.DependentFieldEvaluationPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cScrewServer_FieldEvaluatedPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cScrewServer.FieldEvaluatedPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+    End Sub
+    
+    Private Sub m_cScrewServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_cScrewServer.FieldFlagImplemented
+        If Flag = ExpressionServer.EFieldFlags.ExpressionToDisabledField Then
+            DisplayValidationError(EValidationErrors.ExpressionToDisabledField)
+        End If
+    End Sub
+    
+    Private Sub m_cBoltServer_CircularDependency(ByRef Field As Object, ByRef UserID As Integer) Handles m_cBoltServer.CircularDependency
+        DisplayValidationError(EValidationErrors.CircularDependency)
+    End Sub
+    
+    ''' <summary>
+    ''' Unlike the pin, washer, nut and screw handlers above, the bolt handlers also pass an
+    ''' accepted value to OnValidationSucceeded. A rejected value is not passed on.
+    ''' </summary>
+    Private Sub m_cBoltServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cBoltServer.DependentFieldEvaluationPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+        If ValueOK = True Then
+            UIHelper.OnValidationSucceeded(UserID, Value)
+        End If 
+    End Sub
+    
+    Private Sub m_cBoltServer_FieldEvaluatedPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cBoltServer.FieldEvaluatedPassed
+        ValueOK = UIHelper.ValidateInput(UserID, Value)
+        If ValueOK = True Then
+            UIHelper.OnValidationSucceeded(UserID, Value)
+        End If 
+    End Sub
+    
+    Private Sub m_cBoltServer_FieldFlagImplemented(ByRef Field As Object, ByRef UserID As Integer, ByRef Flag As Integer) Handles m_cBoltServer.FieldFlagImplemented
+        If Flag = ExpressionServer.EFieldFlags.ExpressionToDisabledField Then
+            DisplayValidationError(EValidationErrors.ExpressionToDisabledField)
+        End If 
+    End Sub
+    
+    ' MARK:- Form support functions
+    Private Sub DisplayValidationMessage(ByRef Message As String)
+        ' The message is padded with a blank line above and below inside the warning box.
+        MessageBox.Show(Environment.NewLine & Message & Environment.NewLine, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+    End Sub
+    
+    ''' <summary>
+    ''' For a value not listed below, strError stays empty and an empty warning box is still shown.
+    ''' </summary>
+    Private Sub DisplayValidationError(ByRef ValidationError As EValidationErrors)
+        Dim strError As String = String.Empty
+        Select Case ValidationError
+            Case EValidationErrors.CircularDependency
+                strError = My.Resources.IDS_MB_VALIDATION_CIRC_DEPENDENCY
+            Case EValidationErrors.DependentFieldNotEvaluated
+                strError = My.Resources.IDS_MB_VALIDATION_DEPENDENT_FIELD
+            Case EValidationErrors.ExpressionToDisabledField
+                strError = My.Resources.IDS_MB_VALIDATION_DISABLED_FIELD
+            Case EValidationErrors.InvalidExpression
+                strError = My.Resources.IDS_MB_VALIDATION_UNABLE_TO_EVALUATE
+        End Select
+        DisplayValidationMessage(strError)
+    End Sub
+    
+    ''' <summary>
+    ''' Silently does nothing when the field's fastener has no server.
+    ''' </summary>
+    Sub RemoveFieldFlag(ByRef UserID As Integer, ByRef Flag As ExpressionServer.EFieldFlags)
+        Dim eFastener As Short = GetFastenerFromField(UserID)
+        If GetServerFromFastener(eFastener) Is Nothing = False Then
+            eFastener = GetFastenerFromField(UserID)
+            GetServerFromFastener(eFastener).RemoveFieldFlag(UserID, Flag)
+        End If
+    End Sub
+    
+    Sub AddFieldFlag(ByRef UserID As Integer, ByRef Flag As ExpressionServer.EFieldFlags)
+        Dim eFastener As Short = GetFastenerFromField(UserID)
+        If GetServerFromFastener(eFastener) Is Nothing = False Then
+            eFastener = GetFastenerFromField(UserID)
+            GetServerFromFastener(eFastener).AddFieldFlag(UserID, Flag)
+        End If
+    End Sub
+    
+    ''' <summary>
+    ''' Ignored when the fastener has no server yet.
+    ''' </summary>
+    Sub SetServerStatus(ByRef Fastener As Short, ByRef Status As Boolean)
+        If GetServerFromFastener(Fastener) Is Nothing = False Then _
+            GetServerFromFastener(Fastener).Enabled = Status
+    End Sub
+    
+    ''' <summary>
+    ''' The ID groups here must agree with the IDs each server registers: bolt 1 to 4 plus 16, screw
+    ''' 5 to 8 plus 17, and so on. An unknown ID leaves iFastener at 0.
+    ''' </summary>
+    Function GetFastenerFromField(ByRef UserID As Integer) As Integer
+        Dim iFastener As Integer
+        Select Case (UserID)
+            Case 1, 2, 3, 4, 16
+                iFastener = ExpressionServer.EFasteners.BOLT
+            Case 5, 6, 7, 8, 17
+                iFastener = ExpressionServer.EFasteners.SCREW
+            Case 9, 10
+                iFastener = ExpressionServer.EFasteners.NUT
+            Case 11
+                iFastener = ExpressionServer.EFasteners.WASHER
+            Case 12, 13
+                iFastener = ExpressionServer.EFasteners.PIN
+            Case 14, 15
+                iFastener = ExpressionServer.EFasteners.RING
+        End Select
+        GetFastenerFromField = iFastener
+    End Function
+    
+    ''' <summary>
+    ''' Returns 0 when the field's fastener has no server, or when Field is not one of the mapped
+    ''' controls.
+    ''' </summary>
+    Function GetBoxValue(ByRef Field As Object) As Double
+        Dim iUserID As Integer = GetUserIDFromField(Field)
+        Dim eFastener As Short = GetFastenerFromField(iUserID)
+        If GetServerFromFastener(eFastener) Is Nothing = False Then
+            eFastener = GetFastenerFromField(iUserID)
+            GetBoxValue = GetServerFromFastener(eFastener).FieldValue(iUserID)
+        End If
+    End Function
+    
+    Sub SetBoxValue(ByRef Field As System.Windows.Forms.ComboBox, ByRef Value As Double)
+        SetFieldValue(GetUserIDFromField(Field), Value)
+    End Sub
+    
+    ''' <summary>
+    ''' Does nothing when the field's fastener has no server yet.
+    ''' </summary>
+    Sub SetFieldValue(ByRef UserID As Integer, ByRef Value As Double)
+        Dim eFastener As Short = GetFastenerFromField(UserID)
+        If GetServerFromFastener(eFastener) Is Nothing Then Exit Sub
+        
+        ' A plain number in the field is always overwritten. An expression is written only when
+        ' its current value differs, so a matching value leaves the expression untouched by this
+        ' call.
+        If IsNumeric(GetFieldExpression(UserID)) = True Then
+            eFastener = GetFastenerFromField(UserID)
+            GetServerFromFastener(eFastener).FieldValue(UserID) = Value
+        ElseIf GetFieldValue(UserID) <> Value Then
+            eFastener = GetFastenerFromField(UserID)
+            GetServerFromFastener(eFastener).FieldValue(UserID) = Value
+        End If
+        ' This runs whether or not a write happened above, as long as the server exists.
+        UIHelper.OnValidationSucceeded(UserID, Value)
+    End Sub
+    
+    ''' <summary>
+    ''' Returns 0 when there is no server, which callers cannot tell apart from a real zero value.
+    ''' </summary>
+    Function GetFieldValue(ByRef UserID As Integer) As Double
+        Dim eFastener As Short = GetFastenerFromField(UserID)
+        If GetServerFromFastener(eFastener) Is Nothing = False Then
+            eFastener = GetFastenerFromField(UserID)
+            GetFieldValue = GetServerFromFastener(eFastener).FieldValue(UserID)
+        End If
+    End Function
+    
+    ''' <summary>
+    ''' Returns an empty string when there is no server, so IsNumeric on the result is False in that
+    ''' case.
+    ''' </summary>
+    Function GetFieldExpression(ByRef UserID As Integer) As String
+        Dim eFastener As Short = GetFastenerFromField(UserID)
+        If GetServerFromFastener(eFastener) Is Nothing = False Then
+            eFastener = GetFastenerFromField(UserID)
+            GetFieldExpression = GetServerFromFastener(eFastener).FieldExpression(UserID)
+        Else
+            GetFieldExpression = String.Empty
+        End If
+    End Function
+    
+    Sub RedefineFieldVariableName(ByRef UserID As Integer, ByRef NewVariableName As String)
+        Dim eFastener As Short = GetFastenerFromField(UserID)
+        If GetServerFromFastener(eFastener) Is Nothing = False Then
+            eFastener = GetFastenerFromField(UserID)
+            GetServerFromFastener(eFastener).RedefineFieldName(UserID, NewVariableName, True)
+        End If
+    End Sub
+    
+    ''' <summary>
+    ''' Maps a control to its field ID by comparing window handles. The IDs must match the ones
+    ''' passed to AddField in InitializeExpressionServer and the reverse table in
+    ''' GetFieldFromUserID. A control that matches no case gives 0, which GetFastenerFromField
+    ''' assigns to no fastener. For example, cboSBDiamBodyDiameter gives 8, GetFastenerFromField(8)
+    ''' gives SCREW, and that selects m_cScrewServer.
+    ''' </summary>
+    Function GetUserIDFromField(ByRef Field As Object) As Integer
+        Dim iUserID As Integer
+        ' Field is typed Object, so Handle is looked up at run time, and an argument without a
+        ' Handle member raises an error here. Reading Handle on any of these controls creates its
+        ' window if it does not exist yet.
+        Select Case CType(Field.Handle, IntPtr)
+            Case cboBParamNSize.Handle : iUserID = 1
+            Case cboBParamBodyDiameter.Handle : iUserID = 2
+            Case cboBParamThreads.Handle : iUserID = 3
+            Case cboBParamLength.Handle : iUserID = 4
+            Case txtBOverrideThreadLength.Handle : iUserID = 16
+            Case cboSParamNSize.Handle : iUserID = 5
+            ' Screw IDs do not follow control order: body diameter is 8 while threads and length
+            ' are 6 and 7. Keep this consistent with GetFastenerFromField and
+            ' InitializeExpressionServer.
+            Case cboSBDiamBodyDiameter.Handle : iUserID = 8
+            Case cboSParamThreads.Handle : iUserID = 6
+            Case cboSParamLength.Handle : iUserID = 7
+            Case txtSOverrideThreadLength.Handle : iUserID = 17
+            Case cboNSizeNSize.Handle : iUserID = 9
+            Case cboNSizeThreads.Handle : iUserID = 10
+            Case cboWSizeNSize.Handle : iUserID = 11
+            Case cboPSizeLength.Handle : iUserID = 13
+            Case cboPSizeNSize.Handle : iUserID = 12
+            Case cboRSizeHousingDiameter.Handle : iUserID = 15
+            Case cboRSizeShaftDiameter.Handle : iUserID = 14
+        End Select
+        GetUserIDFromField = iUserID
+    End Function
+    
+    ''' <summary>
+    ''' Despite the IntPtr type, the argument is a field ID, read through ToInt32. An unknown ID
+    ''' returns Nothing.
+    ''' </summary>
+    Function GetFieldFromUserID(ByRef UserID As System.IntPtr) As Object
+        GetFieldFromUserID = Nothing
+        Select Case UserID.ToInt32
+            Case 1 : GetFieldFromUserID = cboBParamNSize
+            Case 2 : GetFieldFromUserID = cboBParamBodyDiameter
+            Case 3 : GetFieldFromUserID = cboBParamThreads
+            Case 4 : GetFieldFromUserID = cboBParamLength
+            Case 16 : GetFieldFromUserID = txtBOverrideThreadLength
+            Case 5 : GetFieldFromUserID = cboSParamNSize
+            Case 8 : GetFieldFromUserID = cboSBDiamBodyDiameter
+            Case 6 : GetFieldFromUserID = cboSParamThreads
+            Case 7 : GetFieldFromUserID = cboSParamLength
+            Case 17 : GetFieldFromUserID = txtSOverrideThreadLength
+            Case 9 : GetFieldFromUserID = cboNSizeNSize
+            Case 10 : GetFieldFromUserID = cboNSizeThreads
+            Case 11 : GetFieldFromUserID = cboWSizeNSize
+            Case 12 : GetFieldFromUserID = cboPSizeNSize
+            Case 13 : GetFieldFromUserID = cboPSizeLength
+            Case 14 : GetFieldFromUserID = cboRSizeShaftDiameter
+            Case 15 : GetFieldFromUserID = cboRSizeHousingDiameter
+        End Select
+    End Function
+    
+    ''' <summary>
+    ''' Any value outside the six fastener kinds returns Nothing, and every caller checks for that
+    ''' first.
+    ''' </summary>
+    Function GetServerFromFastener(ByRef Fastener As Short) As ExpressionServer
+        Select Case Fastener
+            Case ExpressionServer.EFasteners.BOLT : GetServerFromFastener = m_cBoltServer
+            Case ExpressionServer.EFasteners.SCREW : GetServerFromFastener = m_cScrewServer
+            Case ExpressionServer.EFasteners.NUT : GetServerFromFastener = m_cNutServer
+            Case ExpressionServer.EFasteners.WASHER : GetServerFromFastener = m_cWasherServer
+            Case ExpressionServer.EFasteners.PIN : GetServerFromFastener = m_cPinServer
+            Case ExpressionServer.EFasteners.RING : GetServerFromFastener = m_cRingServer
+            Case Else : GetServerFromFastener = Nothing
+        End Select
+    End Function
+    
+    ''' <summary>
+    ''' Assigning a new server to a WithEvents field detaches the handlers from any previous server
+    ''' and attaches them to the new one. Calling this again for the same fastener therefore
+    ''' discards the old server and its registered fields.
+    ''' </summary>
+    Sub InitializeExpressionServer(ByVal Fastener As Short)
+        Select Case Fastener
+            Case ExpressionServer.EFasteners.BOLT : m_cBoltServer = New ExpressionServer()
+            Case ExpressionServer.EFasteners.SCREW : m_cScrewServer = New ExpressionServer()
+            Case ExpressionServer.EFasteners.NUT : m_cNutServer = New ExpressionServer()
+            Case ExpressionServer.EFasteners.WASHER : m_cWasherServer = New ExpressionServer()
+            Case ExpressionServer.EFasteners.PIN : m_cPinServer = New ExpressionServer()
+            Case ExpressionServer.EFasteners.RING : m_cRingServer = New ExpressionServer()
+        End Select
+
+        ' Each field is registered with its control, its numeric ID and a short variable name for
+        ' use in expressions. The names are per server, so the same letter can be reused by
+        ' different fasteners.
+        Select Case Fastener
+            Case ExpressionServer.EFasteners.BOLT
+                m_cBoltServer.AddField(cboBParamNSize, 1, "n")
+                m_cBoltServer.AddField(cboBParamBodyDiameter, 2, "b")
+                m_cBoltServer.AddField(cboBParamThreads, 3, "t")
+                m_cBoltServer.AddField(cboBParamLength, 4, "l")
+                m_cBoltServer.AddField(txtBOverrideThreadLength, 16, "o")
+                ' Precision is applied after the fields are added, from the application's dialog
+                ' setting.
+                m_cBoltServer.Precision = objApp.DialogPrecision
+
+            Case ExpressionServer.EFasteners.SCREW
+                m_cScrewServer.AddField(cboSParamNSize, 5, "n")
+                m_cScrewServer.AddField(cboSBDiamBodyDiameter, 8, "b")
+                m_cScrewServer.AddField(cboSParamThreads, 6, "t")
+                m_cScrewServer.AddField(cboSParamLength, 7, "l")
+                m_cScrewServer.AddField(txtSOverrideThreadLength, 17, "o")
+                m_cScrewServer.Precision = objApp.DialogPrecision
+
+            Case ExpressionServer.EFasteners.NUT
+                m_cNutServer.AddField(cboNSizeNSize, 9, "n")
+                m_cNutServer.AddField(cboNSizeThreads, 10, "t")
+                m_cNutServer.Precision = objApp.DialogPrecision
+
+            Case ExpressionServer.EFasteners.WASHER
+                m_cWasherServer.AddField(cboWSizeNSize, 11, "n")
+                m_cWasherServer.Precision = objApp.DialogPrecision
+
+            Case ExpressionServer.EFasteners.PIN
+                m_cPinServer.AddField(cboPSizeNSize, 12, "n")
+                m_cPinServer.AddField(cboPSizeLength, 13, "l")
+                m_cPinServer.Precision = objApp.DialogPrecision
+
+            Case ExpressionServer.EFasteners.RING
+                m_cRingServer.AddField(cboRSizeHousingDiameter, 15, "h")
+                m_cRingServer.AddField(cboRSizeShaftDiameter, 14, "s")
+                m_cRingServer.Precision = objApp.DialogPrecision
+        End Select
+    End Sub
+    
+    Public Sub InitializeForm()
+        Initialize.OnFormLoad()
+    End Sub
+    
+    ' MARK:- UI event handlers
+    Private Sub cboBParamAddNut_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamAddNut.Enter
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_ADD_NUT)
+    End Sub
+    
+    Private Sub cboBParamAddWasher_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamAddWasher.Enter
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_ADD_WASHER)
+    End Sub
+    
+    Private Sub cboBParamLength_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamLength.Enter
+        ' The Enter handlers use their server without checking for Nothing, so a fastener's server
+        ' must be created before any of its fields can take focus.
+        m_cBoltServer.OnFieldGotFocus(4)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_LENGTH)
+    End Sub
+    
+    Private Sub cboBParamNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamNSize.Enter
+        m_cBoltServer.OnFieldGotFocus(1)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_NOMINAL_SIZE)
+    End Sub
+    
+    Private Sub cboBParamThreads_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamThreads.Enter
+        m_cBoltServer.OnFieldGotFocus(3)
+        ' Units value 1 shows threads-per-inch help and 2 shows pitch help. Any other value leaves
+        ' the status text unchanged.
+        Select Case UIHelper.GetCurrentUnits
+            Case 1
+                UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_THREADS_PER_INCH)
+            Case 2
+                UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_PITCH)
+        End Select
+    End Sub
+    
+    Private Sub cboNSizeNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboNSizeNSize.Enter
+        m_cNutServer.OnFieldGotFocus(9)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_NUT_NOMINAL_SIZE)
+    End Sub
+    
+    Private Sub cboNSizeThreads_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboNSizeThreads.Enter
+        m_cNutServer.OnFieldGotFocus(10)
+        Select Case UIHelper.GetCurrentUnits
+            Case 1
+                UIHelper.SetDisplayText(My.Resources.IDS_SB_NUT_THREADS_PER_INCH)
+            Case 2
+                UIHelper.SetDisplayText(My.Resources.IDS_SB_NUT_PITCH)
+        End Select
+    End Sub
+    
+    Private Sub cboPSizeLength_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboPSizeLength.Enter
+        m_cPinServer.OnFieldGotFocus(13)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_PIN_LENGTH)
+    End Sub
+    
+    Private Sub cboPSizeNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboPSizeNSize.Enter
+        m_cPinServer.OnFieldGotFocus(12)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_PIN_NOMINAL_SIZE)
+    End Sub
+    
+    Private Sub cboRSizeHousingDiameter_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboRSizeHousingDiameter.Enter
+        m_cRingServer.OnFieldGotFocus(15)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_RING_HOUSING_DIAMETER)
+    End Sub
+    
+    Private Sub cboRSizeShaftDiameter_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboRSizeShaftDiameter.Enter
+        m_cRingServer.OnFieldGotFocus(14)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_RING_SHAFT_DIAMETER)
+    End Sub
+    
+    Private Sub cboSBDiamBodyDiameter_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSBDiamBodyDiameter.Enter
+        m_cScrewServer.OnFieldGotFocus(8)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_BODY_DIAMETER)
+    End Sub
+    
+    Private Sub cboSParamLength_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamLength.Enter
+        m_cScrewServer.OnFieldGotFocus(7)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_LENGTH)
+    End Sub
+    
+    Private Sub cboSParamNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamNSize.Enter
+        m_cScrewServer.OnFieldGotFocus(5)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_NOMINAL_SIZE)
+    End Sub
+    
+    Private Sub cboSParamPointTypes_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamPointTypes.Enter
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_POINT_TYPES)
+    End Sub
+    
+    Private Sub cboSParamThreads_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamThreads.Enter
+        m_cScrewServer.OnFieldGotFocus(6)
+        Select Case UIHelper.GetCurrentUnits
+            Case 1
+                UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_THREADS_PER_INCH)
+            Case 2
+                UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_PITCH)
+        End Select
+    End Sub
+    
+    Private Sub txtOverrideThreadLength_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtSOverrideThreadLength.Enter
+        m_cScrewServer.OnFieldGotFocus(17)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_OVERRIDE_THREAD_LENGTH)
+    End Sub
+    
+    Private Sub txtBOverrideThreadLength_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtBOverrideThreadLength.Enter
+        m_cBoltServer.OnFieldGotFocus(16)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_OVERRIDE_THREAD_LENGTH)
+    End Sub
+    
+    Private Sub cboWSizeNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboWSizeNSize.Enter
+        m_cWasherServer.OnFieldGotFocus(11)
+        UIHelper.SetDisplayText(My.Resources.IDS_SB_WASHER_NOMINAL_SIZE)
+    End Sub
+    
+    Private Sub chkBParamAddNut_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkBParamAddNut.CheckStateChanged
+        ' While m_bInitialzing is True, check state changes are ignored, so setting the boxes
+        ' during form setup does not run the click logic.
+        If m_bInitialzing = False Then UIHelper.ClickBoltAddNut(chkBParamAddNut.CheckState)
+    End Sub
+    
+    Private Sub chkBParamAddWasher_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkBParamAddWasher.CheckStateChanged
+        ' Same initialisation guard as the nut check box.
+        If m_bInitialzing = False Then UIHelper.ClickBoltAddWasher(chkBParamAddWasher.CheckState)
+    End Sub
+    
+    Private Sub cmdBParamNSizes_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdBParamNSizes.Click
+        ' All nominal-size buttons share one popup call, with no fastener passed.
+        UIHelper.PopupNominalSizes()
+    End Sub
+    
+    Private Sub cmdCancel_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdCancel.Click
+        UIHelper.ClickCancel()
+    End Sub
+    
+    Private Sub cmdNSizeNSizes_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdNSizeNSizes.Click
+        UIHelper.PopupNominalSizes()
+    End Sub
+    
+    Private Sub cmdOK_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdOK.Click
+        On Error Resume Next
+        Me.Validate()
+        On Error GoTo 0
+        If Err.Number = 0 Then
+            UIHelper.ClickOK()
+        End If
+    End Sub
+    
+    Private Sub cmdPParamNSizes_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdPParamNSizes.Click
+        UIHelper.PopupNominalSizes()
+    End Sub
+    
+    Private Sub cmdSParamNSizes_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdSParamNSizes.Click
+        UIHelper.PopupNominalSizes()
+    End Sub
+    
+    Private Sub cmdWSizeNSizes_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdWSizeNSizes.Click
+        UIHelper.PopupNominalSizes()
+    End Sub
+
+End Class
