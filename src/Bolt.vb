@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.Windows.Forms
 Imports ICAOStandard
 Imports IronCADCOMInterop
+Imports ZenraRa.Fastener
 
 ''' <summary>
 ''' Creates bolt models (head, body, optional nut and washer), stores its settings on the shape so
@@ -47,7 +48,7 @@ Imports IronCADCOMInterop
         dblThreadsPerInch = 18
         dblBoltLength = 4
         dblOverrideThreadLength = 0.0
-        lngBodyType = ShaftTypes.Standard
+        lngBodyType = BoltBodyTypes.Standard
         lngHeadType = HeadTypes.Hex
         lngWasher = WasherTypes.NoWasher
         lngNut = NutTypes.NoNut
@@ -379,7 +380,7 @@ Imports IronCADCOMInterop
         Dim NewSurface As Short
         ' A standard body is always drawn at the nominal diameter, whatever BodyDiameter was set
         ' to.
-        If (lngBodyType = ShaftTypes.Standard) Then
+        If (lngBodyType = BoltBodyTypes.Standard) Then
             dblBodyDiameter = dblNominalSize
         End If
 
@@ -957,7 +958,7 @@ Imports IronCADCOMInterop
     ''' </summary>
     Public Overrides Function IC2DProjectedThreads_GetTaperProjection(ByRef TaperProjection As Boolean) As Boolean
 
-        If ShaftTypes.Standard = lngBodyType Then
+        If BoltBodyTypes.Standard = lngBodyType Then
             If Me.Length > GetThreadLength(NominalSize, Me.Length, Metric) Then
                 TaperProjection = True
             Else

@@ -43,29 +43,29 @@ Module Edit
 
         Select Case intFastener
 
-            Case UIFormData.DF_NUT
+            Case FASTENER_NUT
                 Call EditNut(objShape)
                 objDropParent = icScene.GetShapeParent(objShape)
 
-            Case UIFormData.DF_PIN
+            Case FASTENER_PIN
                 Call EditPin(objShape)
                 objDropParent = icScene.GetShapeParent(objShape)
 
-            Case UIFormData.DF_WASHER
+            Case FASTENER_WASHER
                 Call EditWasher(objShape)
                 objDropParent = icScene.GetShapeParent(objShape)
 
-            Case UIFormData.DF_SCREW
+            Case FASTENER_SCREW
                 Call EditScrew(objShape)
                 objDropParent = icScene.GetShapeParent(objShape)
 
             ' For a bolt, objDropParent is set before EditBolt because EditBolt may replace it
             ' with the catalog parent. The other fasteners set it afterwards.
-            Case UIFormData.DF_BOLT
+            Case FASTENER_BOLT
                 objDropParent = icScene.GetShapeParent(objShape)
                 Call EditBolt(objShape)
 
-            Case UIFormData.DF_RING
+            Case FASTENER_RING
                 Call EditRing(objShape)
                 objDropParent = icScene.GetShapeParent(objShape)
 
@@ -175,7 +175,7 @@ Module Edit
             objDropParent = objParentShape
             intOrder = objVarGroup.Variable(1, 11S).Value
             blnUseOldCode = True
-            typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, UIFormData.DF_BOLT)
+            typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, FASTENER_BOLT)
             ' blnEditValid is the only failure signal; DispatchEditProcess still goes on to show
             ' the dialog after this returns, with CurrentBoltData not filled.
             If Not typGetFastenerDataCatalog.blnShapeFound Then
@@ -226,7 +226,7 @@ Module Edit
         'Get Nut data if applicable
         If ((blnUseOldCode = True) And (icBolt1.Nut <> Fastener.NutTypes.None)) Then
 
-            typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, UIFormData.DF_NUT)
+            typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, FASTENER_NUT)
 
             If typGetFastenerDataCatalog.blnShapeFound Then
                 Call icNut.GetNutData(typGetFastenerDataCatalog.objShape)
@@ -262,7 +262,7 @@ Module Edit
         'Get Washer data if applicable
         If (blnUseOldCode = True And icBolt1.Washer <> Fastener.WasherTypes.None) Then
 
-            typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, UIFormData.DF_WASHER)
+            typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, FASTENER_WASHER)
 
             If typGetFastenerDataCatalog.blnShapeFound Then
                 Call icWasher.GetWasherData(typGetFastenerDataCatalog.objShape)
@@ -409,7 +409,7 @@ Module Edit
 
         Call SetMaterial(CurrentScrewData.strMaterial)
 
-        Call LoadFormData(IDS_SCREW)
+        Call LoadFormData(FASTENER_SCREW)
 
         objEditFastener = objScrew
 
@@ -454,7 +454,7 @@ Module Edit
 
         Call SetMaterial(CurrentWasherData.strMaterial)
 
-        Call LoadFormData(IDS_WASHER)
+        Call LoadFormData(FASTENER_WASHER)
 
         objEditFastener = objWasher
 
@@ -501,7 +501,7 @@ Module Edit
 
         Call SetMaterial(CurrentPinData.strMaterial)
 
-        Call LoadFormData(IDS_PIN)
+        Call LoadFormData(FASTENER_PIN)
 
         objEditFastener = objPin
 
@@ -547,7 +547,7 @@ Module Edit
 
         Call SetMaterial(CurrentRingData.strMaterial)
 
-        Call LoadFormData(IDS_RING)
+        Call LoadFormData(FASTENER_RING)
 
         objEditFastener = objRing
 
@@ -603,7 +603,7 @@ Module Edit
 
         Call SetMaterial(CurrentNutData.strMaterial)
 
-        Call LoadFormData(IDS_NUT)
+        Call LoadFormData(FASTENER_NUT)
 
         objEditFastener = objNut
 

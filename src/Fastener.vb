@@ -1,4 +1,4 @@
-Imports ZALRIDORCommon
+Imports ICAOCommon
 Imports System.Runtime.InteropServices
 
 ''' <summary>
@@ -43,6 +43,8 @@ Public Class Fastener
         Cotter = 2
         Taper = 3
         SpringTension = 4
+        SpringType = SpringTension
+        Spring = SpringTension
         Grooved = 5
     End Enum
 
@@ -64,6 +66,7 @@ Public Class Fastener
         Type1A = 2
         Type3 = 3
         Hex = 4
+        Socket = Hex
         Type2 = 5
         Type1 = 6
         None = 7
@@ -75,7 +78,11 @@ Public Class Fastener
         Internal = 3
         ERing = 4
         InternalSelfLock = 5
+        InternalSheetLock = InternalSelfLock
+        ISL = InternalSelfLock
         ExternalSelfLock = 6
+        ExternalSheetLock = ExternalSelfLock
+        ESL = ExternalSelfLock
     End Enum
 
     Public Enum WasherSizes
@@ -95,6 +102,7 @@ Public Class Fastener
         Crinkle = 8
         Square = 9
         None = 10
+        NoWasher = None
     End Enum
 
     Public Enum NutTypes
@@ -103,28 +111,39 @@ Public Class Fastener
         InsertLocking = 3
         SelfLocking = 4
         Square = 5
+        SQRNut = Square
         SlottedCastle = 6
         Dome = 7
+        DomeNut = Dome
         Wing = 8
         None = 9
+        NoNut = None
     End Enum
 
     Public Enum NutSizes
         Jam = 1
+        Reduced = Jam
         Standard = 2
         Heavy = 3
+        High = Heavy
     End Enum
 
     Public Enum HeadTypes
         Hex = 1
         HexWasher = 2
+        Washer = HexWasher
         HexFlange = 3
+        Flange = HexFlange
         HexStruct = 4
+        HexStructural = HexStruct
         Square = 5
         THead = 6
         Round = 7
+        Rounded = Round
         RoundSquare = 8
+        RoundedSquare = RoundSquare
         Countersunk = 9
+        Flat = Countersunk
         RoundFin = 10
         Cheese = 11
         Fillister = 12
@@ -133,7 +152,9 @@ Public Class Fastener
         Oval = 15
         Thumb = 16
         Wing = 17
+        WindButton = Wing
         None = 18
+        NoHead = None
     End Enum
 
     Public Enum PointTypes

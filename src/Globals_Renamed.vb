@@ -140,6 +140,7 @@ Module Globals_Renamed
 
     Public Enum UIFormModes
         MODE_CREATE
+        MODE_INSERT = MODE_CREATE
         MODE_EDIT
     End Enum
 
@@ -153,6 +154,51 @@ Module Globals_Renamed
     Public Const FASTENER_NONE As Short = 6
 
     Public ShapeOrigin As typShapeOrientation
+
+    ' Names the washer code reaches through this module.
+    Public Const ICAOWasherPlain As Integer = Fastener.WasherTypes.Plain
+    Public Const ICAOWasherChamfered As Integer = Fastener.WasherTypes.Chamfered
+    Public Const ICAOWasherSingleCoil As Integer = Fastener.WasherTypes.SingleCoil
+    Public Const ICAOWasherDoubleCoil As Integer = Fastener.WasherTypes.DoubleCoil
+    Public Const ICAOWasherRoundTaper As Integer = Fastener.WasherTypes.RoundTaper
+    Public Const ICAOWasherExternalTeeth As Integer = Fastener.WasherTypes.ExternalTeeth
+    Public Const ICAOWasherInternalTeeth As Integer = Fastener.WasherTypes.InternalTeeth
+    Public Const ICAOWasherCrinkle As Integer = Fastener.WasherTypes.Crinkle
+    Public Const ICAOWasherSquare As Integer = Fastener.WasherTypes.Square
+    Public Const ICAOMinSize As Integer = Fastener.WasherSizes.Narrow
+    Public Const ICAONominal As Integer = Fastener.WasherSizes.Regular
+    Public Const ICAOMaxSize As Integer = Fastener.WasherSizes.Wide
+    Public Const BEHAVIOR_FASTENER_WASHER As Short = FASTENER_WASHER
+    Public Const EDIT_WASHER As Short = FASTENER_WASHER
+    ' Washer object types and dimension indices of the fastener standards tables.
+    Public Const PLAIN_WASHER As Integer = ICAOWasherPlain
+    Public Const CHAMFERED_WASHER As Integer = ICAOWasherChamfered
+    Public Const SINGLECOIL_WASHER As Integer = ICAOWasherSingleCoil
+    Public Const DOUBLECOIL_WASHER As Integer = ICAOWasherDoubleCoil
+    Public Const ROUNDTAPER_WASHER As Integer = ICAOWasherRoundTaper
+    Public Const EXTERNALTEETH_WASHER As Integer = ICAOWasherExternalTeeth
+    Public Const INTERNALTEETH_WASHER As Integer = ICAOWasherInternalTeeth
+    Public Const CRINKLE_WASHER As Integer = ICAOWasherCrinkle
+    Public Const SQUARE_WASHER As Integer = ICAOWasherSquare
+    Public Const OUTER_DIA As Integer = 1
+    Public Const INNER_DIA As Integer = 2
+    Public Const THICKNESS As Integer = 3
+    Public Const AUX_VALUE As Integer = 4
+    ' Where a washer keeps its data and its placement.
+    Public Const eyComponentData As Integer = IronCADCOMInterop.EyeShapeComponentTypes.eyeUserDefinedComponent
+    Public Const eyComponentPositionAndAnchor As Integer = IronCADCOMInterop.EyeShapeComponentTypes.eyePositionAndAnchorComponent
+    Public Const eyValueName As Short = VAR_WASHER_VERSION
+    Public Const eyValueText As Short = VAR_MATERIAL
+    Public Const ICAO_FASTENER_WASHER_DATA As Short = VERSION_WASHER_CURRENT
+    Public Const UNIT_SYSTEM_INCH As Short = UIHelper.UNITS_ENGLISH
+    Public Const UNIT_SYSTEM_METRIC As Short = UIHelper.UNITS_METRIC
+    Public Const eyValueXpos As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeXposition
+    Public Const eyValueYpos As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeYposition
+    Public Const eyValueZpos As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeZposition
+    Public Const eyValueXRot As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeXrotation
+    Public Const eyValueYRot As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeYrotation
+    Public Const eyValueZRot As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeZrotation
+    Public Const eyValueRotAngle As Integer = IronCADCOMInterop.EyePositionAndAnchorComponentVariables.eyeRotationAngle
 
     'Unique ID of the shapes that have the variables
     Public Const VAR_UNIQUE_ID As Short = 11
@@ -300,6 +346,15 @@ Module Globals_Renamed
         Dim dblYRot As Double
         Dim dblZRot As Double
         Dim dblRotAngle As Double
+
+        ' The host's libraries hold the same placement in their own structure of this layout.
+        Public Shared Widening Operator CType(p As typShapeOrientation) As ICAOCommon.Globals_Renamed.typShapeOrientation
+            Return New ICAOCommon.Globals_Renamed.typShapeOrientation With {.dblXPos = p.dblXPos, .dblYPos = p.dblYPos, .dblZpos = p.dblZpos, .dblXRot = p.dblXRot, .dblYRot = p.dblYRot, .dblZRot = p.dblZRot, .dblRotAngle = p.dblRotAngle}
+        End Operator
+
+        Public Shared Widening Operator CType(p As ICAOCommon.Globals_Renamed.typShapeOrientation) As typShapeOrientation
+            Return New typShapeOrientation With {.dblXPos = p.dblXPos, .dblYPos = p.dblYPos, .dblZpos = p.dblZpos, .dblXRot = p.dblXRot, .dblYRot = p.dblYRot, .dblZRot = p.dblZRot, .dblRotAngle = p.dblRotAngle}
+        End Operator
     End Structure
 
     Public Structure BoltData

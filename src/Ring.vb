@@ -39,11 +39,11 @@ Imports ICAOStandard.Globals_Renamed
     End Property
 
 
-    Public Property RingType As RingTypes
+    Public Property RingType As Fastener.RingTypes
         Get
             RingType = lngRingType
         End Get
-        Set(ByVal Value As RingTypes)
+        Set(ByVal Value As Fastener.RingTypes)
             lngRingType = Value
         End Set
     End Property
@@ -77,7 +77,7 @@ Imports ICAOStandard.Globals_Renamed
 
     ReadOnly Property ClassID As String
         Get
-            ClassID = GetClassID(RING)
+            ClassID = GetClassID(FASTENER_RING)
         End Get
     End Property
 
@@ -340,7 +340,7 @@ Imports ICAOStandard.Globals_Renamed
         objApp = CShape.Application
         objPage = CShape.Page
         Diameter = 0
-        DispatchEditProcess(RING, CShape)
+        DispatchEditProcess(FASTENER_RING, CShape)
         DecrementGlobalObjectCount()
         objRing = Nothing
         CleanupObjects()

@@ -80,7 +80,7 @@ Public Class Screw
     Private lngRecessType As Integer
     Private lngPointType As Integer
     Private objScrew As Object
-    Private tScrewPosition As Globals.typShapeOrientation
+    Private tScrewPosition As Globals_Renamed.typShapeOrientation
     Private strMaterialName As String
     Private m_lDwgTransferFlags As Integer
     ' II-4240 Support threading designation override
@@ -1238,7 +1238,7 @@ Public Class Screw
         objApp = CShape.Application
         objPage = CShape.Page
         Diameter = 0
-        Call Edit.DispatchEditProcess(ED_SCREW_SPEC, CShape)
+        Call Edit.DispatchEditProcess(FASTENER_SCREW, CShape)
         Call DecrementGlobalObjectCount()
         objScrew = Nothing
         CleanupObjects()

@@ -1,6 +1,6 @@
-Imports ZALRIDORCommon
-Imports ZALRIDORStandard
-Imports ZALRIDORExpression
+Imports ICAOCommon
+Imports ICAOStandard
+Imports ICAOExpression
 
 Partial Friend Class UIForm
     Inherits System.Windows.Forms.Form

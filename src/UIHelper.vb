@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Windows.Forms
-Imports ZALRIDORCommon
-Imports ZALRIDORExpression.ExpressionServer
-Imports ZALRIDORStandard
+Imports ICAOCommon
+Imports ICAOExpression.ExpressionServer
+Imports ICAOStandard
 ''' <summary>
 ''' Shared state and handlers for the fastener dialog. Tab indexes mean the same thing everywhere in
 ''' this module: 0 bolt, 1 screw, 2 nut, 3 washer, 4 pin, 5 ring.
@@ -655,7 +655,6 @@ Module UIHelper
         Dim objParent As Object
         Dim lngNutOffset As Double
         Dim dblWasherOtherVariable As Double
-        Dim frmSelector As frmSelectFastener
         Dim intUnits As Short
         Dim TypeData As typGetFastenerData
         Dim tPosition As typShapeOrientation

@@ -122,6 +122,10 @@ Module Utils
 
     End Sub
 
+    Public Sub setPosition(ByVal objShape As Object, ByVal tPosition As ICAOCommon.Globals_Renamed.typShapeOrientation)
+        Shapes.SetPosition(objShape, tPosition)
+    End Sub
+
     Public Function GetThreadLength(ByVal dblNominalSize As Double, ByVal dblFastenerLength As Double, ByVal bMetric As Boolean) As Double
         ' This function returns the relief thread length of a given screw
 
@@ -217,7 +221,7 @@ Module Utils
         ' Timer is seconds since midnight, and CInt rounds it to a whole second before the 0-99
         ' random part is added. Example: 3600.4 s gives 360000 to 360099. The result resets every
         ' midnight.
-        lngValue = CInt(Timer) * 100 + intRandom
+        lngValue = CInt(DateAndTime.Timer) * 100 + intRandom
         Return lngValue
 
     End Function

@@ -130,7 +130,7 @@ Public Class Washer
     Public ReadOnly Property ClassID() As String
 
         Get
-            ClassID = ICAOCommon.Utils.GetClassID(Globals_Renamed.BEHAVIOR_FASTENER_WASHER)
+            ClassID = Utils.GetClassID(Globals_Renamed.BEHAVIOR_FASTENER_WASHER)
         End Get
 
     End Property
