@@ -202,6 +202,8 @@ Namespace CadScene
         Public Property Parent As Shape
         Public ReadOnly Property Children As New List(Of Shape)
         Public Property Updates As Integer
+        ''' <summary>The surface finish given to the shape.</summary>
+        Public Property Finish As String
         Private ReadOnly m_Components As New Dictionary(Of Integer, ComponentList)
 
         Public Sub New(page As Page, parent As Shape, type As Integer, kind As String)
