@@ -304,7 +304,7 @@ Imports ZenraRa.Fastener
         objNut.RotX = 1.0#
         objNut.RotY = 0.0#
         objNut.RotZ = 0.0#
-        objNut.RotAngle = Convert.ConvertUnits(objPage, 180, ICCENTIMETERS, ICDEGREES)
+        objNut.RotAngle = Convert.ConvertUnits(objPage, 180, ICDEGREES, ICRADIANS)
         objNut.NutSize = NutSizes.Standard
         objNut.PositionAtTop = True
         objNut.NutType = lngNut
@@ -335,7 +335,7 @@ Imports ZenraRa.Fastener
         objWasher.RotX = 1.0#
         objWasher.RotY = 0.0#
         objWasher.RotZ = 0.0#
-        objWasher.RotAngle = Convert.ConvertUnits(objPage, 180, ICCENTIMETERS, ICDEGREES)
+        objWasher.RotAngle = Convert.ConvertUnits(objPage, 180, ICDEGREES, ICRADIANS)
         objWasher.PositionAtTop = True
         objWasher.WasherType = lngWasher
         objWasher.Metric = Metric
@@ -359,7 +359,7 @@ Imports ZenraRa.Fastener
         dblThreadLength = InchesToPageUnits(dblThreadLength)
 
         objBolt = Shapes.Spin(objParent)
-        objBolt.Name(My.Resources.IDS_SN_BOLT_BODY)
+        objBolt.Name = My.Resources.IDS_SN_BOLT_BODY
 
         Dim pProfile As Object, pLine As Object
 

@@ -349,7 +349,7 @@ Public Class Screw
         ' Create screw body wire
         '
         Part = Shapes.Spin(objParent)
-        Part.Name(My.Resources.IDS_SN_SCREW_BODY)
+        Part.Name = My.Resources.IDS_SN_SCREW_BODY
         '
         ' Add component
         '

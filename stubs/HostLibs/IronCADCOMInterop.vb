@@ -89,8 +89,8 @@ Namespace IronCADCOMInterop
     ''' <summary>Unit codes the host takes in UnitUtils.ConvertUnits.</summary>
     Public Module UnitConstants
         Public Const ICINCHES As Integer = ICAOCommon.UnitUtils.ICUnit.IC_INCHES
-        Public Const ICCENTIMETERS As Integer = ICAOCommon.UnitUtils.ICUnit.icCentimeters
         Public Const ICDEGREES As Integer = ICAOCommon.UnitUtils.ICUnit.Degrees
+        Public Const ICRADIANS As Integer = ICAOCommon.UnitUtils.ICUnit.Radians
         Public Const ICSYSTEMPAGEUNITS As Integer = ICAOCommon.UnitUtils.ICUnit.icPageUnit
     End Module
 

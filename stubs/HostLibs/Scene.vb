@@ -194,14 +194,6 @@ Namespace CadScene
     Public Class Shape
         Public Property Name As String
 
-        ''' <summary>Names the shape: the add-in calls Name(text) as a statement on the spins it makes.</summary>
-        Public ReadOnly Property Name(newName As String) As String
-            Get
-                _Name = newName
-                Return newName
-            End Get
-        End Property
-
         Public ReadOnly Property Type As Integer
         ''' <summary>What the shape is made of: "part", "assembly", "spin", "extrusion", "cut" and so on.</summary>
         Public Property Kind As String
