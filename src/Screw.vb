@@ -815,7 +815,7 @@ Public Class Screw
                 '
                 dblHeadDia = InchesToPageUnits(dblHeadDia)
                 dblHeadThick = InchesToPageUnits(dblHeadThick)
-                dblSpan = ScrewStandard.GetDimension(10)
+                dblSpan = InchesToPageUnits(dblSpan)
                 tXRecessData.dblSlotWidth = InchesToPageUnits(dblSlotWidth)
                 tXRecessData.dblSlotDepth = InchesToPageUnits(dblSlotDepth)
                 ' Screw part name
