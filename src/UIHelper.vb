@@ -180,13 +180,13 @@ Module UIHelper
         DispatchFastener(g_pDlgInstance.SelectedTab)
         objPage.Update()
 
-        'Close the dialog
-        g_pDlgInstance.Close()
+        'Close the dialog (a result ends it without validating every tab's fields, as Mono's Close does)
+        g_pDlgInstance.DialogResult = DialogResult.OK
     End Sub
 
     Public Sub ClickCancel()
 
-        g_pDlgInstance.Close()
+        g_pDlgInstance.DialogResult = DialogResult.Cancel
 
     End Sub
 
@@ -2998,7 +2998,7 @@ Module UIHelper
     ''' </summary>
     Public Sub OnFormActivate()
         If Not blnEditValid Then
-            g_pDlgInstance.Close()
+            g_pDlgInstance.DialogResult = DialogResult.Cancel
         End If
     End Sub
 
