@@ -173,19 +173,19 @@ Module Initialize
 
         'Determine units
         If GetCurrentUnits() = ICUnitTypeIdentifier.IC_TYPE_IMPERIAL Then
-            ' Diameter is converted from inches into hundredths of the display unit, the scale the
-            ' size tables are compared in.
-            dblTemp = util.ConvertUnits(objPage, Diameter, UnitUtils.ICUnit.IC_INCHES, UnitUtils.ICUnit.IC_IN_TIMES_1E_MINUS_2)
+            ' Diameter is converted from inches into the display unit, the scale the size tables
+            ' are compared in.
+            dblTemp = util.ConvertUnits(objPage, Diameter, UnitUtils.ICUnit.IC_INCHES, UnitUtils.ICUnit.IC_INCHES)
             ReDim dblSizes(UBound(dblNominalSizesEnglish))
             dblNominalSizesEnglish.CopyTo(dblSizes, 0)
-            ' The 0.00001 m match tolerance is converted to the same hundredths scale so it holds
-            ' in either unit system.
-            dblDimTolerance = util.ConvertUnits(objPage, dblDimTolerance, UnitUtils.ICUnit.IC_METERS, UnitUtils.ICUnit.IC_IN_TIMES_1E_MINUS_2)
+            ' The 0.00001 m match tolerance is converted to the same scale so it holds in either
+            ' unit system.
+            dblDimTolerance = util.ConvertUnits(objPage, dblDimTolerance, UnitUtils.ICUnit.IC_METERS, UnitUtils.ICUnit.IC_INCHES)
         Else
-            dblTemp = util.ConvertUnits(objPage, Diameter, UnitUtils.ICUnit.IC_INCHES, UnitUtils.ICUnit.IC_MM_TIMES_1E_MINUS_2)
+            dblTemp = util.ConvertUnits(objPage, Diameter, UnitUtils.ICUnit.IC_INCHES, UnitUtils.ICUnit.Millimeters)
             ReDim dblSizes(UBound(dblNominalSizesMetric))
             dblNominalSizesMetric.CopyTo(dblSizes, 0)
-            dblDimTolerance = util.ConvertUnits(objPage, dblDimTolerance, UnitUtils.ICUnit.IC_METERS, UnitUtils.ICUnit.IC_MM_TIMES_1E_MINUS_2)
+            dblDimTolerance = util.ConvertUnits(objPage, dblDimTolerance, UnitUtils.ICUnit.IC_METERS, UnitUtils.ICUnit.Millimeters)
         End If
 
         'Find value closest dblTemp
@@ -197,9 +197,9 @@ Module Initialize
         Else
             NewVal = dblSizes(UBound(dblSizes))
         End If
-        ' Suppose the sizes were 25, 31.25 and 37.5 and the hole is 30. With WithoutGoingOver the
-        ' result is 25, the largest size below. Without it the result is 31.25, the smallest size
-        ' above. A size within tolerance of 30 would win outright.
+        ' Suppose the sizes were 0.25, 0.3125 and 0.375 and the hole is 0.3. With WithoutGoingOver
+        ' the result is 0.25, the largest size below. Without it the result is 0.3125, the smallest
+        ' size above. A size within tolerance of 0.3 would win outright.
         For i = 1 To UBound(dblSizes)
             If System.Math.Abs(dblSizes(i) - dblTemp) <= dblDimTolerance Then
                 NewVal = dblSizes(i)

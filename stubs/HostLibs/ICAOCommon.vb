@@ -59,8 +59,6 @@ Namespace ICAOCommon
             IC_METERS = 2
             icCentimeters = 3
             Millimeters = 4
-            IC_IN_TIMES_1E_MINUS_2 = 5
-            IC_MM_TIMES_1E_MINUS_2 = 6
             ''' <summary>The page's length unit.</summary>
             icPageUnit = 7
             ICSystemUnit = 7
@@ -73,7 +71,7 @@ Namespace ICAOCommon
 
         Public Property Page As Object
 
-        ''' <summary>Converts between lengths (inches, metres, cm, mm, hundredths, page units) or between angles.</summary>
+        ''' <summary>Converts between lengths (inches, metres, cm, mm, page units) or between angles.</summary>
         Public Function ConvertUnits(ByVal page As Object, ByVal value As Double, ByVal fromUnit As ICUnit, ByVal toUnit As ICUnit) As Double
             If page Is Nothing Then page = Me.Page
             Dim fromSize As Double = UnitSize(page, fromUnit)
@@ -91,8 +89,6 @@ Namespace ICAOCommon
                 Case ICUnit.IC_METERS : Return 1
                 Case ICUnit.icCentimeters : Return 0.01
                 Case ICUnit.Millimeters : Return 0.001
-                Case ICUnit.IC_IN_TIMES_1E_MINUS_2 : Return 0.000254
-                Case ICUnit.IC_MM_TIMES_1E_MINUS_2 : Return 0.00001
                 Case ICUnit.icPageUnit
                     If page Is Nothing Then Throw New ArgumentNullException("page")
                     Return UnitSize(Nothing, CType(page.Unit, ICUnit))
