@@ -213,6 +213,7 @@ Namespace CadScene
             Me.Type = type
             Me.Kind = kind
             Components(IronCADCOMInterop.EyeShapeComponentTypes.eyePositionAndAnchorComponent).Add()
+            Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeSizeboxComponent).Add()
         End Sub
 
         Public ReadOnly Property Application As Application
