@@ -113,6 +113,7 @@ Public Module Host
         Dim inner, outer, taper, length, offset, vx, vy, vz As Double
         Dim isHole, taperProjection As Boolean
         Dim addIn As Object = CreateAddIn(ClassId(shape))
+        addIn.IC2DProjectedThreads_Initialize(shape)
         Dim ok As Boolean = addIn.IC2DProjectedThreads_GetProjectedThreadInformation(shape, inner, outer, taper, length, offset, vx, vy, vz, isHole, taperProjection)
         Return String.Format("threads {0}: ok {1}, inner diameter {2}, outer diameter {3}, taper {4}, thread length {5}, offset {6}, direction ({7}, {8}, {9}), hole {10}, taper projection {11}, callout ""{12}"", projection flags {13}, hole information flags {14}",
             shape.Name, ok, F(inner), F(outer), F(taper), F(length), F(offset), F(vx), F(vy), F(vz), isHole, taperProjection,

@@ -280,10 +280,11 @@ Namespace CadScene
             GetNormal(nx, ny, nz)
         End Sub
 
-        ''' <summary>Moves the shape along its own axes.</summary>
+        ''' <summary>Moves the shape along its own axes, by distances in centimetres.</summary>
         Public Sub Shift(dx As Double, dy As Double, dz As Double)
             Dim v As New ICAOCommon.ICVector4d
-            v.SetPosition(dx, dy, dz)
+            Dim cm As Double = (New ICAOCommon.UnitUtils).ConvertUnits(Page, 1, ICAOCommon.UnitUtils.ICUnit.icCentimeters, ICAOCommon.UnitUtils.ICUnit.icPageUnit)
+            v.SetPosition(dx * cm, dy * cm, dz * cm)
             Dim x, y, z As Double
             LocalMatrix().MultiplyByVector(v).GetPosition(x, y, z)
             Position(1) += x
