@@ -16,7 +16,6 @@ Friend Class Driver
 
     Public Sub New(Optional culture As String = "en-US")
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
-        Host.NewScene()
     End Sub
 
     ''' <summary>Queues a step; each runs on the dialog when the one before has returned.</summary>
@@ -78,14 +77,17 @@ Friend Class Driver
     Public Shared Sub Type(box As Control, text As String)
         box.Focus()
         box.Text = text
-        box.Parent.SelectNextControl(box, True, True, True, True)
+        box.FindForm().SelectNextControl(box, True, True, True, True)
     End Sub
 
+    ''' <summary>Clicks OK: the focus moves to it first, as with the mouse.</summary>
     Public Shared Sub OK(dialog As UIForm)
+        dialog.cmdOK.Focus()
         dialog.cmdOK.PerformClick()
     End Sub
 
     Public Shared Sub Cancel(dialog As UIForm)
+        dialog.cmdCancel.Focus()
         dialog.cmdCancel.PerformClick()
     End Sub
 End Class

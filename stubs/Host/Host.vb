@@ -68,7 +68,7 @@ Public Module Host
     Public Function DropOnFace(x As Double, y As Double, z As Double) As DragDropHook
         Dim hook As New DragDropHook With {.Page = Page, .Parent = Page.Root, .HitElementType = EyeHitElementTypes.ICSHAPEHIT_PATH}
         hook.HitElement = New HitElement With {.GeometryType = EyeGeometryTypes.ICGEOMETRY_PLANE, .PickPointX = x, .PickPointY = y, .PickPointZ = z, .PointX = x, .PointY = y, .PointZ = z, .NormalZ = 1}
-        hook.ShapePath.Add(Plate)
+        hook.ShapePath.AddRange({Page.Root, Plate})
         Return hook
     End Function
 
@@ -76,7 +76,7 @@ Public Module Host
         Dim hook As New DragDropHook With {.Page = Page, .Parent = Page.Root, .HitElementType = EyeHitElementTypes.ICSHAPEHIT_PATH_ELEMENT}
         hook.HitElement = New HitElement With {.GeometryType = EyeGeometryTypes.ICGEOMETRY_CYLINDER, .PickPointX = HoleX + HoleDiameter / 2, .PickPointY = HoleY,
             .PointX = HoleX, .PointY = HoleY, .DirectionZ = 1, .MajorRadius = HoleDiameter / 2}
-        hook.ShapePath.Add(Plate)
+        hook.ShapePath.AddRange({Page.Root, Plate})
         Return hook
     End Function
 
@@ -94,7 +94,7 @@ Public Module Host
             .PointX = x, .PointY = y, .PointZ = z, .DirectionX = dx, .DirectionY = dy, .DirectionZ = dz, .MajorRadius = BodyRadius(fastener)}
         hook.HitNormal = New Double() {dx, dy, dz}
         Dim s As Shape = fastener
-        While s IsNot Page.Root
+        While s IsNot Nothing
             hook.ShapePath.Insert(0, s)
             s = s.Parent
         End While

@@ -160,7 +160,8 @@ Namespace ICAOCommon
         End Sub
     End Class
 
-    ''' <summary>Reads the anchor (placement) of a shape.</summary>
+    ''' <summary>Reads the anchor of a shape, in the shape's own frame (a rebuild places the
+    ''' shape's contents there).</summary>
     Public Class ICPosition
         Public ReadOnly Property AnchorPosX As Double
         Public ReadOnly Property AnchorPosY As Double
@@ -171,14 +172,9 @@ Namespace ICAOCommon
         Public ReadOnly Property AnchorRotAngle As Double
 
         Public Sub GetAnchorFromShape(ByVal shape As Object)
-            Dim s As CadScene.Shape = shape
-            _AnchorPosX = s.Position(1)
-            _AnchorPosY = s.Position(2)
-            _AnchorPosZ = s.Position(3)
-            _AnchorRotX = s.Position(4)
-            _AnchorRotY = s.Position(5)
-            _AnchorRotZ = s.Position(6)
-            _AnchorRotAngle = s.Position(7)
+            ' The shapes of this scene keep their anchor at their own origin, unturned.
+            _AnchorPosX = 0 : _AnchorPosY = 0 : _AnchorPosZ = 0
+            _AnchorRotX = 0 : _AnchorRotY = 0 : _AnchorRotZ = 1 : _AnchorRotAngle = 0
         End Sub
     End Class
 
