@@ -11,6 +11,7 @@ Imports ZenraRa
 Friend Class Driver
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly m_Steps As New Queue(Of Action(Of UIForm))
+    Private m_OnDesignations As Action(Of frmThreadDesignations)
     Private m_Error As Exception
     Private m_IdleTicks As Integer
 
@@ -21,6 +22,12 @@ Friend Class Driver
     ''' <summary>Queues a step; each runs on the dialog when the one before has returned.</summary>
     Public Function Then_(dialogStep As Action(Of UIForm)) As Driver
         m_Steps.Enqueue(dialogStep)
+        Return Me
+    End Function
+
+    ''' <summary>The step to play on the thread designations list when it opens.</summary>
+    Public Function OnDesignations(designationsStep As Action(Of frmThreadDesignations)) As Driver
+        m_OnDesignations = designationsStep
         Return Me
     End Function
 
@@ -49,7 +56,16 @@ Friend Class Driver
             End If
         Next
         Dim dialog As UIForm = Globals_Renamed.g_pDlgInstance
-        If dialog Is Nothing OrElse Not dialog.Visible OrElse Application.OpenForms.Count > 1 Then Return
+        If dialog Is Nothing OrElse Not dialog.Visible Then Return
+        Dim designations As frmThreadDesignations = Application.OpenForms.OfType(Of frmThreadDesignations)().FirstOrDefault()
+        If designations IsNot Nothing Then
+            If designations.Visible AndAlso m_OnDesignations IsNot Nothing Then
+                designations.BeginInvoke(m_OnDesignations, designations)
+                m_OnDesignations = Nothing
+            End If
+            Return
+        End If
+        If Application.OpenForms.Count > 1 Then Return
         If m_Steps.Count = 0 Then
             m_IdleTicks += 1
             If m_IdleTicks > 200 Then Fail(New TimeoutException("The dialog stayed open. Messages: " & String.Join(" | ", Messages)))
