@@ -14,6 +14,7 @@ Friend Class Driver
     Private m_OnDesignations As Action(Of frmThreadDesignations)
     Private m_Error As Exception
     Private m_IdleTicks As Integer
+    Private m_Activated As Boolean
 
     Public Sub New(Optional culture As String = "en-US")
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
@@ -66,6 +67,12 @@ Friend Class Driver
             Return
         End If
         If Application.OpenForms.Count > 1 Then Return
+        If Not m_Activated Then
+            ' Xvfb has no window manager to activate the dialog as a desktop does when it opens.
+            m_Activated = True
+            dialog.GetType().GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dialog, {EventArgs.Empty})
+            Return
+        End If
         If m_Steps.Count = 0 Then
             m_IdleTicks += 1
             If m_IdleTicks > 200 Then Fail(New TimeoutException("The dialog stayed open. Messages: " & String.Join(" | ", Messages)))

@@ -1,0 +1,51 @@
+Imports CadScene
+Imports ZenraRa
+
+Public Class EditTests
+    Private Shared Sub BoltWithNutAndWasher()
+        Scenes.Create(0, Sub(f)
+                             f.chkBParamAddNut.Checked = True
+                             f.cboBParamAddNut.SelectedIndex = 0
+                             f.chkBParamAddWasher.Checked = True
+                             f.cboBParamAddWasher.SelectedIndex = 0
+                         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EditingABoltShowsItsValuesAndRebuildsItWithNutAndWasherMoved()
+        BoltWithNutAndWasher()
+        Dim assembly As Shape = Scenes.Created()
+        Dim bolt As Shape = assembly.Children(0), nut As Shape = assembly.Children(1), washer As Shape = assembly.Children(2)
+        Dim nutZ As Double = nut.Position(3), washerZ As Double = washer.Position(3)
+        Dim tabs As New List(Of String), length As String = Nothing
+        Call New Driver().Then_(Sub(f)
+                                    tabs.AddRange(f.ctlTabs.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text))
+                                    length = f.cboBParamLength.Text
+                                    Driver.Type(f.cboBParamLength, "6")
+                                End Sub).Then_(AddressOf Driver.OK).Run(Sub() Host.Edit(bolt))
+        Assert.Equal({"Bolts"}, tabs)
+        Assert.Equal("4.000", length)
+        Assert.Equal("Hex Bolt 0.25 x 6", bolt.Name)
+        Assert.Equal(6, Scenes.Data(bolt, 7))
+        Assert.Equal({Math.Round(nutZ - 2, 6), Math.Round(washerZ - 2, 6)}, {Math.Round(nut.Position(3), 6), Math.Round(washer.Position(3), 6)})
+        Assert.Same(assembly, bolt.Parent)
+    End Sub
+
+    <Fact>
+    Public Sub CancelLeavesTheFastenerAsItWas()
+        Scenes.Create(4, Sub(f) f.optPTypesTaper.Checked = True)
+        Dim before As String = Host.List()
+        Call New Driver().Then_(Sub(f) Driver.Type(f.cboPSizeLength, "3")).Then_(AddressOf Driver.Cancel).Run(Sub() Host.Edit(Scenes.Created()))
+        Assert.Equal(before, Host.List())
+    End Sub
+
+    <Fact>
+    Public Sub AnAssemblyWhoseBoltIsGoneWarnsAndCloses()
+        BoltWithNutAndWasher()
+        Dim assembly As Shape = Scenes.Created()
+        assembly.History.Shapes.Remove(assembly.Children(0))
+        Dim d As New Driver
+        d.Run(Sub() Host.Edit(assembly))
+        Assert.Equal({Global.ZenraRa.My.Resources.IDS_MB_WARNING_1 & vbLf & Global.ZenraRa.My.Resources.IDS_MB_WARNING_2 & vbLf & Global.ZenraRa.My.Resources.IDS_MB_WARNING_3}, d.Messages.Select(Function(m) m.Replace(vbCr, "")))
+    End Sub
+End Class
