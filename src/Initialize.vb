@@ -39,6 +39,8 @@ Module Initialize
             .lngBodyType = 1
             .lngNut = 9 'Hex Lock
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
+            ' The thread count above is as shown, not converted from a pitch by an earlier metric bolt.
+            .bMetric = False
 
             'Initialize components
             .dblOverrideThreadLength = 0

@@ -19,6 +19,11 @@ Public Class UnitsTests
         Assert.Equal(2, Scenes.Data(bolt, 10))
         Assert.Equal(10 / 25.4, Scenes.Data(bolt, 6), 6)
         Assert.Equal("M10x1.5", Scenes.Data(bolt, 14, 2))
+
+        ' The next opening in inches shows the inch thread count, not one converted from a pitch.
+        Dim threads As String = Nothing
+        Scenes.Create(0, Sub(f) threads = f.cboBParamThreads.Text)
+        Assert.Equal("20.000", threads)
     End Sub
 
     <Fact>
