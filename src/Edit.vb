@@ -257,6 +257,7 @@ Module Edit
 
         Else
             CurrentBoltData.lngNut = 9
+            blnNutExists = False
         End If
 
         'Get Washer data if applicable
@@ -278,6 +279,7 @@ Module Edit
 
         Else
             CurrentBoltData.lngWasher = 10
+            blnWasherExists = False
         End If
 
         ' Change the units

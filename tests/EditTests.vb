@@ -32,6 +32,29 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub EditsAddAndRemoveTheBoltsNutAndWasher()
+        Scenes.Create(0, Sub(f)
+                             f.chkBParamAddNut.Checked = True
+                             f.cboBParamAddNut.SelectedIndex = 0
+                         End Sub)
+        Dim assembly As Shape = Scenes.Created(), bolt As Shape = assembly.Children(0)
+        Dim parts As New List(Of String)
+        For Each change As Action(Of UIForm) In {Sub(f As UIForm)
+                                                    f.chkBParamAddWasher.Checked = True
+                                                    f.cboBParamAddWasher.SelectedIndex = 0
+                                                End Sub,
+                                                Sub(f As UIForm) f.chkBParamAddNut.Checked = False,
+                                                Sub(f As UIForm)
+                                                    f.chkBParamAddNut.Checked = True
+                                                    f.cboBParamAddNut.SelectedIndex = 7
+                                                End Sub}
+            Call New Driver().Then_(change).Then_(AddressOf Driver.OK).Run(Sub() Host.Edit(bolt))
+            parts.Add(String.Join(", ", assembly.Children.Select(Function(c) c.Children(0).Name)))
+        Next
+        Assert.Equal({"Bolt body, Hex nut, Plain washer", "Bolt body, Plain washer", "Bolt body, Plain washer, Wing nut"}, parts)
+    End Sub
+
+    <Fact>
     Public Sub CancelLeavesTheFastenerAsItWas()
         Scenes.Create(4, Sub(f) f.optPTypesTaper.Checked = True)
         Dim before As String = Host.List()
