@@ -201,9 +201,11 @@ Public Module Host
                 For Each c As Component In kv.Value
                     Dim values = c.Variables.Where(Function(v) v.Value.Value IsNot Nothing).Select(Function(v) v.Key & "=" & Text(v.Value.Value))
                     If values.Any() Then out.Append(indent).AppendFormat("   component {0}: ", kv.Key).AppendLine(String.Join(" ", values))
-                    For Each w As Wire In c.Profile.Components(3).OfType(Of Wire)()
-                        out.Append(indent).Append("   profile: ").AppendLine(String.Join(" ", w.Points))
-                    Next
+                    If c.Type = EyeShapeComponentTypes.eyeProfileSetComponent Then
+                        For Each w As Wire In c.Profile.Components(3).OfType(Of Wire)()
+                            out.Append(indent).Append("   profile: ").AppendLine(String.Join(" ", w.Points))
+                        Next
+                    End If
                     If c.Texture IsNot Nothing Then out.Append(indent).Append("   texture: ").Append(c.Texture.TextureFile).Append(" ").AppendLine(String.Join(" ", c.Texture.Settings.Select(Function(t) t.Key & "=" & Text(t.Value))))
                 Next
             Next
