@@ -20,15 +20,6 @@ Public Module Host
     <STAThread>
     Public Sub Main(args As String())
         NewScene()
-        Try
-            RunCommands(args)
-        Catch ex As ArgumentException
-            Console.Error.WriteLine(ex.Message)
-            Environment.Exit(2)
-        End Try
-    End Sub
-
-    Private Sub RunCommands(args As String())
         Dim i As Integer = 0
         While i < args.Length
             Select Case args(i)
@@ -49,7 +40,8 @@ Public Module Host
                 Case "list"
                     Console.Write(List())
                 Case Else
-                    Throw New ArgumentException("unknown command " & args(i))
+                    Console.Error.WriteLine("unknown command " & args(i))
+                    Environment.Exit(2)
             End Select
             i += 1
         End While
