@@ -65,7 +65,7 @@ Namespace CadScene
         ''' <summary>The texture a texturing component puts on the face at the point (in cm).</summary>
         Public Function SurfaceFinish(x As Double, y As Double, z As Double, a As Integer, b As Integer, c As Integer) As Texture
             If m_Texture Is Nothing Then m_Texture = New Texture
-            m_Texture.PickPoint = New Double() {x, y, z}
+            m_Texture.Settings("PickPoint") = Scene.Format(x) & " " & Scene.Format(y) & " " & Scene.Format(z)
             Return m_Texture
         End Function
 
@@ -129,7 +129,6 @@ Namespace CadScene
 
     Public Class Texture
         Public Property TextureFile As String
-        Public Property PickPoint As Double()
         Public ReadOnly Property Settings As New SortedDictionary(Of String, Object)
 
         Public Property ProjectionType(i As Integer) As Integer
