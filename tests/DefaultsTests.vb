@@ -21,7 +21,7 @@ Public Class DefaultsTests
     Public Sub TheDialogTakesItsListsFromTheUsersFastenerFile()
         Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "FastenerData")
         IO.Directory.CreateDirectory(folder)
-        IO.File.WriteAllText(IO.Path.Combine(folder, "fastener.txt"), String.Join(vbCrLf, "//NominalSizesEnglish", "0.5" & vbTab & "0.625", "//NominalSizesMetric", "6", "//ThreadsPerInch", "13", "//Pitch", "1", "//LengthsEnglish", "2", "//LengthsMetric", "40", "//Material", "Titanium"))
+        IO.File.WriteAllText(IO.Path.Combine(folder, "fastener.txt"), String.Join(vbCrLf, "//NominalSizesEnglish", "0.5" & vbTab & "0.625", "//NominalSizesMetric", "6", "//ThreadsPerInch", "13", "//Pitch", "1", "//LengthsEnglish", "2", "//LengthsMetric", "40", "//Material", "Titanium" & vbTab & "Brass" & vbTab & "Steel"))
         Dim sizes As New List(Of Object)
         Try
             Host.NewScene()
