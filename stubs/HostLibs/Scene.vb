@@ -240,6 +240,13 @@ Namespace CadScene
             End Get
         End Property
 
+        ''' <summary>The other instances of this shape: none, as this scene does not link shapes.</summary>
+        Public ReadOnly Property Links(all As Boolean) As ShapePath
+            Get
+                Return New ShapePath
+            End Get
+        End Property
+
         Public Sub AddDimension(name As String, value As Double)
             Dimensions.Add(New KeyValuePair(Of String, Double)(name, value))
         End Sub
