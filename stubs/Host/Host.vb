@@ -83,7 +83,7 @@ Public Module Host
     ''' <summary>Dropped on the body of a fastener: its spin's cylindrical face, on the fastener's axis.</summary>
     Public Function DropOnFastener(fastener As Shape) As DragDropHook
         Dim hook As New DragDropHook With {.Page = Page, .Parent = Page.Root, .HitElementType = EyeHitElementTypes.ICSHAPEHIT_PATH_ELEMENT}
-        Dim world As ICAOCommon.ICMatrix4d = WorldMatrix(fastener)
+        Dim world As ICAOCommon.ICMatrix4d = fastener.WorldMatrix()
         Dim origin As New ICAOCommon.ICVector4d, axis As New ICAOCommon.ICVector4d
         origin.SetPosition(0, 0, 0)
         axis.SetPosition(0, 0, 1)
@@ -153,15 +153,6 @@ Public Module Host
 
     Public Function Numbered(n As Integer) As Shape
         Return AllShapes()(n - 1)
-    End Function
-
-    Public Function WorldMatrix(s As Shape) As ICAOCommon.ICMatrix4d
-        Dim m As New ICAOCommon.ICMatrix4d
-        While s IsNot Page.Root
-            m.MultiplySelfByMatrix(s.LocalMatrix())
-            s = s.Parent
-        End While
-        Return m
     End Function
 
     Private Function BodyRadius(s As Shape) As Double

@@ -313,6 +313,17 @@ Namespace CadScene
             Position(7) = ang
         End Sub
 
+        ''' <summary>The shape's placement in the scene's space (that of the top shape).</summary>
+        Public Function WorldMatrix() As ICAOCommon.ICMatrix4d
+            Dim m As New ICAOCommon.ICMatrix4d
+            Dim s As Shape = Me
+            While s.Parent IsNot Nothing
+                m.MultiplySelfByMatrix(s.LocalMatrix())
+                s = s.Parent
+            End While
+            Return m
+        End Function
+
         ''' <summary>The shape's placement in its parent's space.</summary>
         Public Function LocalMatrix() As ICAOCommon.ICMatrix4d
             Dim m As New ICAOCommon.ICMatrix4d
@@ -451,13 +462,7 @@ Namespace CadScene
 
         ''' <summary>Returns the parent shape and fills mtx with its transform to the scene, row by row, translation in metres.</summary>
         Public Function GetFastenerParent(mtx As Double()) As Shape
-            Dim m As New ICAOCommon.ICMatrix4d
-            Dim s As Shape = Parent
-            While s IsNot Nothing AndAlso s.Parent IsNot Nothing
-                Dim l As ICAOCommon.ICMatrix4d = s.LocalMatrix()
-                m.MultiplySelfByMatrix(l)
-                s = s.Parent
-            End While
+            Dim m As ICAOCommon.ICMatrix4d = Parent.WorldMatrix()
             Dim conv As New ICAOCommon.UnitUtils
             For r As Integer = 0 To 3
                 For c As Integer = 0 To 3
