@@ -940,6 +940,8 @@ Imports ZenraRa.Fastener
         Dim lOffset As Double
 
         lTotalLength = GetThreadLength(NominalSize, Me.Length, Metric)
+        ' An override thread length replaces the standard one, as it does in CreateBody.
+        If dblOverrideThreadLength > 0.000001 Then lTotalLength = dblOverrideThreadLength
         lOffset = Me.Length - lTotalLength
         [Length] = GetValueInSystemUnits(lTotalLength)
         OffsetDistance = GetValueInSystemUnits(lOffset)
@@ -954,12 +956,16 @@ Imports ZenraRa.Fastener
 
     End Function
     ''' <summary>
-    ''' A taper is projected only for a standard body that is longer than its thread length.
+    ''' A taper is projected only for a standard body that is longer than its thread length (the
+    ''' override thread length when one is set, as in CreateBody).
     ''' </summary>
     Public Overrides Function IC2DProjectedThreads_GetTaperProjection(ByRef TaperProjection As Boolean) As Boolean
+        Dim dblThreadLength As Double
 
+        dblThreadLength = GetThreadLength(NominalSize, Me.Length, Metric)
+        If dblOverrideThreadLength > 0.000001 Then dblThreadLength = dblOverrideThreadLength
         If BoltBodyTypes.Standard = lngBodyType Then
-            If Me.Length > GetThreadLength(NominalSize, Me.Length, Metric) Then
+            If Me.Length > dblThreadLength Then
                 TaperProjection = True
             Else
                 TaperProjection = False

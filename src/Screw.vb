@@ -1421,6 +1421,8 @@ Public Class Screw
         ' With NoBody the whole length counts as threaded, so the offset is zero.
         If ScrewBodyTypes.NoBody <> BodyType Then
             ScrewInternalLength = GetThreadLength(NominalSize, Me.Length, Metric)
+            ' An override thread length replaces the standard one, as it does in CreateBody.
+            If OverrideThreadLength > 0.000001 Then ScrewInternalLength = OverrideThreadLength
         Else
             ScrewInternalLength = Me.Length
         End If

@@ -613,11 +613,10 @@ Imports ICAOStandard
     End Function
 
     Private Function GetValueInSystemUnits(ByVal Value As Double) As Double
-        'get the value form the dialog
-        'assume it is in the preference settings
+        'the value is a size of the nut's stored record, in inches
         'get the value in the system units
 
-        GetValueInSystemUnits = New UnitUtils().ConvertUnits(ICNut.Page, Value, UnitUtils.ICUnit.enLegibleTDC_PreferenceSettings, UnitUtils.ICUnit.enSystemUnits)
+        GetValueInSystemUnits = New UnitUtils().ConvertUnits(ICNut.Page, Value, UnitUtils.ICUnit.ICInch, UnitUtils.ICUnit.enSystemUnits)
 
     End Function
 
@@ -672,13 +671,16 @@ Imports ICAOStandard
 
         ' Each step runs only if the previous one returned True. On the first failure the
         ' remaining ByRef outputs are left untouched and False is returned.
+        ' The base class keeps the shape for the thread's position, which this class leaves to it;
+        ' this class's own steps answer the rest from the nut's stored record.
         If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_Initialize(Shape)
-        If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_GetDiameters(InnerDiameter, OuterDiameter)
-        If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_GetTaperFromMajorDiameter(TaperAngle)
+        If (bReturn) Then bReturn = IC2DProjectedThreads_Initialize(Shape)
+        If (bReturn) Then bReturn = IC2DProjectedThreads_GetDiameters(InnerDiameter, OuterDiameter)
+        If (bReturn) Then bReturn = IC2DProjectedThreads_GetTaperFromMajorDiameter(TaperAngle)
         If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_GetPositionInformation(ThreadLength, OffsetDistance)
-        If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_GetThreadDirection(VecX, VecY, vecZ)
-        If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_GetIsHole(IsHole)
-        If (bReturn) Then bReturn = MyBase.IC2DProjectedThreads_GetTaperProjection(TaperProjection)
+        If (bReturn) Then bReturn = IC2DProjectedThreads_GetThreadDirection(VecX, VecY, vecZ)
+        If (bReturn) Then bReturn = IC2DProjectedThreads_GetIsHole(IsHole)
+        If (bReturn) Then bReturn = IC2DProjectedThreads_GetTaperProjection(TaperProjection)
 
         Return bReturn
     End Function

@@ -22,5 +22,20 @@ Public Class ThreadTests
 
         Scenes.Create(2, Sub(f) f.chkNTransferCallout.Checked = True)
         Assert.Equal(New Object() {0.2, 0.25, 0.2188, 0.0, 1.0, True, "1/4-20 UNC", 2}, Query(Scenes.Created()))
+        ' The nut's diameters come from its own stored sizes, in inches.
+        Host.Page.Unit = ICAOCommon.UnitUtils.ICUnit.Millimeters
+        Assert.Equal(New Object() {5.08, 6.35}, Query(Scenes.Created()).Take(2))
+    End Sub
+
+    <Fact>
+    Public Sub AnOverrideThreadLengthIsTheThreadThatIsProjected()
+        Scenes.Create(0, Sub(f) Driver.Type(f.txtBOverrideThreadLength, "2"))
+        Assert.Equal(New Object() {2.0, 2.0}, Query(Scenes.Created()).Skip(2).Take(2))
+
+        Scenes.Create(1, Sub(f)
+                             f.optSBodyShoulder.Checked = True
+                             Driver.Type(f.txtSOverrideThreadLength, "2")
+                         End Sub)
+        Assert.Equal(New Object() {2.0, 2.0}, Query(Scenes.Created()).Skip(2).Take(2))
     End Sub
 End Class

@@ -64,7 +64,6 @@ Namespace ICAOCommon
             ICSystemUnit = 7
             enSystemUnits = 7
             UIPreferredUnits = 7
-            enLegibleTDC_PreferenceSettings = 7
             Degrees = 8
             Radians = 9
         End Enum
