@@ -466,7 +466,7 @@ Public Class Screw
                 dblChamferLength = dblPointLength / 2
                 dblChamferLengthIn = InchesToPageUnits(dblChamferLength)
                 DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2, dblChamferLengthIn - dblScrewLengthIn)
-                DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2 - dblChamferLength, -dblScrewLengthIn)
+                DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2 - dblChamferLengthIn, -dblScrewLengthIn)
                 profileArcs.AddLineTo(0, -dblScrewLengthIn)
                 profileArcs.AddLineTo(0, 0)
             Case PointTypes.Cone

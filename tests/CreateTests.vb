@@ -68,6 +68,22 @@ Public Class CreateTests
     End Sub
 
     <Fact>
+    Public Sub OnAMillimetrePageTheScrewsHeadAndPointAreInMillimetres()
+        Scenes.Create(1, Sub(f)
+                             Host.Page.Unit = ICAOCommon.UnitUtils.ICUnit.Millimeters
+                             f.optSHeadPan.Checked = True
+                             f.cboSParamPointTypes.SelectedIndex = 1
+                         End Sub)
+        Dim screw As Shape = Scenes.Created()
+        ' A 1/4-20 pan head spans 0.075 in, and the chamfer at its point is a quarter of a pitch wide.
+        Assert.Equal(0.075 * 25.4, Scenes.Size(screw.Children.First(Function(c) c.Name = "Pan head"), "Span"), 6)
+        Dim body As Shape = screw.Children.First(Function(c) c.Name = "Screw body")
+        Dim points As List(Of String) = CType(body.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeProfileSetComponent).Item(1).Profile.Components(3).Item(1), Wire).Points
+        Dim x As Double() = points.Skip(points.Count - 4).Take(2).Select(Function(p) Val(p.Split(" "c)(1))).ToArray()
+        Assert.Equal(0.05 / 4 * 25.4, x(0) - x(1), 2)
+    End Sub
+
+    <Fact>
     Public Sub ANutHasItsTypeAndSize()
         Scenes.Create(2, Sub(f)
                              f.optNTypesCastle.Checked = True
