@@ -115,7 +115,9 @@ Module Edit
         ' The order in variable (1, 0) selects how the bolt was built: 112 up to 1111 is a catalog
         ' item that may still be linked to its parent, 1112 and above is the newer style where the
         ' bolt shape is itself the parent. Orders below 112 take neither branch, so blnUseOldCode
-        ' stays False and objEditBolt and objParentShape are not set here.
+        ' stays False and objParentShape is not set here; the bolt edited is the one clicked.
+        objEditFastener = objBolt
+        objEditBolt = objBolt
         If ((lngOrder >= 112) And (lngOrder < 1112)) Then
             'Catalog item
             ' Determine if we are working with a version of V4 software

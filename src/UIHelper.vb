@@ -947,7 +947,7 @@ Module UIHelper
 
             'Handle the bolt
 
-            If Not OriginalBoltData.blnStandard = CurrentBoltData.blnStandard Or Not OriginalBoltData.dblBodyDiameter = CurrentBoltData.dblBodyDiameter Or Not OriginalBoltData.dblLength = CurrentBoltData.dblLength Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.dblThreadsPerInch = CurrentBoltData.dblOverrideThreadLength Or Not OriginalBoltData.dblOverrideThreadLength = CurrentBoltData.dblLength Or Not OriginalBoltData.lngBodyType = CurrentBoltData.lngBodyType Or Not OriginalBoltData.lngHeadType = CurrentBoltData.lngHeadType Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Or Not OriginalBoltData.szCallout = CurrentBoltData.szCallout Or Not OriginalBoltData.lDwgTransferFlags = CurrentBoltData.lDwgTransferFlags Then
+            If Not OriginalBoltData.blnStandard = CurrentBoltData.blnStandard Or Not OriginalBoltData.dblBodyDiameter = CurrentBoltData.dblBodyDiameter Or Not OriginalBoltData.dblLength = CurrentBoltData.dblLength Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.dblThreadsPerInch = CurrentBoltData.dblThreadsPerInch Or Not OriginalBoltData.dblOverrideThreadLength = CurrentBoltData.dblOverrideThreadLength Or Not OriginalBoltData.lngBodyType = CurrentBoltData.lngBodyType Or Not OriginalBoltData.lngHeadType = CurrentBoltData.lngHeadType Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Or Not OriginalBoltData.szCallout = CurrentBoltData.szCallout Or Not OriginalBoltData.lDwgTransferFlags = CurrentBoltData.lDwgTransferFlags Then
 
                 'Get the original variable ID
                 dblThreadCount = GetVariable(objEditBolt, FIELD_WASHER_NSIZE)

@@ -55,6 +55,19 @@ Public Class EditTests
     End Sub
 
     <Fact>
+    Public Sub OKWithNoChangeKeepsTheBoltAndAnOlderBoltIsEditedInPlace()
+        Scenes.Create(0, Sub(f) f.optBHeadSquare.Checked = True)
+        Dim bolt As Shape = Scenes.Created(), head As Shape = Scenes.Child(bolt, "extrusion")
+        Call New Driver().Then_(AddressOf Driver.OK).Run(Sub() Host.Edit(bolt))
+        Assert.Same(head, Scenes.Child(bolt, "extrusion"))
+
+        ' Data from before version 112: the dialog starts from the defaults and OK rebuilds the bolt clicked.
+        bolt.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeUserDefinedComponent).Item(1).Variable(1, 0).Value = 111
+        Call New Driver().Then_(Sub(f) Driver.Type(f.cboBParamLength, "6")).Then_(AddressOf Driver.OK).Run(Sub() Host.Edit(bolt))
+        Assert.Equal(6, Scenes.Data(bolt, 7))
+    End Sub
+
+    <Fact>
     Public Sub CancelLeavesTheFastenerAsItWas()
         Scenes.Create(4, Sub(f) f.optPTypesTaper.Checked = True)
         Dim before As String = Host.List()
