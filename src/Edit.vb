@@ -370,9 +370,9 @@ Module Edit
                 dblOverrideThreadLength = icScrew.OverrideThreadLength
 
             Case True
-                ' Converts threads per inch to pitch in millimetres, for example 16.93 gives 25.4
-                ' / 16.93 = 1.5 mm. A zero thread count would make this divide by zero.
-                dblThreadsPerInch = (25.4 / icScrew.ThreadsPerInch)
+                ' Threads per inch are kept; LoadFormData shows them as a pitch in millimetres,
+                ' for example 16.93 as 25.4 / 16.93 = 1.5 mm.
+                dblThreadsPerInch = icScrew.ThreadsPerInch
                 dblNominalSize = (icScrew.NominalSize * 25.4)
                 dblLength = (icScrew.Length * 25.4)
                 dblBodyDiameter = (icScrew.BodyDiameter * 25.4)
@@ -569,8 +569,8 @@ Module Edit
         Select Case icNut.Metric
 
             Case True
-                ' Same threads-per-inch to pitch conversion as for screws, 25.4 / value.
-                dblThreadsPerInch = 25.4 / icNut.ThreadsPerInch
+                ' Threads per inch are kept, as for screws; LoadFormData shows them as a pitch.
+                dblThreadsPerInch = icNut.ThreadsPerInch
                 dblNominalSize = icNut.NominalSize * 25.4
                 intHeadType = 2
 

@@ -56,6 +56,7 @@ Module Initialize
             .lngNutSize = 2     'SAE to metric Hex
             .lngNutType = 1
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
+            .bMetric = False
         End With
 
         With CurrentWasherData
@@ -87,6 +88,7 @@ Module Initialize
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
             .dblBodyDiameter = 0.25
             .dblOverrideThreadLength = 0
+            .bMetric = False
         End With
 
         ' LCID 1033 is US English. Every other system locale starts in metric units.

@@ -1324,12 +1324,19 @@ Module UIHelper
                 LoadThreadsPerInch(g_pDlgInstance.cboSParamThreads, intUnits)
                 LoadLengths(g_pDlgInstance.cboSParamLength, intUnits)
 
+                ' As for the bolt, a metric thread count saved as threads per inch is shown as a pitch.
+                If CurrentScrewData.bMetric Then
+                    dblThreadCount = dblMetricConversion / CurrentScrewData.dblThreadsPerInch
+                Else
+                    dblThreadCount = CurrentScrewData.dblThreadsPerInch
+                End If
+
                 bUserSetThreadPerInch = True
 
                 ' The IDs are 6 threads, 5 nominal size, 7 length and 17 override thread length.
                 ' Body diameter (8) is set after UpdateNominalSize, so the saved value replaces
                 ' the copy that UpdateNominalSize makes.
-                g_pDlgInstance.SetFieldValue(6, CurrentScrewData.dblThreadsPerInch)
+                g_pDlgInstance.SetFieldValue(6, dblThreadCount)
                 g_pDlgInstance.SetFieldValue(5, CurrentScrewData.dblNominalSize)
                 g_pDlgInstance.SetFieldValue(7, CurrentScrewData.dblLength)
                 g_pDlgInstance.SetFieldValue(17, CurrentScrewData.dblOverrideThreadLength)
@@ -1363,10 +1370,16 @@ Module UIHelper
                 LoadNominalSizes(g_pDlgInstance.cboNSizeNSize, intUnits)
                 LoadThreadsPerInch(g_pDlgInstance.cboNSizeThreads, intUnits)
 
+                If CurrentNutData.bMetric Then
+                    dblThreadCount = dblMetricConversion / CurrentNutData.dblThreadsPerInch
+                Else
+                    dblThreadCount = CurrentNutData.dblThreadsPerInch
+                End If
+
                 bUserSetThreadPerInch = True
 
                 ' The IDs are 10 threads and 9 nominal size.
-                g_pDlgInstance.SetFieldValue(10, CurrentNutData.dblThreadsPerInch)
+                g_pDlgInstance.SetFieldValue(10, dblThreadCount)
                 g_pDlgInstance.SetFieldValue(9, CurrentNutData.dblNominalSize)
 
                 SetNutType(CurrentNutData.lngNutType)
@@ -1588,6 +1601,14 @@ Module UIHelper
                     inUse = False
                 End If
         End Select
+
+        ' The thread defaults just set are figures as shown, not threads per inch saved from a
+        ' pitch. Edits set the flags from the part after this call.
+        If Not bFormInitializing Then
+            CurrentBoltData.bMetric = False
+            CurrentScrewData.bMetric = False
+            CurrentNutData.bMetric = False
+        End If
 
         ' Only the length, body diameter and override thread length fields are refreshed from the
         ' defaults just set.

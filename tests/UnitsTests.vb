@@ -27,6 +27,25 @@ Public Class UnitsTests
     End Sub
 
     <Fact>
+    Public Sub ThreadFiguresStayAsShownWhenTabsAndUnitsChange()
+        Dim seen As New List(Of String)
+        Dim d As New Driver("de-DE")
+        Host.NewScene()
+        ' The pitches of the screw and nut pages, when first shown and when shown again.
+        For Each tabIndex As Integer In {1, 2, 1, 2}
+            d.Then_(Sub(f) f.ctlTabs.SelectedIndex = tabIndex)
+            d.Then_(Sub(f) seen.Add(If(tabIndex = 1, f.cboSParamThreads, f.cboNSizeThreads).Text))
+        Next
+        ' The bolt was left in millimetres; back in inches it shows the inch default.
+        d.Then_(Sub(f)
+                    f.optEnglish.Checked = True
+                    f.ctlTabs.SelectedIndex = 0
+                End Sub)
+        d.Then_(Sub(f) seen.Add(f.cboBParamThreads.Text)).Then_(AddressOf Driver.Cancel).Run(Sub() Host.Drop(Host.DropOnFace(1, 1, 0)))
+        Assert.Equal({"0,800", "0,800", "0,800", "0,800", "20,000"}, seen)
+    End Sub
+
+    <Fact>
     Public Sub TheFirstOpeningFollowsTheSystemLocale()
         Dim metric As New List(Of Boolean)
         For Each culture In {"en-US", "de-DE"}
