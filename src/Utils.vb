@@ -218,10 +218,10 @@ Module Utils
         ' Randomize with no argument reseeds from the system timer on every call.
         Randomize()
         intRandom = Int(Rnd() * 100)
-        ' Timer is seconds since midnight, and CInt rounds it to a whole second before the 0-99
-        ' random part is added. Example: 3600.4 s gives 360000 to 360099. The result resets every
-        ' midnight.
-        lngValue = CInt(DateAndTime.Timer) * 100 + intRandom
+        ' Timer is seconds since midnight, and CInt rounds it to a hundredth of a second before the
+        ' 0-99 random part is added. Example: 3600.4 s gives 36004000 to 36004099. The result resets
+        ' every midnight.
+        lngValue = CInt(DateAndTime.Timer * 100) * 100 + intRandom
         Return lngValue
 
     End Function

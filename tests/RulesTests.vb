@@ -11,6 +11,16 @@ Public Class RulesTests
     End Sub
 
     <Fact>
+    Public Sub IdsMadeAHundredthOfASecondApartDiffer()
+        Dim ids As New List(Of Integer)
+        For i As Integer = 1 To 40
+            ids.Add(Utils.GetUniqueID())
+            Threading.Thread.Sleep(11)
+        Next
+        Assert.Equal(ids.Count, ids.Distinct().Count())
+    End Sub
+
+    <Fact>
     Public Sub OnlyTheThreadAndCalloutBitsReachTheDrawing()
         Assert.Equal(3, Globals_Renamed.MapProjectionFlags(3 Or 8))
         Assert.Equal(0, Globals_Renamed.MapProjectionFlags(4))
