@@ -82,6 +82,7 @@ Module Globals_Renamed
                 TransferCallout = CBool(lFlags And HOLD_POINT_ANNOTATION_TYPES.Callout)
                 bRetVal = True
             End If
+            AppUtils.RegistryPreferenceEnd()
         End If
 
         AppUtils = Nothing

@@ -492,6 +492,8 @@ TheEnd:
 
         Dim nx, ny, nz As Double
         Dim ptNormal As ICVector4d
+        ' The normal is read at the hit shape's depth in the path, as in analyzeSelection.
+        lIndex = hook.ShapePath.Count
         nx = hook.HitNormalX(lIndex)
         ny = hook.HitNormalY(lIndex)
         nz = hook.HitNormalZ(lIndex)

@@ -547,10 +547,12 @@ Partial Friend Class UIForm
     End Sub
     
     Private Sub cmdOK_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdOK.Click
+        Dim bValid As Boolean
+        ' An error in Validate skips the assignment, so bValid stays False.
         On Error Resume Next
-        Me.Validate()
+        bValid = Me.Validate()
         On Error GoTo 0
-        If Err.Number = 0 Then
+        If bValid Then
             UIHelper.ClickOK()
         End If
     End Sub

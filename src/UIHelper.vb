@@ -1224,7 +1224,7 @@ Module UIHelper
 
                 SaveNominalSizes(g_pDlgInstance.cboPSizeNSize, GetCurrentUnits)
                 SaveLengths(g_pDlgInstance.cboPSizeLength, GetCurrentUnits)
-                CurrentWasherData.bMetric = GetIsMetric
+                CurrentPinData.bMetric = GetIsMetric
             Case 5      'Ring
                 CurrentRingData.dblShaftDiameter = g_pDlgInstance.GetFieldValue(FIELD_RING_SHAFT_DIAMETER)
                 CurrentRingData.dblHousingDiameter = g_pDlgInstance.GetFieldValue(FIELD_RING_HOUSE_DIAMETER)
@@ -2707,7 +2707,7 @@ Module UIHelper
                 g_pDlgInstance.lblRSizeHousingDiameter.Enabled = True
                 g_pDlgInstance.lblRSizeShaftDiameter.Enabled = False
                 g_pDlgInstance.cboRSizeHousingDiameter.Enabled = True
-                g_pDlgInstance.AddFieldFlag(FIELD_RING_HOUSE_DIAMETER, EFieldFlags.FF_CONSTANT)
+                g_pDlgInstance.RemoveFieldFlag(FIELD_RING_HOUSE_DIAMETER, EFieldFlags.FF_CONSTANT)
                 g_pDlgInstance.cboRSizeShaftDiameter.Enabled = False
                 g_pDlgInstance.AddFieldFlag(FIELD_RING_SHAFT_DIAMETER, EFieldFlags.FF_CONSTANT)
         End Select
