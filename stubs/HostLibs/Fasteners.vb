@@ -5,7 +5,8 @@
 Namespace ICAOCommon
 
     ''' <summary>The base of fasteners that a drawing view asks for their projected threads.</summary>
-    ''' <remarks>Answers from the nut thread the builders recorded in the shape, as the scene holds it.</remarks>
+    ''' <remarks>The add-in's classes answer for themselves; the base keeps the shape and answers the thread's
+    ''' position from the nut thread the builders recorded in it, as the scene holds it.</remarks>
     Public Class IC2DProjectedThreads
         Private m_Shape As Object
 
@@ -28,17 +29,11 @@ Namespace ICAOCommon
         End Function
 
         Public Overridable Function IC2DProjectedThreads_GetIsHole(ByRef IsHole As Boolean) As Boolean
-            ' The builders record only the internal threads of nuts.
-            IsHole = True
-            Return True
+            Return False
         End Function
 
         Public Overridable Function IC2DProjectedThreads_GetDiameters(ByRef InnerDiameter As Double, ByRef OuterDiameter As Double) As Boolean
-            Dim t As CadScene.Shape = Thread
-            InnerDiameter = Builder.Dimension(t, "Minor diameter")
-            ' The major diameter is one pitch (an inch over the threads per inch) larger.
-            OuterDiameter = InnerDiameter + (New UnitUtils).ConvertUnits(t.Page, 1 / Builder.Dimension(t, "Threads per inch"), UnitUtils.ICUnit.IC_INCHES, UnitUtils.ICUnit.icPageUnit)
-            Return True
+            Return False
         End Function
 
         Public Overridable Function IC2DProjectedThreads_GetPositionInformation(ByRef Length As Double, ByRef OffsetDistance As Double) As Boolean
@@ -49,21 +44,15 @@ Namespace ICAOCommon
         End Function
 
         Public Overridable Function IC2DProjectedThreads_GetTaperFromMajorDiameter(ByRef angle As Double) As Boolean
-            angle = 0
-            Return True
+            Return False
         End Function
 
         Public Overridable Function IC2DProjectedThreads_GetTaperProjection(ByRef TaperProjection As Boolean) As Boolean
-            TaperProjection = False
-            Return True
+            Return False
         End Function
 
         Public Overridable Function IC2DProjectedThreads_GetThreadDirection(ByRef VecX As Double, ByRef VecY As Double, ByRef vecZ As Double) As Boolean
-            ' Along the nut's own axis.
-            VecX = 0
-            VecY = 0
-            vecZ = 1
-            Return True
+            Return False
         End Function
 
         ''' <summary>Keeps the shape; True when it holds a thread.</summary>
