@@ -19,7 +19,7 @@ Public Class Fastener
         ' The hook is typed Object, so Application and Page are resolved at run time.
         objApp = pDragDropHook.Application
         objPage = pDragDropHook.Page
-        Globals_Renamed.pDragDropHook = pDragDropHook
+        Globals.pDragDropHook = pDragDropHook
 
         'reset globals to zero/default to support OnDragDrop or OnTimer events
         Diameter = 0

@@ -4,7 +4,7 @@ Option Explicit On
 Imports ICAOCommon.SceneUtils
 Imports ICAOStandard.FastenerStandards
 Imports IronCADCOMInterop
-Imports ZenraRa.Globals_Renamed
+Imports ZenraRa.Globals
 Imports ZenraRa.Utils
 
 <System.Runtime.InteropServices.ProgId("ZenraRa.Pin"), System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), System.Runtime.InteropServices.Guid("29690A20-E91E-4027-B092-ECB4E4DB1254")> Public Class Pin

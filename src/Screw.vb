@@ -80,7 +80,7 @@ Public Class Screw
     Private lngRecessType As Integer
     Private lngPointType As Integer
     Private objScrew As Object
-    Private tScrewPosition As Globals_Renamed.typShapeOrientation
+    Private tScrewPosition As Globals.typShapeOrientation
     Private strMaterialName As String
     Private m_lDwgTransferFlags As Integer
     ' II-4240 Support threading designation override

@@ -15,10 +15,10 @@ Imports ICAOStandard
 <Guid("C59A7337-E7BA-4021-99A5-E8C4B53A3862"), ClassInterface(ClassInterfaceType.None), ProgId("ZenraRa.Washer")> _
 Public Class Washer
 
-    Private lngWasherType As Integer = Globals_Renamed.ICAOWasherPlain
+    Private lngWasherType As Integer = Globals.ICAOWasherPlain
     Private dblNominalSize As Double = 0.25
-    Private lngSizeType As Integer = Globals_Renamed.ICAONominal
-    Private tWasherPosition As Globals_Renamed.typShapeOrientation
+    Private lngSizeType As Integer = Globals.ICAONominal
+    Private tWasherPosition As Globals.typShapeOrientation
     Private objWasher As Object
     Private dblPositionHeight As Double = 0
     Private blnPositionAtTop As Boolean = False
@@ -73,7 +73,7 @@ Public Class Washer
 
 
     ''' <summary>
-    ''' Stored as Integer. The enum values must equal the Globals_Renamed.ICAOWasher* constants that
+    ''' Stored as Integer. The enum values must equal the Globals.ICAOWasher* constants that
     ''' Create selects on.
     ''' </summary>
     Public Property WasherType() As Fastener.WasherTypes
@@ -130,7 +130,7 @@ Public Class Washer
     Public ReadOnly Property ClassID() As String
 
         Get
-            ClassID = Utils.GetClassID(Globals_Renamed.BEHAVIOR_FASTENER_WASHER)
+            ClassID = Utils.GetClassID(Globals.BEHAVIOR_FASTENER_WASHER)
         End Get
 
     End Property
@@ -160,7 +160,7 @@ Public Class Washer
 
         'define an Instance of the fastener standard class
         Dim fsWashers As New ICAOStandard.FastenerStandards
-        fsWashers.FastenerObject = Globals_Renamed.FASTENER_WASHER
+        fsWashers.FastenerObject = Globals.FASTENER_WASHER
 
         '
         '   define the size needed for the fastener
@@ -182,11 +182,11 @@ Public Class Washer
             ' Only 1, 2 and 3 are mapped. Any other size type leaves RelativeSize at whatever
             ' FastenerStandards holds by default.
             Case 1
-                fsWashers.RelativeSize = Globals_Renamed.ICAOMinSize
+                fsWashers.RelativeSize = Globals.ICAOMinSize
             Case 2
-                fsWashers.RelativeSize = Globals_Renamed.ICAONominal
+                fsWashers.RelativeSize = Globals.ICAONominal
             Case 3
-                fsWashers.RelativeSize = Globals_Renamed.ICAOMaxSize
+                fsWashers.RelativeSize = Globals.ICAOMaxSize
         End Select
 
         UIHelper.SetDisplayText(My.Resources.IDS_SB_CREATING_WASHER) '"Creating washer..."
@@ -222,20 +222,20 @@ Public Class Washer
             '
             '   PLAIN WASHER
             '
-            Case Globals_Renamed.ICAOWasherPlain
+            Case Globals.ICAOWasherPlain
                 ' In every case, dblHeadHeight holds the outer diameter, dblSize the inner
                 ' diameter and dblShankLength the thickness. The dblWasher* variables hold the
                 ' same values in page units. ObjectType must be set before SetDimensionsTable, and
                 ' the table must be set before GetDimension.
-                fsWashers.ObjectType = Globals_Renamed.PLAIN_WASHER
+                fsWashers.ObjectType = Globals.PLAIN_WASHER
 
                 'set the table for a plain washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -251,16 +251,16 @@ Public Class Washer
                 '
                 '   FLAT COUNTERSUNK WASHER
                 '
-            Case Globals_Renamed.ICAOWasherChamfered
-                fsWashers.ObjectType = Globals_Renamed.CHAMFERED_WASHER
+            Case Globals.ICAOWasherChamfered
+                fsWashers.ObjectType = Globals.CHAMFERED_WASHER
 
                 'set the table for a chamfered washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -274,16 +274,16 @@ Public Class Washer
                 '
                 '   SINGLE COIL WASHER
                 '
-            Case Globals_Renamed.ICAOWasherSingleCoil
-                fsWashers.ObjectType = Globals_Renamed.SINGLECOIL_WASHER
+            Case Globals.ICAOWasherSingleCoil
+                fsWashers.ObjectType = Globals.SINGLECOIL_WASHER
 
                 'set the table for a single coil washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -301,19 +301,19 @@ Public Class Washer
                 '
                 '   DOUBLE COIL WASHER
                 '
-            Case Globals_Renamed.ICAOWasherDoubleCoil
-                fsWashers.ObjectType = Globals_Renamed.DOUBLECOIL_WASHER
+            Case Globals.ICAOWasherDoubleCoil
+                fsWashers.ObjectType = Globals.DOUBLECOIL_WASHER
 
                 'set the table for a double coil washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
                 ' For a double coil washer, AUX_VALUE, not thickness, drives both the name and
                 ' dblPositionHeight below.
-                dblShankDiameter = fsWashers.GetDimension(Globals_Renamed.AUX_VALUE)
+                dblShankDiameter = fsWashers.GetDimension(Globals.AUX_VALUE)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -331,16 +331,16 @@ Public Class Washer
                 '
                 '   ROUND TAPER WASHER
                 '
-            Case Globals_Renamed.ICAOWasherRoundTaper
-                fsWashers.ObjectType = Globals_Renamed.ROUNDTAPER_WASHER
+            Case Globals.ICAOWasherRoundTaper
+                fsWashers.ObjectType = Globals.ROUNDTAPER_WASHER
 
                 'set the table for a round taper washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -355,16 +355,16 @@ Public Class Washer
                 '
                 '   EXTERNAL TEETH WASHER
                 '
-            Case Globals_Renamed.ICAOWasherExternalTeeth
-                fsWashers.ObjectType = Globals_Renamed.EXTERNALTEETH_WASHER
+            Case Globals.ICAOWasherExternalTeeth
+                fsWashers.ObjectType = Globals.EXTERNALTEETH_WASHER
 
                 'set the table for an external teeth washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -379,16 +379,16 @@ Public Class Washer
                 '
                 '   INTERNAL TEETH WASHER
                 '
-            Case Globals_Renamed.ICAOWasherInternalTeeth
-                fsWashers.ObjectType = Globals_Renamed.INTERNALTEETH_WASHER
+            Case Globals.ICAOWasherInternalTeeth
+                fsWashers.ObjectType = Globals.INTERNALTEETH_WASHER
 
                 'set the table for an internal teeth washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -403,16 +403,16 @@ Public Class Washer
                 '
                 '   CRINKLE WASHER
                 '
-            Case Globals_Renamed.ICAOWasherCrinkle
-                fsWashers.ObjectType = Globals_Renamed.CRINKLE_WASHER
+            Case Globals.ICAOWasherCrinkle
+                fsWashers.ObjectType = Globals.CRINKLE_WASHER
 
                 'set the table for a crinkle washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -427,16 +427,16 @@ Public Class Washer
                 '
                 '   SQUARE WASHER
                 '
-            Case Globals_Renamed.ICAOWasherSquare
-                fsWashers.ObjectType = Globals_Renamed.SQUARE_WASHER
+            Case Globals.ICAOWasherSquare
+                fsWashers.ObjectType = Globals.SQUARE_WASHER
 
                 'set the table for a square washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals_Renamed.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals_Renamed.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals_Renamed.THICKNESS)
+                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
                 dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
@@ -478,7 +478,7 @@ Public Class Washer
     ''' </summary>
     Private Sub SetAtTopPosition(ByVal objParent As Object)
 
-        Dim tTempPosition As Globals_Renamed.typShapeOrientation
+        Dim tTempPosition As Globals.typShapeOrientation
 
         tTempPosition = Shapes.GetPositionFromShape(objParent)
         ' The shape is lifted by the washer height in page units, e.g. Z 10 with a height of 2
@@ -545,7 +545,7 @@ Public Class Washer
         Diameter = 0
 
         'call the edit dispatch routine
-        DispatchEditProcess(Globals_Renamed.EDIT_WASHER, CShape)
+        DispatchEditProcess(Globals.EDIT_WASHER, CShape)
 
         'decrement global object count
         DecrementGlobalObjectCount()
@@ -565,14 +565,14 @@ Public Class Washer
         Dim objData As Object
         Dim blnExists As Boolean = True
         'check if the data exist or not
-        If objWasher.Components(Globals_Renamed.eyComponentData).Count = 0 Then
+        If objWasher.Components(Globals.eyComponentData).Count = 0 Then
 
-            objData = objWasher.Components(Globals_Renamed.eyComponentData).Add()
+            objData = objWasher.Components(Globals.eyComponentData).Add()
 
         Else
 
             'Get the existing one
-            objData = objWasher.Components(Globals_Renamed.eyComponentData).Item(1)
+            objData = objWasher.Components(Globals.eyComponentData).Item(1)
 
         End If
 
@@ -580,19 +580,19 @@ Public Class Washer
         ' Slot layout: Variable 1 at eyValueName is the marker, then +1 washer type, +2 size type,
         ' +3 nominal size, +4 unit system, and Variable 2 at eyValueText is the material.
         ' GetWasherData reads the same slots, so both must change together.
-        objData.Variable(1, Globals_Renamed.eyValueName).Value = Globals_Renamed.ICAO_FASTENER_WASHER_DATA
-        objData.Variable(1, Globals_Renamed.eyValueName + 1S).Value = lngWasherType
-        objData.Variable(1, Globals_Renamed.eyValueName + 2S).Value = lngSizeType
-        objData.Variable(1, Globals_Renamed.eyValueName + 3S).Value = dblNominalSize
-        objData.Variable(2, Globals_Renamed.eyValueText).Value = strMaterialName
+        objData.Variable(1, Globals.eyValueName).Value = Globals.ICAO_FASTENER_WASHER_DATA
+        objData.Variable(1, Globals.eyValueName + 1S).Value = lngWasherType
+        objData.Variable(1, Globals.eyValueName + 2S).Value = lngSizeType
+        objData.Variable(1, Globals.eyValueName + 3S).Value = dblNominalSize
+        objData.Variable(2, Globals.eyValueText).Value = strMaterialName
 
         '
         ' SET UNITS TO INCHES OR MM
         '
         If Metric = True Then
-            objData.Variable(1, Globals_Renamed.eyValueName + 4S).Value = Globals_Renamed.UNIT_SYSTEM_METRIC
+            objData.Variable(1, Globals.eyValueName + 4S).Value = Globals.UNIT_SYSTEM_METRIC
         Else
-            objData.Variable(1, Globals_Renamed.eyValueName + 4S).Value = Globals_Renamed.UNIT_SYSTEM_INCH
+            objData.Variable(1, Globals.eyValueName + 4S).Value = Globals.UNIT_SYSTEM_INCH
         End If
 
     End Sub
@@ -602,47 +602,47 @@ Public Class Washer
     ''' </summary>
     Public Sub GetWasherData(ByVal objShape As Object)
         'check the data exist or nothing
-        If objShape.Components(Globals_Renamed.eyComponentData).Count <> 0 Then
+        If objShape.Components(Globals.eyComponentData).Count <> 0 Then
 
             'retrieve the data
 
             Dim objData As Object
-            objData = objShape.Components(Globals_Renamed.eyComponentData).Item(1)
+            objData = objShape.Components(Globals.eyComponentData).Item(1)
 
             ' Shapes whose marker is below the washer marker are ignored, and every field of this
             ' instance stays unchanged.
-            If CInt(objData.Variable(1, Globals_Renamed.eyValueName).Value) >= Globals_Renamed.ICAO_FASTENER_WASHER_DATA Then
+            If CInt(objData.Variable(1, Globals.eyValueName).Value) >= Globals.ICAO_FASTENER_WASHER_DATA Then
 
                 'set the object reference
                 objWasher = objShape
 
                 'retrieve values
-                lngWasherType = objData.Variable(1, Globals_Renamed.eyValueName + 1S).Value
-                lngSizeType = objData.Variable(1, Globals_Renamed.eyValueName + 2S).Value
-                dblNominalSize = objData.Variable(1, Globals_Renamed.eyValueName + 3S).Value
-                strMaterialName = objData.Variable(2, Globals_Renamed.eyValueText).Value
+                lngWasherType = objData.Variable(1, Globals.eyValueName + 1S).Value
+                lngSizeType = objData.Variable(1, Globals.eyValueName + 2S).Value
+                dblNominalSize = objData.Variable(1, Globals.eyValueName + 3S).Value
+                strMaterialName = objData.Variable(2, Globals.eyValueText).Value
 
                 ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                 ' GET UNITS SYSTEM WAS INCH OR MM
-                Select Case objData.Variable(1, Globals_Renamed.eyValueName + 4S).Value
-                    Case Globals_Renamed.UNIT_SYSTEM_METRIC
+                Select Case objData.Variable(1, Globals.eyValueName + 4S).Value
+                    Case Globals.UNIT_SYSTEM_METRIC
                         Metric = True
-                    Case Globals_Renamed.UNIT_SYSTEM_INCH
+                    Case Globals.UNIT_SYSTEM_INCH
                         Metric = False
                 End Select
 
                 Dim objPosition As Object
                 ' Reads the first position-and-anchor component, then copies the values through
                 ' SetPositionInfo so a later Create uses the stored placement.
-                objPosition = objWasher.Components(Globals_Renamed.eyComponentPositionAndAnchor).Item(1)
+                objPosition = objWasher.Components(Globals.eyComponentPositionAndAnchor).Item(1)
 
-                PosX = objPosition.Variable(Globals_Renamed.eyValueXpos).Value
-                PosY = objPosition.Variable(Globals_Renamed.eyValueYpos).Value
-                PosZ = objPosition.Variable(Globals_Renamed.eyValueZpos).Value
-                RotX = objPosition.Variable(Globals_Renamed.eyValueXRot).Value
-                RotY = objPosition.Variable(Globals_Renamed.eyValueYRot).Value
-                RotZ = objPosition.Variable(Globals_Renamed.eyValueZRot).Value
-                RotAngle = objPosition.Variable(Globals_Renamed.eyValueRotAngle).Value
+                PosX = objPosition.Variable(Globals.eyValueXpos).Value
+                PosY = objPosition.Variable(Globals.eyValueYpos).Value
+                PosZ = objPosition.Variable(Globals.eyValueZpos).Value
+                RotX = objPosition.Variable(Globals.eyValueXRot).Value
+                RotY = objPosition.Variable(Globals.eyValueYRot).Value
+                RotZ = objPosition.Variable(Globals.eyValueZRot).Value
+                RotAngle = objPosition.Variable(Globals.eyValueRotAngle).Value
 
                 SetPositionInfo()
 

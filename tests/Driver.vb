@@ -56,7 +56,7 @@ Friend Class Driver
                 Return
             End If
         Next
-        Dim dialog As UIForm = Globals_Renamed.g_pDlgInstance
+        Dim dialog As UIForm = Globals.g_pDlgInstance
         If dialog Is Nothing OrElse Not dialog.Visible Then Return
         Dim designations As frmThreadDesignations = Application.OpenForms.OfType(Of frmThreadDesignations)().FirstOrDefault()
         If designations IsNot Nothing Then
@@ -93,7 +93,7 @@ Friend Class Driver
     Private Sub Fail(ex As Exception)
         If m_Error Is Nothing Then m_Error = ex
         m_Steps.Clear()
-        If Globals_Renamed.g_pDlgInstance IsNot Nothing Then Globals_Renamed.g_pDlgInstance.DialogResult = DialogResult.Abort
+        If Globals.g_pDlgInstance IsNot Nothing Then Globals.g_pDlgInstance.DialogResult = DialogResult.Abort
     End Sub
 
     ''' <summary>Types text into a size field and leaves it, as the user does.</summary>

@@ -22,7 +22,7 @@ Public Class RulesTests
 
     <Fact>
     Public Sub OnlyTheThreadAndCalloutBitsReachTheDrawing()
-        Assert.Equal(3, Globals_Renamed.MapProjectionFlags(3 Or 8))
-        Assert.Equal(0, Globals_Renamed.MapProjectionFlags(4))
+        Assert.Equal(3, Globals.MapProjectionFlags(3 Or 8))
+        Assert.Equal(0, Globals.MapProjectionFlags(4))
     End Sub
 End Class

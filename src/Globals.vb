@@ -2,7 +2,7 @@ Imports IronCADInterop.IronCAD_Enum
 Imports ICAOExpression.ICAOExpression
 Imports ICAOCommon.ICAO_Enum
 
-Module Globals_Renamed
+Module Globals
     '**********************************************************************
     ' Globals.bas
     '
@@ -314,7 +314,7 @@ Module Globals_Renamed
     Public Const VAR_BOLT_CALLOUT As Short = 14
     Public Const VAR_BOLT_THREAD_LENGTH As Short = 15
 
-    Public EditMode As Globals_Renamed.UIFormModes
+    Public EditMode As Globals.UIFormModes
     Public objApp As Object
     Public objPage As Object
     Public objDropParent As Object
