@@ -83,7 +83,6 @@ Module Edit
 
     Public Sub EditBolt(ByVal objBolt As Object)
 
-        Const g_blnI_AM_CO As Boolean = True
         Dim icBolt As New Bolt
         Dim icBolt1 As New Bolt
         Dim icWasher As New Washer
@@ -347,7 +346,6 @@ Module Edit
     End Sub
 
     Public Sub EditScrew(ByVal objScrew As Object)
-        Const g_blnI_AM_CO As Boolean = True
         Dim icScrew As New Screw
         Dim icICPosition As ICAOCommon.ICPosition
         Dim intHeadType As Short
@@ -420,7 +418,6 @@ Module Edit
     End Sub
 
     Public Sub EditWasher(ByVal objWasher As Object)
-        Const g_blnI_AM_CO As Boolean = True
         Dim icWasher As New Washer
         Dim intHeadType As Short
         Dim dblNominalSize As Double
@@ -465,7 +462,6 @@ Module Edit
     End Sub
 
     Public Sub EditPin(ByVal objPin As Object)
-        Const g_blnI_AM_CO As Boolean = True
         Dim icPin As New Pin
         Dim intHeadType As Short
         Dim dblNominalSize As Double
@@ -512,7 +508,6 @@ Module Edit
     End Sub
 
     Public Sub EditRing(ByVal objRing As Object)
-        Const g_blnI_AM_CO As Boolean = True
         Dim icRing As New Ring
         Dim dblShaftDiameter As Double
         Dim dblHousingDiameter As Double
@@ -558,7 +553,6 @@ Module Edit
     End Sub
 
     Public Sub EditNut(ByVal objNut As Object)
-        Const g_blnI_AM_CO As Boolean = True
         Dim icNut As New Nut
         Dim icICPosition As ICAOCommon.ICPosition
         Dim intHeadType As Short

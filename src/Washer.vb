@@ -111,9 +111,9 @@ Public Class Washer
     End Property
     '======
 
-    Public Property Washer_Renamed() As Object
+    Public Property ICWasher() As Object
         Get
-            Washer_Renamed = objWasher
+            ICWasher = objWasher
         End Get
 
         Set(ByVal Value As Object)

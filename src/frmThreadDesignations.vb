@@ -49,7 +49,7 @@ Friend Class frmThreadDesignations
 		Me.Text = My.Resources.IDS_THREAD_DESIGNATIONS
 	End Sub
 	
-	Private Sub Form_Initialize_Renamed()
+	Private Sub Form_Initialize()
 		m_dSize = 0
 		' Starts cancelled so that closing by the title bar, which runs neither button handler,
 		' makes GetSize return False.
@@ -63,14 +63,14 @@ Friend Class frmThreadDesignations
 		LoadDialogCaptions()
 	End Sub
 	
-	Public Function GetSize(ByRef Metric As Boolean, ByRef Size_Renamed As Double, ByRef Callout As String, ByRef ThreadCount As Double) As Boolean
+	Public Function GetSize(ByRef Metric As Boolean, ByRef DesignationSize As Double, ByRef Callout As String, ByRef ThreadCount As Double) As Boolean
 		Dim i As Integer
 		m_pStandards = New ICAOStandard.ThreadingStandards
 		m_pStandards.MajorDiameter = 0
 		m_pStandards.Metric = Metric
 		m_pStandards.SetDesignations()
 		For i = 1 To m_pStandards.Designations
-			lstDesignations.Items.Add((m_pStandards.GetDesignation(i)))
+			lstDesignations.Items.Add(m_pStandards.GetDesignation(i))
 		Next 
 		' Preselecting the first row lets OK accept it without a click.
 		If lstDesignations.Items.Count > 0 Then
@@ -80,11 +80,11 @@ Friend Class frmThreadDesignations
 		Me.Left = CInt((g_pDlgInstance.Left + g_pDlgInstance.Width / 2) - Me.Width / 2)
 		Me.Top = CInt((g_pDlgInstance.Top + g_pDlgInstance.Height / 2) - Me.Height / 2)
 		Me.ShowDialog()
-		Size_Renamed = m_dSize
+		DesignationSize = m_dSize
 		Callout = m_szCallout
 		ThreadCount = m_dThreadCount
 		m_pStandards = Nothing
-		' True only when a designation was taken. Otherwise Size_Renamed comes back 0.
+		' True only when a designation was taken. Otherwise DesignationSize comes back 0.
 		GetSize = Not m_bCancelled
 	End Function
 	
