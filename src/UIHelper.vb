@@ -171,7 +171,6 @@ Module UIHelper
     ''' routines read. The page is updated after creation, and the dialog closes last.
     ''' </summary>
     Public Sub ClickOK()
-        Dim f As New Bolt
 
         'Save the form
         SaveFormData(g_pDlgInstance.SelectedTab)
@@ -261,17 +260,15 @@ Module UIHelper
         Dim blnPreset As Boolean
         Dim i As Integer
         Dim lngNomField As Integer
-        Dim lngOtherField As Integer
-        Dim lngOtherField2 As Integer
+        Dim lngThreadField As Integer
         Dim blnMetric As Boolean
-        Dim dblHalfInch As Double
-        Dim dblValue2 As Double
-        Dim strValue As String
-        Dim objNomSize As System.Windows.Forms.ComboBox
-        Dim objUIField As System.Windows.Forms.ComboBox
-        Dim lngListBoxIndex As Integer
+        Dim dblNominalSize As Double
+        Dim dblThreadCount As Double
+        Dim strCallout As String
+        Dim objCalloutBox As System.Windows.Forms.ComboBox
+        Dim objNomSizeBox As System.Windows.Forms.ComboBox
 
-        strValue = String.Empty
+        strCallout = String.Empty
 
         If GetCurrentUnits() = UNITS_METRIC Then
             blnMetric = True
@@ -279,17 +276,17 @@ Module UIHelper
             blnMetric = False
         End If
 
-        objNomSize = Nothing
-        objUIField = Nothing
+        objCalloutBox = Nothing
+        objNomSizeBox = Nothing
         ' -1 marks that there is no thread field. The > 0 tests below rely on it for the washer
         ' and pin tabs.
-        lngOtherField = -1
+        lngThreadField = -1
         Select Case g_pDlgInstance.SelectedTab
-            Case 0 : lngNomField = FIELD_BOLT_NSIZE : lngOtherField = FIELD_BOLT_THREADS : objNomSize = g_pDlgInstance.cboBCallout : objUIField = g_pDlgInstance.cboBParamNSize
-            Case 1 : lngNomField = FIELD_SCREW_NSIZE : lngOtherField = FIELD_SCREW_THREADS : objNomSize = g_pDlgInstance.cboSCallout : objUIField = g_pDlgInstance.cboSParamNSize
-            Case 2 : lngNomField = FIELD_NUT_NSIZE : lngOtherField = FIELD_NUT_THREADS : objNomSize = g_pDlgInstance.cboNCallout : objUIField = g_pDlgInstance.cboNSizeNSize
-            Case 3 : lngNomField = FIELD_WASHER_NSIZE : objUIField = g_pDlgInstance.cboWSizeNSize
-            Case 4 : lngNomField = FIELD_PIN_NSIZE : objUIField = g_pDlgInstance.cboPSizeNSize
+            Case 0 : lngNomField = FIELD_BOLT_NSIZE : lngThreadField = FIELD_BOLT_THREADS : objCalloutBox = g_pDlgInstance.cboBCallout : objNomSizeBox = g_pDlgInstance.cboBParamNSize
+            Case 1 : lngNomField = FIELD_SCREW_NSIZE : lngThreadField = FIELD_SCREW_THREADS : objCalloutBox = g_pDlgInstance.cboSCallout : objNomSizeBox = g_pDlgInstance.cboSParamNSize
+            Case 2 : lngNomField = FIELD_NUT_NSIZE : lngThreadField = FIELD_NUT_THREADS : objCalloutBox = g_pDlgInstance.cboNCallout : objNomSizeBox = g_pDlgInstance.cboNSizeNSize
+            Case 3 : lngNomField = FIELD_WASHER_NSIZE : objNomSizeBox = g_pDlgInstance.cboWSizeNSize
+            Case 4 : lngNomField = FIELD_PIN_NSIZE : objNomSizeBox = g_pDlgInstance.cboPSizeNSize
         End Select
 
         blnPreset = True
@@ -297,16 +294,16 @@ Module UIHelper
         Select Case intNumber
             ' The fixed diameters are written into the nominal field unchanged, without unit
             ' conversion.
-            Case 0 : dblHalfInch = 0.06
-            Case 1 : dblHalfInch = 0.073
-            Case 2 : dblHalfInch = 0.086
-            Case 3 : dblHalfInch = 0.099
-            Case 4 : dblHalfInch = 0.112
-            Case 5 : dblHalfInch = 0.125
-            Case 6 : dblHalfInch = 0.138
-            Case 8 : dblHalfInch = 0.164
-            Case 10 : dblHalfInch = 0.19
-            Case 12 : dblHalfInch = 0.216
+            Case 0 : dblNominalSize = 0.06
+            Case 1 : dblNominalSize = 0.073
+            Case 2 : dblNominalSize = 0.086
+            Case 3 : dblNominalSize = 0.099
+            Case 4 : dblNominalSize = 0.112
+            Case 5 : dblNominalSize = 0.125
+            Case 6 : dblNominalSize = 0.138
+            Case 8 : dblNominalSize = 0.164
+            Case 10 : dblNominalSize = 0.19
+            Case 12 : dblNominalSize = 0.216
             Case Else
                 ' blnPreset is False on this path, so the block after End Select does not
                 ' overwrite what the picker returned. If GetSize returns False, nothing is set,
@@ -315,20 +312,20 @@ Module UIHelper
                 'Display more sizes
                 Dim frmSizes As New frmThreadDesignations
 
-                If frmSizes.GetSize(blnMetric, dblHalfInch, strValue, dblValue2) = True Then
+                If frmSizes.GetSize(blnMetric, dblNominalSize, strCallout, dblThreadCount) = True Then
                     'Set the nominal value
-                    g_pDlgInstance.SetFieldValue(lngNomField, dblHalfInch)
+                    g_pDlgInstance.SetFieldValue(lngNomField, dblNominalSize)
 
                     'Set the designation
-                    If lngOtherField > 0 Then g_pDlgInstance.SetFieldValue(lngOtherField, dblValue2)
+                    If lngThreadField > 0 Then g_pDlgInstance.SetFieldValue(lngThreadField, dblThreadCount)
 
                     'Now set the call out
-                    If Not objNomSize Is Nothing Then
+                    If Not objCalloutBox Is Nothing Then
                         ' The comparison is trimmed and case-insensitive, and the first match
                         ' wins. With no match, the current callout selection is left as it is.
-                        For i = 1 To objNomSize.Items.Count
-                            If Trim(LCase(objNomSize.Items.Item(i - 1))) = Trim(LCase(strValue)) Then
-                                objNomSize.SelectedIndex = i - 1
+                        For i = 1 To objCalloutBox.Items.Count
+                            If Trim(LCase(objCalloutBox.Items.Item(i - 1))) = Trim(LCase(strCallout)) Then
+                                objCalloutBox.SelectedIndex = i - 1
                                 Exit For
                             End If
                         Next
@@ -342,22 +339,22 @@ Module UIHelper
         ' previous value.
         If blnPreset Then
             'Set the nominal value
-            g_pDlgInstance.SetFieldValue(lngNomField, dblHalfInch)
+            g_pDlgInstance.SetFieldValue(lngNomField, dblNominalSize)
 
-            If lngOtherField > 0 Then
+            If lngThreadField > 0 Then
                 Dim oStd As ThreadingStandards
                 oStd = New ThreadingStandards
-                oStd.MajorDiameter = dblHalfInch
+                oStd.MajorDiameter = dblNominalSize
                 oStd.Metric = blnMetric
                 oStd.SetDesignations()
                 If oStd.Designations > 0 Then
-                    If oStd.GetDiameter(1) = dblHalfInch Then g_pDlgInstance.SetFieldValue(lngOtherField, oStd.GetThreadCount(1))
+                    If oStd.GetDiameter(1) = dblNominalSize Then g_pDlgInstance.SetFieldValue(lngThreadField, oStd.GetThreadCount(1))
                 End If
                 oStd = Nothing
             End If
         End If
 
-        If Not objUIField Is Nothing Then objUIField.Focus()
+        If Not objNomSizeBox Is Nothing Then objNomSizeBox.Focus()
         ' After the nominal size changes, the bolt or screw body diameter follows it when the body
         ' is standard.
         If g_pDlgInstance.SelectedTab = 0 Then
@@ -426,7 +423,6 @@ Module UIHelper
     Public Sub CreatePin()
         Dim rPin As New Pin
         Dim intUnits As Integer
-        Dim pShape As Object
 
         'If we're editing delete the fastener
         If blnEditingFastener Then DeleteShape(objEditFastener)
@@ -510,7 +506,7 @@ Module UIHelper
     ''' </summary>
     Public Sub CreateNut()
         Dim rNut As New Nut
-        Dim dblCurrentvariableID As Double
+        Dim dblCurrentVariableID As Double
         Dim intUnits As Short
 
         'If we're editing delete the fastener
@@ -553,9 +549,9 @@ Module UIHelper
         rNut.ThreadCallout = CurrentNutData.szCallout
 
         If blnEditingFastener Then
-            Call rNut.CreateInPart(objEditFastener, dblCurrentvariableID, True)
+            Call rNut.CreateInPart(objEditFastener, dblCurrentVariableID, True)
         Else
-            rNut.Create(objDropParent, dblCurrentvariableID)
+            rNut.Create(objDropParent, dblCurrentVariableID)
         End If
 
     End Sub
@@ -564,7 +560,6 @@ Module UIHelper
     ''' Editing rebuilds the screw inside its existing part, the same way as the nut.
     ''' </summary>
     Public Sub CreateScrew()
-        Dim s As New SceneUtils
         Dim rScrew As New Screw
         Dim intUnits As Short
 
@@ -649,24 +644,22 @@ Module UIHelper
         Dim rNut As New Nut
         Dim rWasher As New Washer
         Dim objBolt As Object
-        Dim dblThreadCount As Double
+        Dim dblUniqueID As Double
         Dim objWasher As Object
         Dim objNut As Object
         Dim objParent As Object
-        Dim lngNutOffset As Double
-        Dim dblWasherOtherVariable As Double
+        Dim dblOffset As Double
         Dim intUnits As Short
         Dim TypeData As typGetFastenerData
         Dim tPosition As typShapeOrientation
         Dim s As New SceneUtils
         Dim u As New UnitUtils
         Dim dblNutVariableID As Double
-        Dim objNutPart As Object
-        Dim dblDistance1 As Double
-        Dim dblDistance2 As Double
-        Dim dblTemp As Double
+        Dim objBoltPart As Object
+        Dim dblOriginalLength As Double
+        Dim dblCurrentLength As Double
 
-        objNutPart = Nothing
+        objBoltPart = Nothing
 
         intUnits = GetCurrentUnits()
 
@@ -683,7 +676,7 @@ Module UIHelper
                 If Not OriginalBoltData.lngNut = CurrentBoltData.lngNut Or Not OriginalBoltData.dblThreadsPerInch = CurrentBoltData.dblThreadsPerInch Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Then
 
                     'Get the original ID
-                    dblThreadCount = GetVariable(objEditNut, FIELD_WASHER_NSIZE)
+                    dblUniqueID = GetVariable(objEditNut, FIELD_WASHER_NSIZE)
 
                     'Delete all the children of the original nut, but only delete the nut
                     'if the user chose not to have a nut
@@ -738,22 +731,22 @@ Module UIHelper
                     ' divided by 10 and used as a relative Z shift: a metric change from 40 to 50
                     ' shifts the nut by 1.
                     If OriginalBoltData.bMetric Then
-                        dblDistance1 = OriginalBoltData.dblLength
+                        dblOriginalLength = OriginalBoltData.dblLength
                     Else
-                        dblDistance1 = OriginalBoltData.dblLength * dblMetricConversion
+                        dblOriginalLength = OriginalBoltData.dblLength * dblMetricConversion
                     End If
 
                     If CurrentBoltData.bMetric Then
-                        dblDistance2 = CurrentBoltData.dblLength
+                        dblCurrentLength = CurrentBoltData.dblLength
                     Else
-                        dblDistance2 = CurrentBoltData.dblLength * dblMetricConversion
+                        dblCurrentLength = CurrentBoltData.dblLength * dblMetricConversion
                     End If
 
-                    lngNutOffset = (dblDistance2 - dblDistance1) / 10
+                    dblOffset = (dblCurrentLength - dblOriginalLength) / 10
 
                     ' Shift is relative to where the nut already is. It runs whether or not the
                     ' nut was rebuilt above, so a rebuilt nut is still moved by the length change.
-                    Call objEditNut.Shift(0, 0, lngNutOffset)
+                    Call objEditNut.Shift(0, 0, dblOffset)
                 End If
 
             Else                  'No nut exists
@@ -765,10 +758,10 @@ Module UIHelper
                     ' parent's stored ID is used to look up the existing fastener part, which
                     ' receives the nut type below.
                     objParent = objDropParent
-                    dblThreadCount = GetVariable(objParent, FIELD_WASHER_NSIZE)
-                    TypeData = GetFastener(objParent, dblThreadCount, 0)
+                    dblUniqueID = GetVariable(objParent, FIELD_WASHER_NSIZE)
+                    TypeData = GetFastener(objParent, dblUniqueID, 0)
 
-                    If TypeData.blnShapeFound Then objNutPart = TypeData.objShape
+                    If TypeData.blnShapeFound Then objBoltPart = TypeData.objShape
 
                     'set nut params
                     Select Case intUnits
@@ -782,11 +775,11 @@ Module UIHelper
                             ' The bolt length is converted from inches or millimetres to the
                             ' page's preferred UI units. The nut is then moved that far down the Z
                             ' axis from tNutPosition.
-                            lngNutOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
+                            dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
                         Case 2      'metric
-                            lngNutOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
+                            dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
                     End Select
-                    rNut.PosZ = rNut.PosZ - lngNutOffset
+                    rNut.PosZ = rNut.PosZ - dblOffset
 
                     rNut.ThreadsPerInch = CurrentBoltData.dblThreadsPerInch
 
@@ -810,9 +803,9 @@ Module UIHelper
                     ' Variable key 3 holds the nut type, on the fastener part and also on the
                     ' parent when a part was found. The new nut gets the ID under
                     ' FIELD_WASHER_NSIZE.
-                    StoreVariable(objNutPart, 3, Str(CurrentBoltData.lngNut))
+                    StoreVariable(objBoltPart, 3, Str(CurrentBoltData.lngNut))
                     If TypeData.blnShapeFound Then StoreVariable(objParent, 3, Str(CurrentBoltData.lngNut))
-                    StoreVariable(objNut, FIELD_WASHER_NSIZE, Str(dblThreadCount))
+                    StoreVariable(objNut, FIELD_WASHER_NSIZE, Str(dblUniqueID))
                 End If
 
             End If
@@ -827,7 +820,7 @@ Module UIHelper
                 If Not OriginalBoltData.lngWasher = CurrentBoltData.lngWasher Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Then
 
                     'Get the original ID
-                    dblThreadCount = GetVariable(objEditWasher, FIELD_WASHER_NSIZE)
+                    dblUniqueID = GetVariable(objEditWasher, FIELD_WASHER_NSIZE)
 
                     'Delete the original washer
                     DeleteShape(objEditWasher)
@@ -857,7 +850,7 @@ Module UIHelper
                         ' below moves objEditWasher.
                         objEditWasher = objWasher
 
-                        StoreVariable(objWasher, FIELD_WASHER_NSIZE, Str(dblThreadCount))
+                        StoreVariable(objWasher, FIELD_WASHER_NSIZE, Str(dblUniqueID))
                     End If
                 End If
 
@@ -868,19 +861,19 @@ Module UIHelper
                     ' This uses the same scaling as the nut shift. The washer moves on a length
                     ' change whether or not a nut is requested.
                     If OriginalBoltData.bMetric Then
-                        dblDistance1 = OriginalBoltData.dblLength
+                        dblOriginalLength = OriginalBoltData.dblLength
                     Else
-                        dblDistance1 = OriginalBoltData.dblLength * dblMetricConversion
+                        dblOriginalLength = OriginalBoltData.dblLength * dblMetricConversion
                     End If
 
                     If CurrentBoltData.bMetric Then
-                        dblDistance2 = CurrentBoltData.dblLength
+                        dblCurrentLength = CurrentBoltData.dblLength
                     Else
-                        dblDistance2 = CurrentBoltData.dblLength * dblMetricConversion
+                        dblCurrentLength = CurrentBoltData.dblLength * dblMetricConversion
                     End If
 
-                    lngNutOffset = (dblDistance2 - dblDistance1) / 10
-                    Call objEditWasher.Shift(0, 0, lngNutOffset)
+                    dblOffset = (dblCurrentLength - dblOriginalLength) / 10
+                    Call objEditWasher.Shift(0, 0, dblOffset)
                 End If
 
             Else              'No washer exists
@@ -889,10 +882,10 @@ Module UIHelper
                 If CurrentBoltData.lngWasher <> Fastener.WasherTypes.NoWasher Then
 
                     objParent = objDropParent
-                    dblThreadCount = GetVariable(objParent, FIELD_WASHER_NSIZE)
-                    TypeData = GetFastener(objParent, dblThreadCount, 0)
+                    dblUniqueID = GetVariable(objParent, FIELD_WASHER_NSIZE)
+                    TypeData = GetFastener(objParent, dblUniqueID, 0)
 
-                    If TypeData.blnShapeFound Then objNutPart = TypeData.objShape
+                    If TypeData.blnShapeFound Then objBoltPart = TypeData.objShape
 
                     'set washer params
                     AssignShapePosition(tNutPosition, rWasher)
@@ -902,18 +895,18 @@ Module UIHelper
                     ' converted to UI units. With no nut it is the full length.
                     Select Case intUnits
                         Case 1      'English
-                            lngNutOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
+                            dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
                             If blnNutExists Then  'subtract the nut thickness
-                                lngNutOffset -= u.ConvertUnits(objPage, CurrentBoltData.dblNominalSize, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
+                                dblOffset -= u.ConvertUnits(objPage, CurrentBoltData.dblNominalSize, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
                             End If
                         Case 2      'metric
-                            lngNutOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
+                            dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
                             If blnNutExists Then  'subtract the nut thickness
-                                lngNutOffset -= u.ConvertUnits(objPage, CurrentBoltData.dblNominalSize, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
+                                dblOffset -= u.ConvertUnits(objPage, CurrentBoltData.dblNominalSize, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
                             End If
                     End Select
 
-                    rWasher.PosZ = rWasher.PosZ - lngNutOffset
+                    rWasher.PosZ = rWasher.PosZ - dblOffset
 
                     'set washer params
                     Select Case intUnits
@@ -938,9 +931,9 @@ Module UIHelper
 
                     ' Variable key 4 holds the washer type, stored the same way as the nut type
                     ' under key 3.
-                    StoreVariable(objNutPart, 4, Str(CurrentBoltData.lngWasher))
+                    StoreVariable(objBoltPart, 4, Str(CurrentBoltData.lngWasher))
                     If TypeData.blnShapeFound Then StoreVariable(objParent, 4, Str(CurrentBoltData.lngWasher))
-                    StoreVariable(objWasher, FIELD_WASHER_NSIZE, Str(dblThreadCount))
+                    StoreVariable(objWasher, FIELD_WASHER_NSIZE, Str(dblUniqueID))
                 End If
 
             End If
@@ -950,7 +943,7 @@ Module UIHelper
             If Not OriginalBoltData.blnStandard = CurrentBoltData.blnStandard Or Not OriginalBoltData.dblBodyDiameter = CurrentBoltData.dblBodyDiameter Or Not OriginalBoltData.dblLength = CurrentBoltData.dblLength Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.dblThreadsPerInch = CurrentBoltData.dblThreadsPerInch Or Not OriginalBoltData.dblOverrideThreadLength = CurrentBoltData.dblOverrideThreadLength Or Not OriginalBoltData.lngBodyType = CurrentBoltData.lngBodyType Or Not OriginalBoltData.lngHeadType = CurrentBoltData.lngHeadType Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Or Not OriginalBoltData.szCallout = CurrentBoltData.szCallout Or Not OriginalBoltData.lDwgTransferFlags = CurrentBoltData.lDwgTransferFlags Then
 
                 'Get the original variable ID
-                dblThreadCount = GetVariable(objEditBolt, FIELD_WASHER_NSIZE)
+                dblUniqueID = GetVariable(objEditBolt, FIELD_WASHER_NSIZE)
 
                 'Delete all the children of the original bolt
                 RemoveAllChildShapes(objEditBolt)
@@ -1025,7 +1018,7 @@ Module UIHelper
                     rBolt.SaveBoltData(objParent, True)
                 End If
 
-                StoreVariable(objBolt, FIELD_WASHER_NSIZE, Str(dblThreadCount))
+                StoreVariable(objBolt, FIELD_WASHER_NSIZE, Str(dblUniqueID))
 
             End If
         Else
@@ -2514,14 +2507,14 @@ Module UIHelper
     ''' diameter field. Any other argument, or a non-standard body, changes nothing.
     ''' </summary>
     Public Sub UpdateNominalSize(ByVal lngFastener As Integer)
-        Dim lngOtherField As Integer
+        Dim lngBodyField As Integer
         Dim lngNomField As Integer
         Dim blnSize As Boolean
         Dim blnBodyStd As Boolean
 
         Select Case lngFastener
-            Case 0 : lngOtherField = FIELD_BOLT_BDIAMETER : lngNomField = FIELD_BOLT_NSIZE
-            Case 1 : lngOtherField = FIELD_SCREW_BDIAMETER : lngNomField = FIELD_SCREW_NSIZE
+            Case 0 : lngBodyField = FIELD_BOLT_BDIAMETER : lngNomField = FIELD_BOLT_NSIZE
+            Case 1 : lngBodyField = FIELD_SCREW_BDIAMETER : lngNomField = FIELD_SCREW_NSIZE
         End Select
 
         Select Case lngFastener
@@ -2543,7 +2536,7 @@ Module UIHelper
 
         If blnSize Then
             If blnBodyStd Then
-                g_pDlgInstance.SetFieldValue(lngOtherField, g_pDlgInstance.GetFieldValue(lngNomField))
+                g_pDlgInstance.SetFieldValue(lngBodyField, g_pDlgInstance.GetFieldValue(lngNomField))
             End If
         End If
     End Sub
@@ -2758,8 +2751,6 @@ Module UIHelper
                             dblLengthsMetric(lngCount + 1) = dblValue
                     End Select
 
-                    Dim strCurrentSize As String
-                    strCurrentSize = objBox.Text
                     objBox.Items.Clear()
                     ' LoadLengths, LoadNominalSizes and LoadThreadsPerInch reset the field to the
                     ' first list entry. The SetBoxValue call at the end of this routine puts the
@@ -2781,8 +2772,6 @@ Module UIHelper
                             dblNominalSizesMetric(lngCount + 1) = dblValue
                     End Select
 
-                    Dim strCurrentSize2 As String
-                    strCurrentSize2 = objBox.Text
                     objBox.Items.Clear()
                     LoadNominalSizes(objBox, intUnits)
 
@@ -2800,8 +2789,6 @@ Module UIHelper
                             dblPitch(lngCount + 1) = dblValue
                     End Select
 
-                    Dim strCurrentSize3 As String
-                    strCurrentSize3 = objBox.Text
                     objBox.Items.Clear()
                     LoadThreadsPerInch(objBox, intUnits)
             End Select
@@ -2844,7 +2831,7 @@ Module UIHelper
     Public Sub OnValidationSucceeded(ByVal FieldID As Integer, ByVal Value As Double)
         Dim pDesignationBox As System.Windows.Forms.ComboBox
         Dim oStd As ThreadingStandards
-        Dim strPrevIndex As String
+        Dim strPrevCallout As String
         Dim i As Integer
 
         Select Case FieldID
@@ -2871,13 +2858,13 @@ Module UIHelper
                 oStd.Metric = False
             End If
             oStd.SetDesignations()
-            strPrevIndex = pDesignationBox.Text
+            strPrevCallout = pDesignationBox.Text
             pDesignationBox.Items.Clear()
             ' Designations are numbered from 1.
             For i = 1 To oStd.Designations
                 pDesignationBox.Items.Add(oStd.GetDesignation(i))
             Next
-            If Not FindAndSetDesignation(pDesignationBox, strPrevIndex) Then
+            If Not FindAndSetDesignation(pDesignationBox, strPrevCallout) Then
                 If pDesignationBox.Items.Count > 0 Then pDesignationBox.SelectedIndex = 0
             End If
 
@@ -2891,13 +2878,7 @@ Module UIHelper
     ''' </summary>
     Public Function ValidateInput(ByVal Field As Integer, ByVal Value As Double) As Boolean
         Dim bResult As Boolean
-        Dim intListbox As Short
-        Dim ValidationError As Integer
-        Dim CurrentLength As Double
-        Dim TotalLength As Double
-        Dim blnBoltOrScrew As Boolean
-        Dim objCollection As Object
-        Dim frmLengths As frmThreadDesignations
+        Dim intDimension As Short
 
         bResult = True
 
@@ -2920,18 +2901,18 @@ Module UIHelper
             ' override thread lengths do not, so they are validated but never added.
             Select Case Field
                 Case FIELD_SCREW_LENGTH, FIELD_BOLT_LENGTH, FIELD_PIN_LENGTH
-                    intListbox = FormDimensions.Length
+                    intDimension = FormDimensions.Length
                 Case FIELD_SCREW_NSIZE, FIELD_BOLT_NSIZE, FIELD_NUT_NSIZE, FIELD_WASHER_NSIZE, FIELD_PIN_NSIZE
-                    intListbox = FormDimensions.NominalSize
+                    intDimension = FormDimensions.NominalSize
                 Case FIELD_BOLT_THREADS, FIELD_SCREW_THREADS, FIELD_NUT_THREADS
-                    intListbox = FormDimensions.ThreadsPerInch
+                    intDimension = FormDimensions.ThreadsPerInch
                 Case Else
-                    intListbox = FormDimensions.None
+                    intDimension = FormDimensions.None
             End Select
 
             'If the entry was unique then add it to the combo box
-            If Not intListbox = FormDimensions.None Then
-                AddDimensionValue(g_pDlgInstance.GetFieldFromUserID(Field), intListbox)
+            If Not intDimension = FormDimensions.None Then
+                AddDimensionValue(g_pDlgInstance.GetFieldFromUserID(Field), intDimension)
             End If
 
             Select Case Field
@@ -2973,31 +2954,30 @@ Module UIHelper
     ''' </summary>
     Public Function ValidateLength(ByVal Field As Integer, ByVal Value As Double) As Boolean
         Dim bResult As Boolean
-        Dim CurrentLength As Double
-        Dim TotalLength As Double
-        Dim ValidationError As Integer
+        Dim dblNominalSize As Double
+        Dim dblLength As Double
 
         bResult = True
 
         Select Case Field
             Case FIELD_BOLT_LENGTH
-                CurrentLength = g_pDlgInstance.GetFieldValue(FIELD_BOLT_NSIZE)
-                TotalLength = Value
+                dblNominalSize = g_pDlgInstance.GetFieldValue(FIELD_BOLT_NSIZE)
+                dblLength = Value
             Case FIELD_BOLT_NSIZE
-                CurrentLength = Value
-                TotalLength = g_pDlgInstance.GetFieldValue(FIELD_BOLT_LENGTH)
+                dblNominalSize = Value
+                dblLength = g_pDlgInstance.GetFieldValue(FIELD_BOLT_LENGTH)
             Case FIELD_SCREW_LENGTH
-                CurrentLength = g_pDlgInstance.GetFieldValue(FIELD_SCREW_NSIZE)
-                TotalLength = Value
+                dblNominalSize = g_pDlgInstance.GetFieldValue(FIELD_SCREW_NSIZE)
+                dblLength = Value
             Case FIELD_SCREW_NSIZE
-                CurrentLength = Value
-                TotalLength = g_pDlgInstance.GetFieldValue(FIELD_SCREW_LENGTH)
+                dblNominalSize = Value
+                dblLength = g_pDlgInstance.GetFieldValue(FIELD_SCREW_LENGTH)
         End Select
 
         ' The nominal size is checked first. Length is compared with it only when the nominal size
         ' is positive.
-        If CurrentLength > 0 Then
-            If TotalLength < CurrentLength Then
+        If dblNominalSize > 0 Then
+            If dblLength < dblNominalSize Then
 
                 'Clean up any validation errors
                 MessageBox.Show(My.Resources.IDS_MB_VALIDATION_LENGTH_1 & Environment.NewLine & My.Resources.IDS_MB_VALIDATION_LENGTH_2, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
