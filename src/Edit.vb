@@ -90,7 +90,7 @@ Module Edit
         Dim icScene As New ICAOCommon.SceneUtils
         Dim intOrder As Integer
         Dim typGetFastenerDataCatalog As typGetFastenerData
-        Dim intHeadType As Short
+        Dim intUnits As Short
         Dim dblNominalSize As Double
         Dim dblBodyDiameter As Double
         Dim dblLength As Double
@@ -190,7 +190,7 @@ Module Edit
         End If
 
         ' Sizes are stored in inches; metric parts are shown in millimetres, so 0.3937 in becomes
-        ' 10 mm. intHeadType here is 1 for inch and 2 for metric, and it is passed to SetUnits.
+        ' 10 mm.
         Call icBolt1.GetBoltData(objBolt)
         Select Case icBolt1.Metric
 
@@ -200,7 +200,7 @@ Module Edit
                 dblLength = icBolt1.Length
                 dblBodyDiameter = icBolt1.BodyDiameter
                 dblOverrideThreadLength = icBolt1.OverrideThreadLength
-                intHeadType = 1
+                intUnits = UNITS_ENGLISH
 
             Case True
                 dblThreadsPerInch = icBolt1.ThreadsPerInch
@@ -208,7 +208,7 @@ Module Edit
                 dblLength = (icBolt1.Length * 25.4)
                 dblBodyDiameter = (icBolt1.BodyDiameter * 25.4)
                 dblOverrideThreadLength = (icBolt1.OverrideThreadLength * 25.4)
-                intHeadType = 2
+                intUnits = UNITS_METRIC
 
         End Select
 
@@ -284,7 +284,7 @@ Module Edit
         End If
 
         ' Change the units
-        Call SetUnits(intHeadType, True)
+        Call SetUnits(intUnits, True)
         CurrentBoltData.dblBodyDiameter = dblBodyDiameter
         CurrentBoltData.dblNominalSize = dblNominalSize
         CurrentBoltData.dblLength = dblLength
@@ -348,7 +348,7 @@ Module Edit
     Public Sub EditScrew(ByVal objScrew As Object)
         Dim icScrew As New Screw
         Dim icICPosition As ICAOCommon.ICPosition
-        Dim intHeadType As Short
+        Dim intUnits As Short
         Dim dblNominalSize As Double
         Dim dblBodyDiameter As Double
         Dim dblLength As Double
@@ -364,7 +364,7 @@ Module Edit
                 dblNominalSize = icScrew.NominalSize
                 dblLength = icScrew.Length
                 dblBodyDiameter = icScrew.BodyDiameter
-                intHeadType = 1
+                intUnits = UNITS_ENGLISH
                 dblOverrideThreadLength = icScrew.OverrideThreadLength
 
             Case True
@@ -374,12 +374,12 @@ Module Edit
                 dblNominalSize = (icScrew.NominalSize * 25.4)
                 dblLength = (icScrew.Length * 25.4)
                 dblBodyDiameter = (icScrew.BodyDiameter * 25.4)
-                intHeadType = 2
+                intUnits = UNITS_METRIC
                 dblOverrideThreadLength = icScrew.OverrideThreadLength * 25.4
 
         End Select
 
-        Call SetUnits(intHeadType, True)
+        Call SetUnits(intUnits, True)
         CurrentScrewData.bMetric = icScrew.Metric
         CurrentScrewData.lngHeadType = icScrew.HeadType
         CurrentScrewData.lngBodyType = icScrew.BodyType
@@ -419,23 +419,23 @@ Module Edit
 
     Public Sub EditWasher(ByVal objWasher As Object)
         Dim icWasher As New Washer
-        Dim intHeadType As Short
+        Dim intUnits As Short
         Dim dblNominalSize As Double
 
         Call icWasher.GetWasherData(objWasher)
         Select Case icWasher.Metric
 
             Case False
-                intHeadType = 1
+                intUnits = UNITS_ENGLISH
                 dblNominalSize = icWasher.NominalSize
 
             Case True
-                intHeadType = 2
+                intUnits = UNITS_METRIC
                 dblNominalSize = (icWasher.NominalSize * 25.4)
 
         End Select
 
-        Call SetUnits(intHeadType, True)
+        Call SetUnits(intUnits, True)
         CurrentWasherData.bMetric = icWasher.Metric
         CurrentWasherData.lngWasherSize = icWasher.WasherSize
         CurrentWasherData.lngWasherType = icWasher.WasherType
@@ -463,7 +463,7 @@ Module Edit
 
     Public Sub EditPin(ByVal objPin As Object)
         Dim icPin As New Pin
-        Dim intHeadType As Short
+        Dim intUnits As Short
         Dim dblNominalSize As Double
         Dim dblLength As Double
 
@@ -471,19 +471,19 @@ Module Edit
         Select Case icPin.Metric
 
             Case False
-                intHeadType = 1
+                intUnits = UNITS_ENGLISH
                 dblNominalSize = icPin.NominalSize
                 dblLength = icPin.Length
 
 
             Case True
-                intHeadType = 2
+                intUnits = UNITS_METRIC
                 dblNominalSize = (icPin.NominalSize * 25.4)
                 dblLength = (icPin.Length * 25.4)
 
         End Select
 
-        Call SetUnits(intHeadType, True)
+        Call SetUnits(intUnits, True)
         CurrentPinData.bMetric = icPin.Metric
         CurrentPinData.lngPinType = icPin.PinType
         CurrentPinData.dblLength = dblLength
@@ -511,7 +511,7 @@ Module Edit
         Dim icRing As New Ring
         Dim dblShaftDiameter As Double
         Dim dblHousingDiameter As Double
-        Dim intHeadType As Short
+        Dim intUnits As Short
 
         Call icRing.GetRingData(objRing)
         Select Case icRing.Metric
@@ -519,16 +519,16 @@ Module Edit
             Case False
                 dblShaftDiameter = icRing.ShaftDiameter
                 dblHousingDiameter = (icRing.HousingDiameter)
-                intHeadType = 1
+                intUnits = UNITS_ENGLISH
 
             Case True
                 dblShaftDiameter = (icRing.ShaftDiameter * 25.4)
                 dblHousingDiameter = (icRing.HousingDiameter * 25.4)
-                intHeadType = 2
+                intUnits = UNITS_METRIC
 
         End Select
 
-        Call SetUnits(intHeadType, True)
+        Call SetUnits(intUnits, True)
         CurrentRingData.bMetric = icRing.Metric
         CurrentRingData.dblShaftDiameter = dblShaftDiameter
         CurrentRingData.dblHousingDiameter = dblHousingDiameter
@@ -555,7 +555,7 @@ Module Edit
     Public Sub EditNut(ByVal objNut As Object)
         Dim icNut As New Nut
         Dim icICPosition As ICAOCommon.ICPosition
-        Dim intHeadType As Short
+        Dim intUnits As Short
         Dim dblNominalSize As Double
         Dim dblThreadsPerInch As Double
 
@@ -566,16 +566,16 @@ Module Edit
                 ' Threads per inch are kept, as for screws; LoadFormData shows them as a pitch.
                 dblThreadsPerInch = icNut.ThreadsPerInch
                 dblNominalSize = icNut.NominalSize * 25.4
-                intHeadType = 2
+                intUnits = UNITS_METRIC
 
             Case False
                 dblThreadsPerInch = icNut.ThreadsPerInch
                 dblNominalSize = icNut.NominalSize
-                intHeadType = 1
+                intUnits = UNITS_ENGLISH
 
         End Select
 
-        Call SetUnits(intHeadType, True)
+        Call SetUnits(intUnits, True)
         CurrentNutData.bMetric = icNut.Metric
         CurrentNutData.dblNominalSize = dblNominalSize
         CurrentNutData.lngNutSize = icNut.NutSize

@@ -447,21 +447,19 @@ Module Globals
     End Sub
 
     Public Function GetThreadPath() As String
-        ' This local named System hides the System namespace for the rest of the function, so
-        ' calls such as System.IO cannot be written here without a Global prefix.
-        Dim System As ICAOCommon.AppUtils
+        Dim objAppUtils As ICAOCommon.AppUtils
         Dim szPath As String
 
         szPath = Nothing
 
-        System = New ICAOCommon.AppUtils
-        If System.RegistryPreferenceBegin("Directories") Then
-            If Not System.GetCommonRegistryPreferenceString("ThreadFile", szPath) Then
+        objAppUtils = New ICAOCommon.AppUtils
+        If objAppUtils.RegistryPreferenceBegin("Directories") Then
+            If Not objAppUtils.GetCommonRegistryPreferenceString("ThreadFile", szPath) Then
                 szPath = My.Application.Info.DirectoryPath
             End If
 
             ' End is only called when Begin succeeded.
-            System.RegistryPreferenceEnd()
+            objAppUtils.RegistryPreferenceEnd()
         End If
 
         ' Covers a failed Begin, which leaves szPath as Nothing, and a stored value that is
@@ -478,7 +476,7 @@ Module Globals
             GetThreadPath = szPath
         End If
 
-        System = Nothing
+        objAppUtils = Nothing
     End Function
 
 End Module

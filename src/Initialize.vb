@@ -221,7 +221,7 @@ Module Initialize
     Public Sub OnDrop(ByVal pDragDropHook As Object)
 
         Dim pParent As Object
-        Dim placement As SceneUtils = New SceneUtils
+        Dim objSceneUtils As SceneUtils = New SceneUtils
 
         'Create new form
         g_pDlgInstance = New UIForm
@@ -279,7 +279,7 @@ Module Initialize
         End If
 
         'Get shape history
-        placement.GetShapeHistory(objDropParent)
+        objSceneUtils.GetShapeHistory(objDropParent)
 
         'Set all UIForm servers as running
         For i = 0 To 5

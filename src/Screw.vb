@@ -300,7 +300,7 @@ Public Class Screw
         Dim dblScrewLengthIn As Double
         Dim dblNominalSizeIn As Double
         Dim dblPointLength As Double
-        Dim dblHalfPointLength As Double
+        Dim dblPointRadius As Double
         Dim Part As Object
         Dim lhsp_Profile As Object
         Dim CE As Object
@@ -437,12 +437,12 @@ Public Class Screw
                 '  / 
                 '-´
                 ' 
-                dblHalfPointLength = 1.25 * (dblNominalSizeIn * 0.9995)
+                dblPointRadius = 1.25 * (dblNominalSizeIn * 0.9995)
                 ' The round point is an arc of radius R = 1.25 × d′, with d′ = 0.9995 × nominal
                 ' size, cutting a chord of d′. The offset is its sagitta, R - √(R² - (d′/2)²). For
                 ' d = 0.25 in page units of inches, R = 0.3123, the half chord is 0.1249 and the
                 ' offset is 0.0261.
-                dblCentroidOffset = dblHalfPointLength - System.Math.Pow(System.Math.Pow(dblHalfPointLength, 2) - System.Math.Pow((dblNominalSizeIn * 0.9995) / 2, 2), 0.5)
+                dblCentroidOffset = dblPointRadius - System.Math.Pow(System.Math.Pow(dblPointRadius, 2) - System.Math.Pow((dblNominalSizeIn * 0.9995) / 2, 2), 0.5)
                 dblEllipticalRatio = GetEllipticalRatio(dblCentroidOffset, dblNominalSizeIn / 2)
 
                 DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2, dblCentroidOffset - dblScrewLengthIn)
@@ -1293,7 +1293,7 @@ Public Class Screw
 
     Public Function GetScrewData(ByVal objShape As Object) As Boolean
         Dim Part As Object
-        Dim nSubdivision As Object
+        Dim objPosition As Object
         Dim lngVersionNumber As Integer
 
         GetScrewData = True
@@ -1330,16 +1330,16 @@ Public Class Screw
                 '
                 ' Store position information
                 '
-                nSubdivision = objScrew.Components(EyeShapeCompLocalCoord).Item(1)
+                objPosition = objScrew.Components(EyeShapeCompLocalCoord).Item(1)
                 ' Position and rotation are read from the shape's first local coordinate
                 ' component, not from stored user data.
-                PosX = nSubdivision.Variable(EyePositionAndAnchorComponentVariablePositionX).Value
-                PosY = nSubdivision.Variable(EyePositionAndAnchorComponentVariablePositionY).Value
-                PosZ = nSubdivision.Variable(EyePositionAndAnchorComponentVariablePositionZ).Value
-                RotX = nSubdivision.Variable(EyePositionAndAnchorComponentVariableRotationX).Value
-                RotY = nSubdivision.Variable(EyePositionAndAnchorComponentVariableRotationY).Value
-                RotZ = nSubdivision.Variable(EyePositionAndAnchorComponentVariableRotationZ).Value
-                RotAngle = nSubdivision.Variable(EyePositionAndAnchorComponentVariableAngleRotation).Value
+                PosX = objPosition.Variable(EyePositionAndAnchorComponentVariablePositionX).Value
+                PosY = objPosition.Variable(EyePositionAndAnchorComponentVariablePositionY).Value
+                PosZ = objPosition.Variable(EyePositionAndAnchorComponentVariablePositionZ).Value
+                RotX = objPosition.Variable(EyePositionAndAnchorComponentVariableRotationX).Value
+                RotY = objPosition.Variable(EyePositionAndAnchorComponentVariableRotationY).Value
+                RotZ = objPosition.Variable(EyePositionAndAnchorComponentVariableRotationZ).Value
+                RotAngle = objPosition.Variable(EyePositionAndAnchorComponentVariableAngleRotation).Value
                 ' Copies the position just read from the local coordinate component into
                 ' tScrewPosition, so a later build uses it.
                 SetPositionInfo()

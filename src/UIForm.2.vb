@@ -45,7 +45,7 @@ Partial Friend Class UIForm
 
         'bUserSetThreadPerInch indicates the user's intent when changing Thread Per Inch. Since this triggers the Changed Event and will cause an
         'infinit loop on the Callout, thus we enforce this validation
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             ' Skipped while the form loads and when the user has set the thread count themselves.
             ' Otherwise the automatic lookup would overwrite the user's entry, and setting the
             ' field from here could feed back into the callout handler again.
@@ -77,33 +77,33 @@ Partial Friend Class UIForm
     ''' </summary>
     Private Sub cboBParamBodyDiameter_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboBParamBodyDiameter.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_BODY_DIAMETER, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_BODY_DIAMETER, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboBParamLength_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboBParamLength.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_LENGTH, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_LENGTH, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboBParamNSize_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboBParamNSize.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_NOMINAL_SIZE, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_NOMINAL_SIZE, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboBParamThreads_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboBParamThreads.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_THREADS, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_THREADS, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
@@ -111,7 +111,7 @@ Partial Friend Class UIForm
     Private Sub cboNCallout_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboNCallout.SelectedIndexChanged
         ' Nut version of the callout lookup, with the same guards as the bolt handler. The count
         ' goes to the nut threads field.
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If UIHelper.bUserSetThreadPerInch = False Then
                 Dim cThreading As New ThreadingStandards
                 cThreading.Metric = optMetric.Checked
@@ -124,8 +124,8 @@ Partial Friend Class UIForm
 
     Private Sub cboNSizeNSize_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboNSizeNSize.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cNutServer.EvaluateField(FasteningComponent.CT_NUT_SPECS_NUT_NOMINAL_SIZE, vbologicalValue, False)
+        Dim bValueOK As Boolean
+        m_cNutServer.EvaluateField(FasteningComponent.CT_NUT_SPECS_NUT_NOMINAL_SIZE, bValueOK, False)
         'Disable this for this problem. If everything is good, still throws in validating event
         Cancel = Nothing
         eventArgs.Cancel = Cancel
@@ -133,56 +133,56 @@ Partial Friend Class UIForm
 
     Private Sub cboNSizeThreads_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboNSizeThreads.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cNutServer.EvaluateField(FasteningComponent.CT_NUT_SPECS_NUT_THREADS, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cNutServer.EvaluateField(FasteningComponent.CT_NUT_SPECS_NUT_THREADS, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboPSizeLength_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboPSizeLength.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cPinServer.EvaluateField(FasteningComponent.CT_PIN_PARAM_LENGTH, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cPinServer.EvaluateField(FasteningComponent.CT_PIN_PARAM_LENGTH, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboPSizeNSize_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboPSizeNSize.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cPinServer.EvaluateField(FasteningComponent.CT_PIN_PARAM_NOMINAL_SIZE, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cPinServer.EvaluateField(FasteningComponent.CT_PIN_PARAM_NOMINAL_SIZE, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboRSizeHousingDiameter_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboRSizeHousingDiameter.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cRingServer.EvaluateField(FasteningComponent.CT_RETAINING_RING_HOUSING_BORE_DIAMTER, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cRingServer.EvaluateField(FasteningComponent.CT_RETAINING_RING_HOUSING_BORE_DIAMTER, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboRSizeShaftDiameter_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboRSizeShaftDiameter.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cRingServer.EvaluateField(FasteningComponent.CT_RETAINING_RING_SHAFT_DIAMTER, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cRingServer.EvaluateField(FasteningComponent.CT_RETAINING_RING_SHAFT_DIAMTER, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboSBDiamBodyDiameter_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboSBDiamBodyDiameter.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cScrewServer.EvaluateField(8, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cScrewServer.EvaluateField(8, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     'Event handler for Callout
     Private Sub cboSCallout_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSCallout.SelectedIndexChanged
         ' Screw version of the callout lookup, with the same guards as the bolt handler.
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If UIHelper.bUserSetThreadPerInch = False Then
                 Dim cThreading As New ThreadingStandards
                 cThreading.Metric = optMetric.Checked
@@ -195,25 +195,25 @@ Partial Friend Class UIForm
 
     Private Sub cboSParamLength_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboSParamLength.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_BODY_LENGTH, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_BODY_LENGTH, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboSParamNSize_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboSParamNSize.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_NOMINAL_SIZE, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_NOMINAL_SIZE, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboSParamThreads_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboSParamThreads.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_THREADS, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_THREADS, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
@@ -222,26 +222,24 @@ Partial Friend Class UIForm
     ''' length. The bounds checks run only after the expression itself evaluated. Equal lengths and
     ''' zero pass: with body length 2.0, a thread length of 2.0 is kept and 2.5 is refused.
     ''' </summary>
-    Private Sub txtOverrideThreadLength_Validating(ByVal sender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtSOverrideThreadLength.Validating
+    Private Sub txtSOverrideThreadLength_Validating(ByVal sender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtSOverrideThreadLength.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_OVERRIDE_THREAD_LENGTH, vbologicalValue, True)
-        If vbologicalValue Then
-            ' This value is the body length, not a nominal size. The override is compared against
-            ' how long the screw is.
-            Dim dNominalSize As Double = GetFieldValue(FasteningComponent.CT_SCREW_PARAM_BODY_LENGTH)
+        Dim bValueOK As Boolean
+        m_cScrewServer.EvaluateField(FasteningComponent.CT_SCREW_PARAM_OVERRIDE_THREAD_LENGTH, bValueOK, True)
+        If bValueOK Then
+            Dim dBodyLength As Double = GetFieldValue(FasteningComponent.CT_SCREW_PARAM_BODY_LENGTH)
             Dim dThreadLength As Double = GetFieldValue(FasteningComponent.CT_SCREW_PARAM_OVERRIDE_THREAD_LENGTH)
             If dThreadLength < 0 Then
                 MessageBox.Show(My.Resources.IDS_MB_VALIDATION_POSITIVE_NUM_1 & Environment.NewLine & My.Resources.IDS_MB_VALIDATION_POSITIVE_NUM_2, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                vbologicalValue = vbFalse
+                bValueOK = False
             Else
-                If dThreadLength > dNominalSize Then
+                If dThreadLength > dBodyLength Then
                     MessageBox.Show(My.Resources.IDS_MB_VALIDATION_THREAD_LENGTH_SIZE, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    vbologicalValue = vbFalse
+                    bValueOK = False
                 End If
             End If
         End If
-        Cancel = Not vbologicalValue
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
@@ -252,30 +250,30 @@ Partial Friend Class UIForm
     ''' </summary>
     Private Sub txtBOverrideThreadLength_Validating(ByVal sender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtBOverrideThreadLength.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_OVERRIDE_THREAD_LENGTH, vbologicalValue, True)
-        If vbologicalValue Then
-            Dim dNominalSize As Double = GetFieldValue(FasteningComponent.CT_BOLT_PARAM_LENGTH)
+        Dim bValueOK As Boolean
+        m_cBoltServer.EvaluateField(FasteningComponent.CT_BOLT_PARAM_OVERRIDE_THREAD_LENGTH, bValueOK, True)
+        If bValueOK Then
+            Dim dBoltLength As Double = GetFieldValue(FasteningComponent.CT_BOLT_PARAM_LENGTH)
             Dim dThreadLength As Double = GetFieldValue(FasteningComponent.CT_BOLT_PARAM_OVERRIDE_THREAD_LENGTH)
             If dThreadLength < 0 Then
                 MessageBox.Show(My.Resources.IDS_MB_VALIDATION_POSITIVE_NUM_1 & Environment.NewLine & My.Resources.IDS_MB_VALIDATION_POSITIVE_NUM_2, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                vbologicalValue = vbFalse
+                bValueOK = False
             Else
-                If dThreadLength > dNominalSize Then
+                If dThreadLength > dBoltLength Then
                     MessageBox.Show(My.Resources.IDS_MB_VALIDATION_THREAD_LENGTH_SIZE, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    vbologicalValue = vbFalse
+                    bValueOK = False
                 End If
             End If
         End If
-        Cancel = Not vbologicalValue
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
     Private Sub cboWSizeNSize_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboWSizeNSize.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
-        Dim vbologicalValue As Boolean
-        m_cWasherServer.EvaluateField(FasteningComponent.CT_WASHER_SPECS_NOMINAL_SIZE, vbologicalValue, False)
-        Cancel = Not vbologicalValue
+        Dim bValueOK As Boolean
+        m_cWasherServer.EvaluateField(FasteningComponent.CT_WASHER_SPECS_NOMINAL_SIZE, bValueOK, False)
+        Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub
 
@@ -284,19 +282,19 @@ Partial Friend Class UIForm
     ''' label and combo box. After load, the check state decides how the callout controls are shown.
     ''' </summary>
     Private Sub chkBTransferCallout_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkBTransferCallout.CheckStateChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             UIHelper.SetControlValue(chkBTransferCallout, chkBTransferCallout.CheckState, lblBCallout, cboBCallout)
         End If
     End Sub
 
     Private Sub chkNTransferCallout_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkNTransferCallout.CheckStateChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             UIHelper.SetControlValue(chkNTransferCallout, chkNTransferCallout.CheckState, lblNCallout, cboNCallout)
         End If
     End Sub
 
     Private Sub chkSTransferCallout_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkSTransferCallout.CheckStateChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             UIHelper.SetControlValue(chkSTransferCallout, chkSTransferCallout.CheckState, lblSCallout, cboSCallout)
         End If
     End Sub

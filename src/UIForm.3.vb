@@ -507,7 +507,7 @@ Partial Friend Class UIForm
         End Select
     End Sub
     
-    Private Sub txtOverrideThreadLength_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtSOverrideThreadLength.Enter
+    Private Sub txtSOverrideThreadLength_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtSOverrideThreadLength.Enter
         m_cScrewServer.OnFieldGotFocus(17)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_OVERRIDE_THREAD_LENGTH)
     End Sub
@@ -523,14 +523,14 @@ Partial Friend Class UIForm
     End Sub
     
     Private Sub chkBParamAddNut_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkBParamAddNut.CheckStateChanged
-        ' While m_bInitialzing is True, check state changes are ignored, so setting the boxes
+        ' While m_bInitializing is True, check state changes are ignored, so setting the boxes
         ' during form setup does not run the click logic.
-        If m_bInitialzing = False Then UIHelper.ClickBoltAddNut(chkBParamAddNut.CheckState)
+        If m_bInitializing = False Then UIHelper.ClickBoltAddNut(chkBParamAddNut.CheckState)
     End Sub
     
     Private Sub chkBParamAddWasher_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkBParamAddWasher.CheckStateChanged
         ' Same initialisation guard as the nut check box.
-        If m_bInitialzing = False Then UIHelper.ClickBoltAddWasher(chkBParamAddWasher.CheckState)
+        If m_bInitializing = False Then UIHelper.ClickBoltAddWasher(chkBParamAddWasher.CheckState)
     End Sub
     
     Private Sub cmdBParamNSizes_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdBParamNSizes.Click

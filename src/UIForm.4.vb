@@ -317,7 +317,7 @@ Partial Friend Class UIForm
     ''' </summary>
     Private Sub imgBBodyReducedBody_Click(ByVal eventSender As System.Object, _
                                           ByVal eventArgs As System.EventArgs) Handles imgBBodyReducedBody.Click
-        ' Image clicks call the helper directly, without the m_bInitialzing check that the option
+        ' Image clicks call the helper directly, without the m_bInitializing check that the option
         ' handlers use.
         UIHelper.SetBoltBodyType(3)
     End Sub
@@ -404,12 +404,12 @@ Partial Friend Class UIForm
 
     ''' <summary>
     ''' CheckedChanged fires for the button being cleared as well as the one being set. The Checked
-    ''' test makes the helper run once per choice, and m_bInitialzing suppresses calls while the
+    ''' test makes the helper run once per choice, and m_bInitializing suppresses calls while the
     ''' form is being filled in.
     ''' </summary>
     Private Sub optBBodyStandard_CheckedChanged(ByVal eventSender As System.Object, _
                                                 ByVal eventArgs As System.EventArgs) Handles optBBodyStandard.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             ' Checked is read late-bound through Object, which compiles only because Option Strict
             ' is Off.
             If eventSender.Checked Then
@@ -420,7 +420,7 @@ Partial Friend Class UIForm
 
     Private Sub optBBodyShoulder_CheckedChanged(ByVal eventSender As System.Object, _
                                                 ByVal eventArgs As System.EventArgs) Handles optBBodyShoulder.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If eventSender.Checked Then
                 UIHelper.SetBoltBodyType(2)
             End If
@@ -429,7 +429,7 @@ Partial Friend Class UIForm
 
     Private Sub optBBodyReduced_CheckedChanged(ByVal eventSender As System.Object, _
                                                ByVal eventArgs As System.EventArgs) Handles optBBodyReduced.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If eventSender.Checked Then
                 UIHelper.SetBoltBodyType(3)
             End If
@@ -440,7 +440,7 @@ Partial Friend Class UIForm
     ''' Unit code 1 is English and 2 is metric.
     ''' </summary>
     Private Sub optEnglish_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optEnglish.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If eventSender.Checked Then
                 ' The bSettingUnits test keeps this handler from calling SetUnits again while the
                 ' helper is itself changing the unit buttons.
@@ -452,7 +452,7 @@ Partial Friend Class UIForm
     End Sub
 
     Private Sub optMetric_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optMetric.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If eventSender.Checked Then
                 If Not UIHelper.bSettingUnits Then
                     UIHelper.SetUnits(2, False)
@@ -465,7 +465,7 @@ Partial Friend Class UIForm
     ''' Ring type code 4 is the E-ring.
     ''' </summary>
     Private Sub optRTypesERing_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optRTypesERing.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If eventSender.Checked Then
                 UIHelper.ClickRingType(4)
             End If
@@ -476,7 +476,7 @@ Partial Friend Class UIForm
     ''' Ring type code 6 is external self-locking.
     ''' </summary>
     Private Sub optRTypesESL_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optRTypesESL.CheckedChanged
-        If Not m_bInitialzing Then
+        If Not m_bInitializing Then
             If eventSender.Checked Then
                 UIHelper.ClickRingType(6)
             End If

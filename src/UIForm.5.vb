@@ -19,7 +19,7 @@ Partial Friend Class UIForm
         ' Setting option buttons in code while the form loads raises CheckedChanged too. This
         ' guard keeps those changes from reaching UIHelper as user choices, and the same guard
         ' heads every option handler.
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
 
         ' CheckedChanged fires for the button losing its check as well as the one gaining it, so
         ' this test limits each selection to one UIHelper call, from the newly checked button.
@@ -33,7 +33,7 @@ Partial Friend Class UIForm
     Private Sub optRTypesInternal_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optRTypesInternal.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
 
         If eventSender.Checked Then
             UIHelper.ClickRingType(3)
@@ -42,7 +42,7 @@ Partial Friend Class UIForm
     Private Sub optRTypesISL_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optRTypesISL.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
 
         If eventSender.Checked Then
             UIHelper.ClickRingType(5)
@@ -52,7 +52,7 @@ Partial Friend Class UIForm
     Private Sub optRTypesLugExternal_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optRTypesLugExternal.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
 
         If eventSender.Checked Then
             UIHelper.ClickRingType(2)
@@ -64,7 +64,7 @@ Partial Friend Class UIForm
       (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
   Handles optSBodyNoBody.CheckedChanged
 
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         ' Body codes run in reverse of the handler order: standard 1, shoulder 2, reduced 3, no
         ' body 4.
         If eventSender.Checked Then UIHelper.ClickScrewBodyType(4)
@@ -74,7 +74,7 @@ Partial Friend Class UIForm
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSBodyReduced.CheckedChanged
 
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewBodyType(3)
 
 
@@ -83,7 +83,7 @@ Partial Friend Class UIForm
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSBodyShoulder.CheckedChanged
 
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewBodyType(2)
 
     End Sub
@@ -92,7 +92,7 @@ Partial Friend Class UIForm
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSBodyStandard.CheckedChanged
 
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewBodyType(1)
 
     End Sub
@@ -102,7 +102,7 @@ Partial Friend Class UIForm
 
     Private Sub optSHeadCheese_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles optSHeadCheese.CheckedChanged
 
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         ' Head codes are sparse (hex 1, flange 3, countersunk 9, cheese 11, fillister 12, pan 13,
         ' oval 15, none 18), so they cannot be derived from a button's position.
         If eventSender.Checked Then UIHelper.ClickScrewHead(11)
@@ -112,45 +112,45 @@ Partial Friend Class UIForm
     Private Sub optSHeadCountersunk_CheckedChanged _
        (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadCountersunk.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(9)
     End Sub
     Private Sub optSHeadFillister_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadFillister.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(12)
     End Sub
     Private Sub optSHeadFlange_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadFlange.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(3)
     End Sub
     Private Sub optSHeadHex_CheckedChanged _
        (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadHex.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(1)
     End Sub
     Private Sub optSHeadNone_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadNone.CheckedChanged
 
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(18)
 
     End Sub
     Private Sub optSHeadOval_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadOval.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(15)
     End Sub
     Private Sub optSHeadPan_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadPan.CheckedChanged
-        If m_bInitialzing Then Exit Sub
+        If m_bInitializing Then Exit Sub
         If eventSender.Checked Then UIHelper.ClickScrewHead(13)
     End Sub
 

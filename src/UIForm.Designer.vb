@@ -3,9 +3,9 @@ Partial Class UIForm
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
-        m_bInitialzing = True
+        m_bInitializing = True
         InitializeComponent()
-        m_bInitialzing = False
+        m_bInitializing = False
     End Sub
 
     'Form overrides dispose to clean up the component list.
@@ -74,5 +74,5 @@ Partial Class UIForm
     Public WithEvents optSHeadThumb As System.Windows.Forms.RadioButton
     Public WithEvents optSHeadWing As System.Windows.Forms.RadioButton
 
-    Private m_bInitialzing As Boolean
+    Private m_bInitializing As Boolean
 End Class
