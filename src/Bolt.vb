@@ -203,7 +203,7 @@ Imports ZenraRa.Fastener
         Dim lngUniqueID As Integer
         Dim objTopBolt As Object
         Dim dblNutHeight As Double
-        Dim objParentOne As Object
+        Dim objBoltPart As Object
         objPage = objParent.Page
 
         ' Copy the requested placement first. Whichever shape comes first (the assembly, or the
@@ -214,17 +214,17 @@ Imports ZenraRa.Fastener
 
         objTopBolt = CreateParent(objParent)
 
-        objParentOne = (New ICAOCommon.SceneUtils).GetShapeHistory(objTopBolt).Shapes(CType(3, EyeShapeTypes)).Add
-        objParentOne.Name = My.Resources.IDS_SN_BOLT
+        objBoltPart = (New ICAOCommon.SceneUtils).GetShapeHistory(objTopBolt).Shapes(CType(3, EyeShapeTypes)).Add
+        objBoltPart.Name = My.Resources.IDS_SN_BOLT
 
         If Not blnAssemblyCreated Then
-            SetPosition(objParentOne, tBoltPosition)
+            SetPosition(objBoltPart, tBoltPosition)
 
             ResetPositionInfo()
         End If
 
         ' False because the placement has already been applied to an enclosing shape.
-        CreateInPart(objParentOne, False)
+        CreateInPart(objBoltPart, False)
         dblNutHeight = 0.0
         ' One ID is written into variable 11 of the part, the assembly, the nut and the washer, so
         ' these pieces can be matched to each other.
@@ -255,17 +255,17 @@ Imports ZenraRa.Fastener
         ' behavior, so editing can start from it. A lone part gets ID "0".
         If 9 <> lngNut Or 10 <> lngWasher Then
             StoreVariable(objTopBolt, 11, Str(lngUniqueID))
-            StoreVariable(objParentOne, 11, Str(lngUniqueID))
+            StoreVariable(objBoltPart, 11, Str(lngUniqueID))
 
             SetBoltData(objTopBolt, True)
             SetBehavior(objTopBolt, ClassID)
         Else
-            StoreVariable(objParentOne, 11, "0")
+            StoreVariable(objBoltPart, 11, "0")
         End If
 
-        SetBehavior(objParentOne, ClassID)
+        SetBehavior(objBoltPart, ClassID)
 
-        Create = objParentOne
+        Create = objBoltPart
 
     End Function
     ''' <summary>
@@ -283,13 +283,13 @@ Imports ZenraRa.Fastener
         objBolt = Nothing
     End Sub
     ''' <summary>
-    ''' Returns the nut's height in page units through dblPageGap. Create then passes this on to
+    ''' Returns the nut's height in page units through dblNutHeight. Create then passes this on to
     ''' stack the washer.
     ''' </summary>
     Private Function CreateNut(objParent As Object, lngUniqueID As Integer) As Double
         Dim dblBoltLength As Double
         Dim objNut As New Nut
-        Dim dblPageGap As Double
+        Dim dblNutHeight As Double
         Dim Convert As New ICAOCommon.UnitUtils
 
 
@@ -314,8 +314,8 @@ Imports ZenraRa.Fastener
         objNut.ThreadCallout = ThreadCallout
 
         ' Marks the nut with the shared assembly ID.
-        StoreVariable(objNut.Create(objParent, dblPageGap), 11, Str(lngUniqueID))
-        CreateNut = dblPageGap
+        StoreVariable(objNut.Create(objParent, dblNutHeight), 11, Str(lngUniqueID))
+        CreateNut = dblNutHeight
     End Function
     Private Sub CreateWasher(ByVal objParent As Object, ByVal dblNutHeight As Double, ByVal lngUniqueID As Integer)
         Dim dblBoltLength As Double
@@ -375,8 +375,8 @@ Imports ZenraRa.Fastener
         Shapes.SetPosition((objBolt), tOrigin)
 
         pLine = pEdge.Components(CType(3, EyeShapeComponentTypes)).Add
-        Dim dblRadius As Double, dblLength As Double
-        Dim dblShoulderHeight As Double
+        Dim dblRadius As Double, dblNominalDiameter As Double
+        Dim dblPageLength As Double
         Dim NewSurface As Short
         ' A standard body is always drawn at the nominal diameter, whatever BodyDiameter was set
         ' to.
@@ -386,49 +386,47 @@ Imports ZenraRa.Fastener
 
         dblRadius = dblBodyDiameter / 2
         dblRadius = InchesToPageUnits(dblRadius)
-        dblShoulderHeight = InchesToPageUnits(dblBoltLength)
-        ' dblLength holds the nominal diameter in page units. Half of it is the thread radius used
-        ' below.
-        dblLength = InchesToPageUnits(dblNominalSize)
+        dblPageLength = InchesToPageUnits(dblBoltLength)
+        dblNominalDiameter = InchesToPageUnits(dblNominalSize)
 
         NewSurface = GetSurfaceFinishFromMaterialName(Material)
 
         'Draw specific shaft shape.  Diameter is already selected by the radio button.
 
-        If dblThreadLength < dblShoulderHeight Then
+        If dblThreadLength < dblPageLength Then
             pLine.SetStartPoint(0, 0)
             pLine.AddLineTo(dblRadius, 0)
-            pLine.AddLineTo(dblRadius, dblThreadLength - dblShoulderHeight)
-            pLine.AddLineTo(dblLength / 2, dblThreadLength - dblShoulderHeight)
+            pLine.AddLineTo(dblRadius, dblThreadLength - dblPageLength)
+            pLine.AddLineTo(dblNominalDiameter / 2, dblThreadLength - dblPageLength)
             If BodyType <> BoltBodyTypes.Standard Then
-                pLine.AddLineTo(dblLength / 2, -dblShoulderHeight)
+                pLine.AddLineTo(dblNominalDiameter / 2, -dblPageLength)
             Else
-                pLine.AddLineTo((dblLength / 2) * 0.9995, -dblShoulderHeight) 'Slight angle to faciltate final assembly assignment
+                pLine.AddLineTo((dblNominalDiameter / 2) * 0.9995, -dblPageLength) 'Slight angle to faciltate final assembly assignment
             End If
-            pLine.AddLineTo(0, -dblShoulderHeight)
+            pLine.AddLineTo(0, -dblPageLength)
             pLine.AddLineTo(0, 0)
         Else
             pLine.SetStartPoint(0, 0)
-            pLine.AddLineTo(dblLength / 2, 0)
+            pLine.AddLineTo(dblNominalDiameter / 2, 0)
             If BodyType <> BoltBodyTypes.Standard Then
-                pLine.AddLineTo(dblLength / 2, -dblShoulderHeight)
+                pLine.AddLineTo(dblNominalDiameter / 2, -dblPageLength)
             Else
-                pLine.AddLineTo((dblLength / 2) * 0.9995, -dblShoulderHeight) 'Slight angle to faciltate final assembly assignment
+                pLine.AddLineTo((dblNominalDiameter / 2) * 0.9995, -dblPageLength) 'Slight angle to faciltate final assembly assignment
             End If
-            pLine.AddLineTo(0, -dblShoulderHeight)
+            pLine.AddLineTo(0, -dblPageLength)
             pLine.AddLineTo(0, 0)
         End If
-        Dim cylinderDiameter As Double
+        Dim dblCylinderRadius As Double
         Dim RadiusSurfaceMargin As Double
         Dim LengthSurfaceMargin As Double
 
-        cylinderDiameter = PageUnitsToCent(dblLength / 2)
-        RadiusSurfaceMargin = cylinderDiameter
+        dblCylinderRadius = PageUnitsToCent(dblNominalDiameter / 2)
+        RadiusSurfaceMargin = dblCylinderRadius
         ' Aims the texture at the middle of the threaded part. With length 4 and thread 1.5 this
         ' is 0.75 - 4 = -3.25, halfway between -2.5 and -4.
-        LengthSurfaceMargin = PageUnitsToCent(dblThreadLength / 2 - dblShoulderHeight)
+        LengthSurfaceMargin = PageUnitsToCent(dblThreadLength / 2 - dblPageLength)
         Utils.SetSurfaceFinish(objParent, NewSurface)
-        SetSurfaceFinish(cylinderDiameter, RadiusSurfaceMargin, LengthSurfaceMargin)
+        SetSurfaceFinish(dblCylinderRadius, RadiusSurfaceMargin, LengthSurfaceMargin)
         ' The shape is regenerated before its size box is reset.
         objBolt.Update            'Regenerate the shape as the design layer might bring the rotation point
         objBolt.ResetSizeBox
@@ -504,7 +502,7 @@ Imports ZenraRa.Fastener
                 dblHeight = InchesToPageUnits(dblHeight)
                 SetNamingConvention(objParent, dblBoltLength, dblNominalSize, My.Resources.IDS_SN_BOLT_SQUARE, Metric)
                 Heads.CreateSquare(objParent, dblFlatToFlat, dblHeight, tPosition)
-            Case HeadTypes.Thead
+            Case HeadTypes.THead
                 Standards.ObjectType = 4
                 Standards.SetDimensionsTable()
 
@@ -768,17 +766,17 @@ Imports ZenraRa.Fastener
         Dim objPosition As Object
         Dim pSet As Object
         Dim blnReturn As Boolean
-        Dim lFix As Integer
+        Dim lngVersion As Integer
 
         blnReturn = True
-        lFix = 0
+        lngVersion = 0
 
         If objShape.Components(CType(34, EyeShapeComponentTypes)).Count <> 0 Then
             pSet = objShape.Components(CType(34, EyeShapeComponentTypes)).Item(1)
 
-            lFix = pSet.Variable(1, 0S).Value
+            lngVersion = pSet.Variable(1, 0S).Value
 
-            If lFix >= 112 Or lFix >= 1112 Then
+            If lngVersion >= 112 Or lngVersion >= 1112 Then
                 objBolt = objShape
                 lngHeadType = pSet.Variable(1, 1S).Value
                 lngBodyType = pSet.Variable(1, 2S).Value
@@ -825,7 +823,7 @@ Imports ZenraRa.Fastener
             End If
 
             ' Data tagged below 113 that has a standard body is loaded as a shoulder body.
-            If blnReturn And lFix < 113 Then
+            If blnReturn And lngVersion < 113 Then
                 If BodyType = BoltBodyTypes.Standard Then
                     BodyType = BoltBodyTypes.Shoulder
                 End If
@@ -833,15 +831,15 @@ Imports ZenraRa.Fastener
 
             ' Drawing flags, the thread callout and the override length exist only from tags 114,
             ' 115 and 116 onward. Older data keeps the current values.
-            If blnReturn And lFix >= 114 Then
+            If blnReturn And lngVersion >= 114 Then
                 m_lDwgTransferFlags = pSet.Variable(1, 13S).Value
             End If
 
-            If blnReturn And lFix >= 115 Then
+            If blnReturn And lngVersion >= 115 Then
                 m_szThreadDesignation = pSet.Variable(2, 14S).Value
             End If
 
-            If blnReturn And lFix >= 116 Then
+            If blnReturn And lngVersion >= 116 Then
                 dblOverrideThreadLength = pSet.Variable(1, 15S).Value
             End If
         Else
@@ -936,15 +934,15 @@ Imports ZenraRa.Fastener
     ''' </summary>
     Public Overrides Function IC2DProjectedThreads_GetPositionInformation(ByRef Length As Double, ByRef OffsetDistance As Double) As Boolean
 
-        Dim lTotalLength As Double
-        Dim lOffset As Double
+        Dim dblThreadLength As Double
+        Dim dblOffset As Double
 
-        lTotalLength = GetThreadLength(NominalSize, Me.Length, Metric)
+        dblThreadLength = GetThreadLength(NominalSize, Me.Length, Metric)
         ' An override thread length replaces the standard one, as it does in CreateBody.
-        If dblOverrideThreadLength > 0.000001 Then lTotalLength = dblOverrideThreadLength
-        lOffset = Me.Length - lTotalLength
-        [Length] = GetValueInSystemUnits(lTotalLength)
-        OffsetDistance = GetValueInSystemUnits(lOffset)
+        If dblOverrideThreadLength > 0.000001 Then dblThreadLength = dblOverrideThreadLength
+        dblOffset = Me.Length - dblThreadLength
+        [Length] = GetValueInSystemUnits(dblThreadLength)
+        OffsetDistance = GetValueInSystemUnits(dblOffset)
 
         Return True
 

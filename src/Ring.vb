@@ -112,8 +112,8 @@ Imports ICAOStandard.Globals_Renamed
 
         Dim odStandard As New ICAOStandard.FastenerStandards
         Dim dblFastenerSize As Double
-        Dim dblWasherID As Double
-        Dim dblWasherThick As Double, dblWasherOD As Double, dblPageWasherOD As Double
+        Dim dblRingID As Double
+        Dim dblRingThick As Double, dblRingOD As Double, dblPageRingOD As Double
         Dim dblShoulderThick As Double
         Dim objRing As Object
         Dim objSceneUtils As New ICAOCommon.SceneUtils
@@ -140,7 +140,7 @@ Imports ICAOStandard.Globals_Renamed
         odStandard.NominalSize = dblFastenerSize 'icao always uses inches
         ' This page-unit size is used only by the two sheet-lock styles, as the ring's inner
         ' diameter.
-        dblWasherID = InchesToPageUnits(dblFastenerSize)
+        dblRingID = InchesToPageUnits(dblFastenerSize)
         objPage = objParent.Application.ActivePage
         SetDisplayText(My.Resources.IDS_SB_CREATING_RING)
         SetPositionInfo()
@@ -159,53 +159,53 @@ Imports ICAOStandard.Globals_Renamed
             Case Fastener.RingTypes.External
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.EXTERNAL
                 odStandard.SetDimensionsTable()
-                dblWasherThick = odStandard.GetDimension(1)
-                dblWasherOD = odStandard.GetDimension(2)
-                dblWasherThick = InchesToPageUnits(dblWasherThick)
-                dblPageWasherOD = InchesToPageUnits(dblWasherOD)
+                dblRingThick = odStandard.GetDimension(1)
+                dblRingOD = odStandard.GetDimension(2)
+                dblRingThick = InchesToPageUnits(dblRingThick)
+                dblPageRingOD = InchesToPageUnits(dblRingOD)
                 ' The naming call gets the outer diameter in table inches, while the geometry gets
                 ' it in page units.
-                SetNamingConvention(objRing, dblWasherOD, dblFastenerSize, My.Resources.IDS_SN_RING_EXTERNAL, Metric)
+                SetNamingConvention(objRing, dblRingOD, dblFastenerSize, My.Resources.IDS_SN_RING_EXTERNAL, Metric)
                 ' Table sizes are in inches and are converted before scaling. For example, a page
                 ' thickness of 0.04 gives a groove value of 0.046 and an edge value of 0.002.
-                Rings.CreateExternal(objRing, dblWasherThick, 1.15 * dblWasherThick, dblPageWasherOD, 0.05 * dblWasherThick, tRingPosition)
+                Rings.CreateExternal(objRing, dblRingThick, 1.15 * dblRingThick, dblPageRingOD, 0.05 * dblRingThick, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
             Case Fastener.RingTypes.LugExternal
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.LUG_EXTERNAL
                 odStandard.SetDimensionsTable()
-                dblWasherThick = odStandard.GetDimension(1)
-                dblWasherOD = odStandard.GetDimension(2)
-                dblWasherThick = InchesToPageUnits(dblWasherThick)
-                dblPageWasherOD = InchesToPageUnits(dblWasherOD)
-                SetNamingConvention(objRing, dblWasherOD, dblFastenerSize, My.Resources.IDS_SN_RING_LUG_EXTERNAL, Metric)
-                Rings.CreateLugExternal(objRing, dblWasherThick, 1.15 * dblWasherThick, dblPageWasherOD, 0.05 * dblWasherThick, tRingPosition)
+                dblRingThick = odStandard.GetDimension(1)
+                dblRingOD = odStandard.GetDimension(2)
+                dblRingThick = InchesToPageUnits(dblRingThick)
+                dblPageRingOD = InchesToPageUnits(dblRingOD)
+                SetNamingConvention(objRing, dblRingOD, dblFastenerSize, My.Resources.IDS_SN_RING_LUG_EXTERNAL, Metric)
+                Rings.CreateLugExternal(objRing, dblRingThick, 1.15 * dblRingThick, dblPageRingOD, 0.05 * dblRingThick, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
             Case Fastener.RingTypes.Internal
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.INTERNAL
                 odStandard.SetDimensionsTable()
-                dblWasherThick = odStandard.GetDimension(1)
-                dblWasherOD = odStandard.GetDimension(2)
-                dblWasherThick = InchesToPageUnits(dblWasherThick)
-                dblPageWasherOD = InchesToPageUnits(dblWasherOD)
-                SetNamingConvention(objRing, dblWasherOD, dblFastenerSize, My.Resources.IDS_SN_RING_INTERNAL, Metric)
+                dblRingThick = odStandard.GetDimension(1)
+                dblRingOD = odStandard.GetDimension(2)
+                dblRingThick = InchesToPageUnits(dblRingThick)
+                dblPageRingOD = InchesToPageUnits(dblRingOD)
+                SetNamingConvention(objRing, dblRingOD, dblFastenerSize, My.Resources.IDS_SN_RING_INTERNAL, Metric)
                 ' Internal rings scale the other way: a thickness of 0.05 gives 0.043 and
                 ' 0.0015625.
-                Rings.CreateInternal(objRing, 0.86 * dblWasherThick, dblWasherThick, dblPageWasherOD, 0.03125 * dblWasherThick, tRingPosition)
+                Rings.CreateInternal(objRing, 0.86 * dblRingThick, dblRingThick, dblPageRingOD, 0.03125 * dblRingThick, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
             Case Fastener.RingTypes.ERing
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.E_RING
                 odStandard.SetDimensionsTable()
-                dblWasherThick = odStandard.GetDimension(1)
-                dblWasherOD = odStandard.GetDimension(2)
+                dblRingThick = odStandard.GetDimension(1)
+                dblRingOD = odStandard.GetDimension(2)
                 dblShoulderThick = odStandard.GetDimension(3)
-                dblWasherThick = InchesToPageUnits(dblWasherThick)
-                dblPageWasherOD = InchesToPageUnits(dblWasherOD)
+                dblRingThick = InchesToPageUnits(dblRingThick)
+                dblPageRingOD = InchesToPageUnits(dblRingOD)
                 dblShoulderThick = InchesToPageUnits(dblShoulderThick)
-                SetNamingConvention(objRing, dblWasherOD, dblFastenerSize, My.Resources.IDS_SN_RING_ERING, Metric)
-                Rings.CreateERing(objRing, dblWasherThick, dblShoulderThick, dblPageWasherOD, tRingPosition)
+                SetNamingConvention(objRing, dblRingOD, dblFastenerSize, My.Resources.IDS_SN_RING_ERING, Metric)
+                Rings.CreateERing(objRing, dblRingThick, dblShoulderThick, dblPageRingOD, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
             Case Fastener.RingTypes.ExternalSheetLock
@@ -213,23 +213,23 @@ Imports ICAOStandard.Globals_Renamed
                 odStandard.SetDimensionsTable()
                 ' Sheet-lock rings read column 3 rather than column 1 for their thickness.
                 dblShoulderThick = odStandard.GetDimension(3)
-                dblWasherOD = odStandard.GetDimension(2)
+                dblRingOD = odStandard.GetDimension(2)
                 dblShoulderThick = InchesToPageUnits(dblShoulderThick)
-                dblPageWasherOD = InchesToPageUnits(dblWasherOD)
-                SetNamingConvention(objRing, dblWasherOD, dblFastenerSize, My.Resources.IDS_SN_RING_ESL, Metric)
-                Rings.CreateExternalSL(objRing, dblWasherID, dblShoulderThick, dblPageWasherOD, tRingPosition)
+                dblPageRingOD = InchesToPageUnits(dblRingOD)
+                SetNamingConvention(objRing, dblRingOD, dblFastenerSize, My.Resources.IDS_SN_RING_ESL, Metric)
+                Rings.CreateExternalSL(objRing, dblRingID, dblShoulderThick, dblPageRingOD, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
             Case Fastener.RingTypes.InternalSheetLock
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.INTERNAL_SHEET_LOCK
                 odStandard.SetDimensionsTable()
                 ' InternalSheetLock takes its thickness from column 4.
-                dblWasherThick = odStandard.GetDimension(4)
-                dblWasherOD = odStandard.GetDimension(2)
-                dblWasherThick = InchesToPageUnits(dblWasherThick)
-                dblPageWasherOD = InchesToPageUnits(dblWasherOD)
-                SetNamingConvention(objRing, dblWasherOD, dblFastenerSize, My.Resources.IDS_SN_RING_ISL, Metric)
-                Rings.CreateInternalSL(objRing, dblWasherThick, dblWasherID, dblPageWasherOD, tRingPosition)
+                dblRingThick = odStandard.GetDimension(4)
+                dblRingOD = odStandard.GetDimension(2)
+                dblRingThick = InchesToPageUnits(dblRingThick)
+                dblPageRingOD = InchesToPageUnits(dblRingOD)
+                SetNamingConvention(objRing, dblRingOD, dblFastenerSize, My.Resources.IDS_SN_RING_ISL, Metric)
+                Rings.CreateInternalSL(objRing, dblRingThick, dblRingID, dblPageRingOD, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
         End Select
         ' Geometry is refreshed and the size box reset before the settings are stored and the

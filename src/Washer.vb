@@ -147,16 +147,16 @@ Public Class Washer
         Dim objSceneUtils As New ICAOCommon.SceneUtils
 
         'declare inch values
-        Dim dblHeadHeight As Double
-        Dim dblShankLength As Double
-        Dim dblShankDiameter As Double
-        Dim dblSize As Double
+        Dim dblOuterDiameter As Double
+        Dim dblThickness As Double
+        Dim dblAuxValue As Double
+        Dim dblInnerDiameter As Double
 
         'declare metric values
-        Dim dblWasherHeadHeight As Double
-        Dim dblWasherLength As Double
-        Dim dblWasherShankDiameter As Double
-        Dim dblWasherSize As Double
+        Dim dblPageOuterDiameter As Double
+        Dim dblPageThickness As Double
+        Dim dblPageInnerDiameter As Double
+        Dim dblPageAuxValue As Double
 
         'define an Instance of the fastener standard class
         Dim fsWashers As New ICAOStandard.FastenerStandards
@@ -208,10 +208,10 @@ Public Class Washer
         ' above.
         ResetPositionInfo()
 
-        Dim lngwasherSurfaceFinish As Short
+        Dim intWasherSurfaceFinish As Short
         ' The finish is worked out once from the material name and applied after the geometry in
         ' each case.
-        lngwasherSurfaceFinish = Utils.GetSurfaceFinishFromMaterialName(Me.Material)
+        intWasherSurfaceFinish = Utils.GetSurfaceFinishFromMaterialName(Me.Material)
 
         'retrieve values
         '
@@ -223,30 +223,28 @@ Public Class Washer
             '   PLAIN WASHER
             '
             Case Globals.ICAOWasherPlain
-                ' In every case, dblHeadHeight holds the outer diameter, dblSize the inner
-                ' diameter and dblShankLength the thickness. The dblWasher* variables hold the
-                ' same values in page units. ObjectType must be set before SetDimensionsTable, and
-                ' the table must be set before GetDimension.
+                ' The dblPage* variables hold the same values in page units. ObjectType must be set
+                ' before SetDimensionsTable, and the table must be set before GetDimension.
                 fsWashers.ObjectType = Globals.PLAIN_WASHER
 
                 'set the table for a plain washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
                 ' The naming call gets the thickness in inches, not page units, together with the
                 ' nominal size.
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, My.Resources.IDS_SN_WASHER_PLAIN, Metric)
-                Washers.CreatePlain(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, My.Resources.IDS_SN_WASHER_PLAIN, Metric)
+                Washers.CreatePlain(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
 
                 '
                 '   FLAT COUNTERSUNK WASHER
@@ -258,18 +256,18 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, My.Resources.IDS_SN_WASHER_CHAMFERED, Metric)
-                Washers.CreateChamfered(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, 30.0, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, My.Resources.IDS_SN_WASHER_CHAMFERED, Metric)
+                Washers.CreateChamfered(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, 30.0, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
 
                 '
                 '   SINGLE COIL WASHER
@@ -281,22 +279,22 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
 
                 ' A single coil washer counts as twice its table thickness for naming and lifting.
                 ' For example, a thickness of 0.0625 in gives 0.125 in the name and twice the
                 ' page-unit thickness in dblPositionHeight.
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength * 2, dblNominalSize, My.Resources.IDS_SN_WASHER_SINGLE_COIL, Metric)
-                Washers.CreateSingleCoil(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength * 2
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness * 2, dblNominalSize, My.Resources.IDS_SN_WASHER_SINGLE_COIL, Metric)
+                Washers.CreateSingleCoil(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness * 2
 
                 '
                 '   DOUBLE COIL WASHER
@@ -308,25 +306,25 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
                 ' For a double coil washer, AUX_VALUE, not thickness, drives both the name and
                 ' dblPositionHeight below.
-                dblShankDiameter = fsWashers.GetDimension(Globals.AUX_VALUE)
+                dblAuxValue = fsWashers.GetDimension(Globals.AUX_VALUE)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
-                dblWasherSize = Utils.InchesToPageUnits(dblShankDiameter)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
+                dblPageAuxValue = Utils.InchesToPageUnits(dblAuxValue)
 
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankDiameter, dblNominalSize, _
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblAuxValue, dblNominalSize, _
                     My.Resources.IDS_SN_WASHER_DOUBLE_COIL, Metric)
-                Washers.CreateDoubleCoil(objShape, dblWasherHeadHeight, dblWasherShankDiameter, _
-                dblWasherLength, dblWasherSize, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = Utils.InchesToPageUnits(dblShankDiameter)
+                Washers.CreateDoubleCoil(objShape, dblPageOuterDiameter, dblPageInnerDiameter, _
+                dblPageThickness, dblPageAuxValue, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = Utils.InchesToPageUnits(dblAuxValue)
 
                 '
                 '   ROUND TAPER WASHER
@@ -338,19 +336,19 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
 
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, My.Resources.IDS_SN_WASHER_ROUND_TAPER, Metric)
-                Washers.CreateRoundTaper(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, My.Resources.IDS_SN_WASHER_ROUND_TAPER, Metric)
+                Washers.CreateRoundTaper(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
 
                 '
                 '   EXTERNAL TEETH WASHER
@@ -362,19 +360,19 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
 
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, My.Resources.IDS_SN_WASHER_EXTERNAL_TEETH, Metric)
-                Washers.CreateExternalTeeth(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, My.Resources.IDS_SN_WASHER_EXTERNAL_TEETH, Metric)
+                Washers.CreateExternalTeeth(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
 
                 '
                 '   INTERNAL TEETH WASHER
@@ -386,19 +384,19 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
 
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, My.Resources.IDS_SN_WASHER_INTERANL_TEETH, Metric)
-                Washers.CreateInternalTeeth(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, My.Resources.IDS_SN_WASHER_INTERANL_TEETH, Metric)
+                Washers.CreateInternalTeeth(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
 
                 '
                 '   CRINKLE WASHER
@@ -410,20 +408,20 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
 
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, _
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, _
                     My.Resources.IDS_SN_WASHER_CRINKLE2, Metric)
-                Washers.CreateCrinkle(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                Washers.CreateCrinkle(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
                 '
                 '   SQUARE WASHER
                 '
@@ -434,20 +432,20 @@ Public Class Washer
                 fsWashers.SetDimensionsTable()
 
                 'get values in inches
-                dblHeadHeight = fsWashers.GetDimension(Globals.OUTER_DIA)
-                dblSize = fsWashers.GetDimension(Globals.INNER_DIA)
-                dblShankLength = fsWashers.GetDimension(Globals.THICKNESS)
+                dblOuterDiameter = fsWashers.GetDimension(Globals.OUTER_DIA)
+                dblInnerDiameter = fsWashers.GetDimension(Globals.INNER_DIA)
+                dblThickness = fsWashers.GetDimension(Globals.THICKNESS)
 
                 'convert to page units
-                dblWasherHeadHeight = Utils.InchesToPageUnits(dblHeadHeight)
-                dblWasherShankDiameter = Utils.InchesToPageUnits(dblSize)
-                dblWasherLength = Utils.InchesToPageUnits(dblShankLength)
+                dblPageOuterDiameter = Utils.InchesToPageUnits(dblOuterDiameter)
+                dblPageInnerDiameter = Utils.InchesToPageUnits(dblInnerDiameter)
+                dblPageThickness = Utils.InchesToPageUnits(dblThickness)
 
-                ICAOCommon.Shapes.SetNamingConvention(objShape, dblShankLength, dblNominalSize, My.Resources.IDS_SN_WASHER_SQUARE, Metric)
+                ICAOCommon.Shapes.SetNamingConvention(objShape, dblThickness, dblNominalSize, My.Resources.IDS_SN_WASHER_SQUARE, Metric)
 
-                Washers.CreateSquare(objShape, dblWasherHeadHeight, dblWasherShankDiameter, dblWasherLength, tWasherPosition)
-                Utils.SetSurfaceFinish(objShape, lngwasherSurfaceFinish)
-                dblPositionHeight = dblWasherLength
+                Washers.CreateSquare(objShape, dblPageOuterDiameter, dblPageInnerDiameter, dblPageThickness, tWasherPosition)
+                Utils.SetSurfaceFinish(objShape, intWasherSurfaceFinish)
+                dblPositionHeight = dblPageThickness
         End Select
         ' Must follow the Select so dblPositionHeight is set. If lngWasherType matches no case, no
         ' geometry, name or finish is applied, and dblPositionHeight keeps its previous value (0

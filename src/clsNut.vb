@@ -173,7 +173,7 @@ Imports ICAOStandard
 
     Public Sub CreateInPart(ByVal pPart As Object, ByRef dNutHeight As Double, ByVal bUsePosition As Boolean)
 
-        Dim dbltempheight As Double
+        Dim dblMinorDiameter As Double
         Dim dblTempCenterLayer As Double
         Dim dblCenterLayer As Double
         Dim oStandard As FastenerStandards
@@ -182,14 +182,14 @@ Imports ICAOStandard
         Dim dblThicknessOfNut As Double
         Dim dblHeightOfInsert As Double
         Dim dblBaseFlareAgainstStrut As Double
-        Dim dblBaseRadiousFlare As Double
+        Dim dblBaseRadiusFlare As Double
         Dim dblWidthAcrossCorners As Double
         Dim dblHeightOfCastleExtension As Double
         Dim dblHeightFromBottomWindForLegs As Double
         Dim dblSpacingBetweenCenterAndLegs As Double
-        Dim dblLengthOfMouse As Double
-        Dim dblWidthOfMouse As Double
-        Dim dblThicknessOfMouse As Double
+        Dim dblWingLength As Double
+        Dim dblWingWidth As Double
+        Dim dblWingThickness As Double
 
         'set the global position
         If bUsePosition Then
@@ -227,14 +227,14 @@ Imports ICAOStandard
         End Select
 
         'define the thread height
-        dbltempheight = dblNominalSize - ThreadHeight
-        dbltempheight = InchesToPageUnits(dbltempheight)
+        dblMinorDiameter = dblNominalSize - ThreadHeight
+        dblMinorDiameter = InchesToPageUnits(dblMinorDiameter)
 
         objPage = pPart.Page
         Call SetDisplayText(My.Resources.IDS_SB_CREATING_NUT)  'Creating nut
 
-        Dim aMaterial As Short
-        aMaterial = GetSurfaceFinishFromMaterialName(Material)
+        Dim intSurfaceFinish As Short
+        intSurfaceFinish = GetSurfaceFinishFromMaterialName(Material)
 
         ' An unmatched nut type builds no geometry. dblThicknessOfNut stays 0, so the returned
         ' height is 0, but the data and behavior are still stored.
@@ -252,7 +252,7 @@ Imports ICAOStandard
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_STANDARD, Metric)
 
-                CreateStandard(pPart, dNutWidth, dNutFaceWidth, dbltempheight, dblThreadsPerInch, tNutPosition, aMaterial)
+                CreateStandard(pPart, dNutWidth, dNutFaceWidth, dblMinorDiameter, dblThreadsPerInch, tNutPosition, intSurfaceFinish)
             Case Fastener.NutTypes.WasherFace  'Washer Face
                 oStandard.ObjectType = 2                            'fastener is a washer face Nut
                 oStandard.SetDimensionsTable()
@@ -270,7 +270,7 @@ Imports ICAOStandard
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_WASHER_FACE, Metric)
 
-                CreateWasherFace(pPart, dNutWidth, dNutFaceWidth, dbltempheight, dblThreadsPerInch, dblHeightOfInsert, tNutPosition, aMaterial)
+                CreateWasherFace(pPart, dNutWidth, dNutFaceWidth, dblMinorDiameter, dblThreadsPerInch, dblHeightOfInsert, tNutPosition, intSurfaceFinish)
             Case Fastener.NutTypes.InsertLocking   'Insert Locking - with washer face
                 oStandard.ObjectType = 3                            'fastener is a insert locking nut
                 oStandard.SetDimensionsTable()
@@ -288,8 +288,8 @@ Imports ICAOStandard
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_INSERT_LOCKING, Metric)
 
-                CreateInsertLocking(pPart, dNutWidth, dNutFaceWidth, dbltempheight, dblThreadsPerInch, _
-                                  dblHeightOfInsert, tNutPosition, aMaterial)
+                CreateInsertLocking(pPart, dNutWidth, dNutFaceWidth, dblMinorDiameter, dblThreadsPerInch, _
+                                  dblHeightOfInsert, tNutPosition, intSurfaceFinish)
             Case Fastener.NutTypes.SelfLocking    'Self Locking
                 oStandard.ObjectType = 4                            'fastener is a self locking Nut
                 oStandard.SetDimensionsTable()
@@ -303,15 +303,15 @@ Imports ICAOStandard
                 ' that. For example, a face of 0.4 gives a flare of 0.05, a radius of 0.0375 and a
                 ' thickness of 0.45.
                 dblBaseFlareAgainstStrut = 0.125 * dNutFaceWidth
-                dblBaseRadiousFlare = 0.75 * dblBaseFlareAgainstStrut
+                dblBaseRadiusFlare = 0.75 * dblBaseFlareAgainstStrut
 
                 dblThicknessOfNut = dNutFaceWidth + dblBaseFlareAgainstStrut
 
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_SELF_LOCKING, Metric)
 
-                CreateSelfLocking(pPart, dNutWidth, dNutFaceWidth, dbltempheight, dblThreadsPerInch, _
-                                dblBaseFlareAgainstStrut, dblBaseRadiousFlare, tNutPosition, aMaterial)
+                CreateSelfLocking(pPart, dNutWidth, dNutFaceWidth, dblMinorDiameter, dblThreadsPerInch, _
+                                dblBaseFlareAgainstStrut, dblBaseRadiusFlare, tNutPosition, intSurfaceFinish)
             Case Fastener.NutTypes.SQRNut  'Square
                 oStandard.ObjectType = 5                            'fastener is a square Nut
                 oStandard.SetDimensionsTable()
@@ -325,7 +325,7 @@ Imports ICAOStandard
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_SQUARE, Metric)
 
-                CreateSquare(pPart, dNutWidth, dNutFaceWidth, dbltempheight, dblThreadsPerInch, tNutPosition, aMaterial)
+                CreateSquare(pPart, dNutWidth, dNutFaceWidth, dblMinorDiameter, dblThreadsPerInch, tNutPosition, intSurfaceFinish)
 
             Case Fastener.NutTypes.SlottedCastle 'Slotted Castle
                 oStandard.ObjectType = 6                            'fastener is a castle Nut
@@ -346,8 +346,8 @@ Imports ICAOStandard
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_SLOTTED_CASTLE, Metric)
 
-                CreateSlottedCastle(pPart, dNutWidth, dNutFaceWidth, dbltempheight, dblThreadsPerInch, _
-                                                dblWidthAcrossCorners, dblHeightOfCastleExtension, tNutPosition, aMaterial)
+                CreateSlottedCastle(pPart, dNutWidth, dNutFaceWidth, dblMinorDiameter, dblThreadsPerInch, _
+                                                dblWidthAcrossCorners, dblHeightOfCastleExtension, tNutPosition, intSurfaceFinish)
 
             Case Fastener.NutTypes.DomeNut   'Dome
                 oStandard.ObjectType = 7                            'fastener is a dome Nut
@@ -371,32 +371,32 @@ Imports ICAOStandard
                 ' Set naming convention.
                 SetNamingConvention(pPart, dblTempCenterLayer, dblNominalSize, My.Resources.IDS_SN_NUT_DOME, Metric)
 
-                CreateDome(pPart, dNutWidth, dblTempCenterLayer, dNutFaceWidth, dbltempheight, _
-                    dblThreadsPerInch, dblCenterLayer, dblHeightFromBottomWindForLegs, tNutPosition, aMaterial)
+                CreateDome(pPart, dNutWidth, dblTempCenterLayer, dNutFaceWidth, dblMinorDiameter, _
+                    dblThreadsPerInch, dblCenterLayer, dblHeightFromBottomWindForLegs, tNutPosition, intSurfaceFinish)
 
             Case Fastener.NutTypes.Wing  'Wing
                 oStandard.ObjectType = 8                            'fastener is a wing Nut
                 oStandard.SetDimensionsTable()
                 ' The wing reads entries 9 to 14. Its thickness comes from the table (entry 14)
                 ' instead of being derived from the face width.
-                dblLengthOfMouse = oStandard.GetDimension(9)
+                dblWingLength = oStandard.GetDimension(9)
                 dNutFaceWidth = oStandard.GetDimension(10)
-                dblWidthOfMouse = oStandard.GetDimension(11)
+                dblWingWidth = oStandard.GetDimension(11)
                 dblSpacingBetweenCenterAndLegs = oStandard.GetDimension(12)
-                dblThicknessOfMouse = oStandard.GetDimension(13)
+                dblWingThickness = oStandard.GetDimension(13)
                 dblThicknessOfNut = oStandard.GetDimension(14)
 
-                dblLengthOfMouse = InchesToPageUnits(dblLengthOfMouse)
+                dblWingLength = InchesToPageUnits(dblWingLength)
                 dNutFaceWidth = InchesToPageUnits(dNutFaceWidth)
-                dblWidthOfMouse = InchesToPageUnits(dblWidthOfMouse)
+                dblWingWidth = InchesToPageUnits(dblWingWidth)
                 dblSpacingBetweenCenterAndLegs = InchesToPageUnits(dblSpacingBetweenCenterAndLegs)
-                dblThicknessOfMouse = InchesToPageUnits(dblThicknessOfMouse)
+                dblWingThickness = InchesToPageUnits(dblWingThickness)
                 dblThicknessOfNut = InchesToPageUnits(dblThicknessOfNut)
                 ' Set naming convention.
                 SetNamingConvention(pPart, dNutFaceWidth, dblNominalSize, My.Resources.IDS_SN_NUT_WING, Metric)
 
-                CreateWing(pPart, dblLengthOfMouse, dNutFaceWidth, dblWidthOfMouse, dblSpacingBetweenCenterAndLegs, _
-                            dblThicknessOfMouse, dblThicknessOfNut, dbltempheight, dblThreadsPerInch, tNutPosition, aMaterial)
+                CreateWing(pPart, dblWingLength, dNutFaceWidth, dblWingWidth, dblSpacingBetweenCenterAndLegs, _
+                            dblWingThickness, dblThicknessOfNut, dblMinorDiameter, dblThreadsPerInch, tNutPosition, intSurfaceFinish)
 
         End Select
 
@@ -532,7 +532,7 @@ Imports ICAOStandard
     End Sub
 
     Public Function GetNutData(ByVal objShape As Object) As Boolean
-        Dim intVarCount As Integer = 0
+        Dim intVersion As Integer = 0
         Dim varUnitFlags As Object
         Dim objCompVars As Object
         Dim objCompPosVars As Object
@@ -547,11 +547,11 @@ Imports ICAOStandard
             objCompVars = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Item(1)
 
             'to determine the version
-            intVarCount = CInt(objCompVars.Variable(1, 0S).Value)
+            intVersion = CInt(objCompVars.Variable(1, 0S).Value)
 
             ' A record with a lower marker is refused. The method returns False and changes none
             ' of the nut's fields, and objNut is not set.
-            If intVarCount >= 312 Then
+            If intVersion >= 312 Then
 
                 objNut = objShape
 
@@ -596,13 +596,13 @@ Imports ICAOStandard
 
             ' Records below 314 do not carry transfer flags, so m_lDwgTransferFlags keeps whatever
             ' value it already had instead of being reset.
-            If GetNutData And intVarCount >= 314 Then
+            If GetNutData And intVersion >= 314 Then
 
                 m_lDwgTransferFlags = objCompVars.Variable(1, 6S).Value
 
             End If
 
-            If GetNutData And intVarCount >= 315 Then
+            If GetNutData And intVersion >= 315 Then
 
                 m_szThreadDesignation = objCompVars.Variable(2, 7S).Value
 
