@@ -254,13 +254,13 @@ Imports ZenraRa.Fastener
         ' When there is an assembly, it also gets the full settings (tagged as a parent) and the
         ' behavior, so editing can start from it. A lone part gets ID "0".
         If 9 <> lngNut Or 10 <> lngWasher Then
-            StoreVariable(objTopBolt, 11, Str(lngUniqueID))
-            StoreVariable(objBoltPart, 11, Str(lngUniqueID))
+            StoreVariable(objTopBolt, VAR_UNIQUE_ID, Str(lngUniqueID))
+            StoreVariable(objBoltPart, VAR_UNIQUE_ID, Str(lngUniqueID))
 
             SetBoltData(objTopBolt, True)
             SetBehavior(objTopBolt, ClassID)
         Else
-            StoreVariable(objBoltPart, 11, "0")
+            StoreVariable(objBoltPart, VAR_UNIQUE_ID, "0")
         End If
 
         SetBehavior(objBoltPart, ClassID)
@@ -314,7 +314,7 @@ Imports ZenraRa.Fastener
         objNut.ThreadCallout = ThreadCallout
 
         ' Marks the nut with the shared assembly ID.
-        StoreVariable(objNut.Create(objParent, dblNutHeight), 11, Str(lngUniqueID))
+        StoreVariable(objNut.Create(objParent, dblNutHeight), VAR_UNIQUE_ID, Str(lngUniqueID))
         CreateNut = dblNutHeight
     End Function
     Private Sub CreateWasher(ByVal objParent As Object, ByVal dblNutHeight As Double, ByVal lngUniqueID As Integer)
@@ -341,7 +341,7 @@ Imports ZenraRa.Fastener
         objWasher.Metric = Metric
         objWasher.Material = strMaterialName
 
-        StoreVariable(objWasher.Create(objParent), 11, Str(lngUniqueID))
+        StoreVariable(objWasher.Create(objParent), VAR_UNIQUE_ID, Str(lngUniqueID))
     End Sub
     Private Sub CreateBody(objParent As Object, ByRef tOrigin As typShapeOrientation)
         Dim dblThreadLength As Double
@@ -401,7 +401,7 @@ Imports ZenraRa.Fastener
             If BodyType <> BoltBodyTypes.Standard Then
                 pLine.AddLineTo(dblNominalDiameter / 2, -dblPageLength)
             Else
-                pLine.AddLineTo((dblNominalDiameter / 2) * 0.9995, -dblPageLength) 'Slight angle to faciltate final assembly assignment
+                pLine.AddLineTo((dblNominalDiameter / 2) * THREAD_SURFACE_TAPER, -dblPageLength) 'Slight angle to faciltate final assembly assignment
             End If
             pLine.AddLineTo(0, -dblPageLength)
             pLine.AddLineTo(0, 0)
@@ -411,7 +411,7 @@ Imports ZenraRa.Fastener
             If BodyType <> BoltBodyTypes.Standard Then
                 pLine.AddLineTo(dblNominalDiameter / 2, -dblPageLength)
             Else
-                pLine.AddLineTo((dblNominalDiameter / 2) * 0.9995, -dblPageLength) 'Slight angle to faciltate final assembly assignment
+                pLine.AddLineTo((dblNominalDiameter / 2) * THREAD_SURFACE_TAPER, -dblPageLength) 'Slight angle to faciltate final assembly assignment
             End If
             pLine.AddLineTo(0, -dblPageLength)
             pLine.AddLineTo(0, 0)
@@ -611,13 +611,13 @@ Imports ZenraRa.Fastener
             pImages = pImagePoint.SurfaceFinish(dblXPoint, dblYPoint, dblZPoint, 1, 1, 0)
 
             If Err.Number = 0 Then
-                pImages.TextureFile = GetThreadPath() & "\3iaoftt.jpg"
+                pImages.TextureFile = GetThreadPath() & "\" & FILE_THREAD_TEXTURE
                 pImages.ProjectionType(1) = CType(3, EyeTextureProjectionTypes)
                 pImages.VerticalRatio(1) = 1
                 pImages.HorizontalRatio(1) = 1
                 ' The width is the circumference, π × d. For example, 0.25 in gives about 0.785 in
                 ' before unit conversion.
-                pImages.ProjectionWidth(1) = 3.14159265358979 * InchesToPageUnits(dblNominalSize)
+                pImages.ProjectionWidth(1) = PI * InchesToPageUnits(dblNominalSize)
                 ' The image spans 6.25 pitches. For example, at 18 threads per inch this is
                 ' 6.25/18 ≈ 0.347 in.
                 pImages.ProjectionHeight(1) = InchesToPageUnits(6.25 / dblThreadsPerInch)

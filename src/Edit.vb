@@ -120,7 +120,7 @@ Module Edit
         If ((lngOrder >= 112) And (lngOrder < 1112)) Then
             'Catalog item
             ' Determine if we are working with a version of V4 software
-            lngCatalogOrder = objVarGroup.Variable(1, 11S).Value
+            lngCatalogOrder = objVarGroup.Variable(1, VAR_UNIQUE_ID).Value
 
             ' Variable (1, 11) holds the catalog order that ties the bolt to its assembly; zero
             ' means the bolt stands alone.
@@ -145,17 +145,17 @@ Module Edit
                 ' path.
                 If objParentShape.Components(EyeShapeComponentTypes.eyeVariableGroup).Count = 0 Then
                     'Simplified cataloging
-                    objVarGroup.Variable(1, 11S).Value = 0
+                    objVarGroup.Variable(1, VAR_UNIQUE_ID).Value = 0
                     blnUseOldCode = False
                     objDropParent = objParentShape
                     Call icBolt.GetBoltData(objBolt)
                     Call SetShapePosition(tBoltPosition, icBolt)
                 Else
-                    intOrder = objParentShape.Components(EyeShapeComponentTypes.eyeVariableGroup).Item(1).Variable(1, 11S).Value
+                    intOrder = objParentShape.Components(EyeShapeComponentTypes.eyeVariableGroup).Item(1).Variable(1, VAR_UNIQUE_ID).Value
                     ' The bolt only counts as part of the parent's assembly when both carry the
                     ' same catalog order; on a mismatch the link is cleared the same way.
                     If intOrder <> lngCatalogOrder Then
-                        objVarGroup.Variable(1, 11S).Value = 0
+                        objVarGroup.Variable(1, VAR_UNIQUE_ID).Value = 0
                         blnUseOldCode = False
                         objDropParent = objParentShape
                         Call icBolt.GetBoltData(objBolt)
@@ -174,7 +174,7 @@ Module Edit
             objParentShape = objBolt
             objEditFastener = objBolt
             objDropParent = objParentShape
-            intOrder = objVarGroup.Variable(1, 11S).Value
+            intOrder = objVarGroup.Variable(1, VAR_UNIQUE_ID).Value
             blnUseOldCode = True
             typGetFastenerDataCatalog = GetFastener(objParentShape, intOrder, FASTENER_BOLT)
             ' blnEditValid is the only failure signal; DispatchEditProcess still goes on to show
@@ -637,7 +637,7 @@ Module Edit
 
             If objTmpShape.Components(EyeShapeComponentTypes.eyeVariableGroup).Count <> 0 Then
 
-                lngTmpUniqueID = objTmpShape.Components(EyeShapeComponentTypes.eyeVariableGroup).Item(1).Variable(1, 11S).Value
+                lngTmpUniqueID = objTmpShape.Components(EyeShapeComponentTypes.eyeVariableGroup).Item(1).Variable(1, VAR_UNIQUE_ID).Value
 
                 ' A matchup of the UniqueID
                 ' Locates the correct shape

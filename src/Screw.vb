@@ -291,7 +291,7 @@ Public Class Screw
         Else
             ' For a Standard body the threaded edge is drawn 0.05% inside the given radius, so a
             ' nominal radius of 0.125 becomes 0.1249375. Other body types use the exact radius.
-            pPathSC.AddLineTo(X * 0.9995, Y)
+            pPathSC.AddLineTo(X * THREAD_SURFACE_TAPER, Y)
         End If
     End Sub
 
@@ -437,12 +437,12 @@ Public Class Screw
                 '  / 
                 '-´
                 ' 
-                dblPointRadius = 1.25 * (dblNominalSizeIn * 0.9995)
+                dblPointRadius = 1.25 * (dblNominalSizeIn * THREAD_SURFACE_TAPER)
                 ' The round point is an arc of radius R = 1.25 × d′, with d′ = 0.9995 × nominal
                 ' size, cutting a chord of d′. The offset is its sagitta, R - √(R² - (d′/2)²). For
                 ' d = 0.25 in page units of inches, R = 0.3123, the half chord is 0.1249 and the
                 ' offset is 0.0261.
-                dblCentroidOffset = dblPointRadius - System.Math.Pow(System.Math.Pow(dblPointRadius, 2) - System.Math.Pow((dblNominalSizeIn * 0.9995) / 2, 2), 0.5)
+                dblCentroidOffset = dblPointRadius - System.Math.Pow(System.Math.Pow(dblPointRadius, 2) - System.Math.Pow((dblNominalSizeIn * THREAD_SURFACE_TAPER) / 2, 2), 0.5)
                 dblEllipticalRatio = GetEllipticalRatio(dblCentroidOffset, dblNominalSizeIn / 2)
 
                 DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2, dblCentroidOffset - dblScrewLengthIn)
@@ -484,7 +484,7 @@ Public Class Screw
                 '         `.__      `12
                 '       13   `-.__  /
 
-                dblConeHeight = dblNominalSizeIn / 2 * 0.9995
+                dblConeHeight = dblNominalSizeIn / 2 * THREAD_SURFACE_TAPER
 
                 DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2, dblConeHeight - dblScrewLengthIn)
                 profileArcs.AddLineTo(0, -dblScrewLengthIn)
@@ -1187,7 +1187,7 @@ Public Class Screw
             texture = Part.SurfaceFinish(dblXPoint, dblYPoint, dblZPoint, 1, 1, 0)
 
             If (Err.Number = 0) Then
-                texture.TextureFile = GetThreadPath() & "\3iaoftt.jpg"
+                texture.TextureFile = GetThreadPath() & "\" & FILE_THREAD_TEXTURE
 
                 texture.ProjectionType(Wrapped) = EyeTexProjExtCylinder
 
@@ -1197,7 +1197,7 @@ Public Class Screw
                 ' A projection width equal to the circumference π × d wraps the thread image once
                 ' around the body. Projection height is 6.25 thread pitches, which is 0.347 at 18
                 ' TPI, before conversion to page units.
-                texture.ProjectionWidth(Wrapped) = 3.14159265358979 * InchesToPageUnits(dblNominalSize)
+                texture.ProjectionWidth(Wrapped) = PI * InchesToPageUnits(dblNominalSize)
                 texture.ProjectionHeight(Wrapped) = InchesToPageUnits(6.25 / dblThreadsPerInch)
 
                 Call texture.SetUpDirection(Wrapped, dblNormalXVector, dblNormalYVector, dblNormalZVector)
@@ -1458,13 +1458,13 @@ Public Class Screw
                 PointLength = ThreadHeight / 4
             Case PointTypes.Cone
                 ' This matches the cone height in CreateBody: at d = 0.25 the cone is 0.1249 long.
-                PointLength = NominalSize / 2 * 0.9995
+                PointLength = NominalSize / 2 * THREAD_SURFACE_TAPER
             Case PointTypes.Round
-                PointLength = 1.25 * (NominalSize * 0.9995)
+                PointLength = 1.25 * (NominalSize * THREAD_SURFACE_TAPER)
                 ' This is the same centroid-offset formula CreateBody uses for the round point,
                 ' kept in inches here. Both must change together or the projected thread length
                 ' will not match the model.
-                PointLength = PointLength - System.Math.Pow(System.Math.Pow(PointLength, 2) - System.Math.Pow((NominalSize * 0.9995) / 2, 2), 0.5)
+                PointLength = PointLength - System.Math.Pow(System.Math.Pow(PointLength, 2) - System.Math.Pow((NominalSize * THREAD_SURFACE_TAPER) / 2, 2), 0.5)
             Case PointTypes.SelfTapping
                 ' 1.2217... rad is 70°, the same tan(90° - 40°/2) that CreateBody uses for the
                 ' self-tapping tip. The two values must stay equal.

@@ -468,7 +468,7 @@ Module UIHelper
             ' The ID must be read before DeleteShape removes the washer. It is stored on the new
             ' washer. When not editing, it stays 0 and is stored as " 0", because Str pads
             ' positive numbers with a leading space.
-            dblCurrentVariableID = GetVariable(objEditFastener, FIELD_WASHER_NSIZE)
+            dblCurrentVariableID = GetVariable(objEditFastener, VAR_UNIQUE_ID)
             DeleteShape(objEditFastener)
         End If
 
@@ -497,7 +497,7 @@ Module UIHelper
         End Select
         rWasher.Material = GetMaterial()
 
-        StoreVariable(rWasher.Create(objDropParent), FIELD_WASHER_NSIZE, Str(dblCurrentVariableID))
+        StoreVariable(rWasher.Create(objDropParent), VAR_UNIQUE_ID, Str(dblCurrentVariableID))
     End Sub
 
     ''' <summary>
@@ -676,7 +676,7 @@ Module UIHelper
                 If Not OriginalBoltData.lngNut = CurrentBoltData.lngNut Or Not OriginalBoltData.dblThreadsPerInch = CurrentBoltData.dblThreadsPerInch Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Then
 
                     'Get the original ID
-                    dblUniqueID = GetVariable(objEditNut, FIELD_WASHER_NSIZE)
+                    dblUniqueID = GetVariable(objEditNut, VAR_UNIQUE_ID)
 
                     'Delete all the children of the original nut, but only delete the nut
                     'if the user chose not to have a nut
@@ -758,7 +758,7 @@ Module UIHelper
                     ' parent's stored ID is used to look up the existing fastener part, which
                     ' receives the nut type below.
                     objParent = objDropParent
-                    dblUniqueID = GetVariable(objParent, FIELD_WASHER_NSIZE)
+                    dblUniqueID = GetVariable(objParent, VAR_UNIQUE_ID)
                     TypeData = GetFastener(objParent, dblUniqueID, 0)
 
                     If TypeData.blnShapeFound Then objBoltPart = TypeData.objShape
@@ -799,13 +799,13 @@ Module UIHelper
                     rNut.ThreadCallout = CurrentBoltData.szCallout
                     rNut.TransferToDrawingFlags = CurrentBoltData.lDwgTransferFlags
                     objNut = rNut.Create(objParent, dblNutVariableID)
-                    objNut.Rotate(CType(2, IronCADCOMInterop.EyePositionAndAnchorComponentVariables), 3.14159265358979)              'Nut part is offset
+                    objNut.Rotate(CType(2, IronCADCOMInterop.EyePositionAndAnchorComponentVariables), PI)              'Nut part is offset
                     ' Variable key 3 holds the nut type, on the fastener part and also on the
                     ' parent when a part was found. The new nut gets the ID under
-                    ' FIELD_WASHER_NSIZE.
+                    ' VAR_UNIQUE_ID.
                     StoreVariable(objBoltPart, 3, Str(CurrentBoltData.lngNut))
                     If TypeData.blnShapeFound Then StoreVariable(objParent, 3, Str(CurrentBoltData.lngNut))
-                    StoreVariable(objNut, FIELD_WASHER_NSIZE, Str(dblUniqueID))
+                    StoreVariable(objNut, VAR_UNIQUE_ID, Str(dblUniqueID))
                 End If
 
             End If
@@ -820,7 +820,7 @@ Module UIHelper
                 If Not OriginalBoltData.lngWasher = CurrentBoltData.lngWasher Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Then
 
                     'Get the original ID
-                    dblUniqueID = GetVariable(objEditWasher, FIELD_WASHER_NSIZE)
+                    dblUniqueID = GetVariable(objEditWasher, VAR_UNIQUE_ID)
 
                     'Delete the original washer
                     DeleteShape(objEditWasher)
@@ -850,7 +850,7 @@ Module UIHelper
                         ' below moves objEditWasher.
                         objEditWasher = objWasher
 
-                        StoreVariable(objWasher, FIELD_WASHER_NSIZE, Str(dblUniqueID))
+                        StoreVariable(objWasher, VAR_UNIQUE_ID, Str(dblUniqueID))
                     End If
                 End If
 
@@ -882,7 +882,7 @@ Module UIHelper
                 If CurrentBoltData.lngWasher <> Fastener.WasherTypes.NoWasher Then
 
                     objParent = objDropParent
-                    dblUniqueID = GetVariable(objParent, FIELD_WASHER_NSIZE)
+                    dblUniqueID = GetVariable(objParent, VAR_UNIQUE_ID)
                     TypeData = GetFastener(objParent, dblUniqueID, 0)
 
                     If TypeData.blnShapeFound Then objBoltPart = TypeData.objShape
@@ -927,13 +927,13 @@ Module UIHelper
                     rWasher.PositionAtTop = True                  'Needed to put the nut above the washer
                     rWasher.Material = GetMaterial()
                     objWasher = rWasher.Create(objDropParent)
-                    objWasher.Rotate(CType(2, IronCADCOMInterop.EyePositionAndAnchorComponentVariables), 3.14159265358979)                       'washer part is offset
+                    objWasher.Rotate(CType(2, IronCADCOMInterop.EyePositionAndAnchorComponentVariables), PI)                       'washer part is offset
 
                     ' Variable key 4 holds the washer type, stored the same way as the nut type
                     ' under key 3.
                     StoreVariable(objBoltPart, 4, Str(CurrentBoltData.lngWasher))
                     If TypeData.blnShapeFound Then StoreVariable(objParent, 4, Str(CurrentBoltData.lngWasher))
-                    StoreVariable(objWasher, FIELD_WASHER_NSIZE, Str(dblUniqueID))
+                    StoreVariable(objWasher, VAR_UNIQUE_ID, Str(dblUniqueID))
                 End If
 
             End If
@@ -943,7 +943,7 @@ Module UIHelper
             If Not OriginalBoltData.blnStandard = CurrentBoltData.blnStandard Or Not OriginalBoltData.dblBodyDiameter = CurrentBoltData.dblBodyDiameter Or Not OriginalBoltData.dblLength = CurrentBoltData.dblLength Or Not OriginalBoltData.dblNominalSize = CurrentBoltData.dblNominalSize Or Not OriginalBoltData.dblThreadsPerInch = CurrentBoltData.dblThreadsPerInch Or Not OriginalBoltData.dblOverrideThreadLength = CurrentBoltData.dblOverrideThreadLength Or Not OriginalBoltData.lngBodyType = CurrentBoltData.lngBodyType Or Not OriginalBoltData.lngHeadType = CurrentBoltData.lngHeadType Or Not OriginalBoltData.strMaterial = CurrentBoltData.strMaterial Or Not OriginalBoltData.szCallout = CurrentBoltData.szCallout Or Not OriginalBoltData.lDwgTransferFlags = CurrentBoltData.lDwgTransferFlags Then
 
                 'Get the original variable ID
-                dblUniqueID = GetVariable(objEditBolt, FIELD_WASHER_NSIZE)
+                dblUniqueID = GetVariable(objEditBolt, VAR_UNIQUE_ID)
 
                 'Delete all the children of the original bolt
                 RemoveAllChildShapes(objEditBolt)
@@ -1018,7 +1018,7 @@ Module UIHelper
                     rBolt.SaveBoltData(objParent, True)
                 End If
 
-                StoreVariable(objBolt, FIELD_WASHER_NSIZE, Str(dblUniqueID))
+                StoreVariable(objBolt, VAR_UNIQUE_ID, Str(dblUniqueID))
 
             End If
         Else
