@@ -721,9 +721,9 @@ Imports ZenraRa.Fastener
         If blnParent Then
             ' GetBoltData only loads fields whose tag threshold this value meets. A new field
             ' therefore needs a higher tag here and a matching check there.
-            pSet.Variable(1, 0S).Value = 1116
+            pSet.Variable(1, 0S).Value = VERSION_BOLT_PARENT_CURRENT
         Else
-            pSet.Variable(1, 0S).Value = 116S
+            pSet.Variable(1, 0S).Value = VERSION_BOLT_CURRENT
         End If
 
         pSet.Variable(1, 1S).Value = lngHeadType
@@ -776,7 +776,7 @@ Imports ZenraRa.Fastener
 
             lngVersion = pSet.Variable(1, 0S).Value
 
-            If lngVersion >= 112 Or lngVersion >= 1112 Then
+            If lngVersion >= VERSION_BOLT_ORIGINAL Or lngVersion >= VERSION_BOLT_PARENT_ORIGINAL Then
                 objBolt = objShape
                 lngHeadType = pSet.Variable(1, 1S).Value
                 lngBodyType = pSet.Variable(1, 2S).Value
@@ -823,7 +823,7 @@ Imports ZenraRa.Fastener
             End If
 
             ' Data tagged below 113 that has a standard body is loaded as a shoulder body.
-            If blnReturn And lngVersion < 113 Then
+            If blnReturn And lngVersion < VERSION_BOLT_COSMETIC_THREAD Then
                 If BodyType = BoltBodyTypes.Standard Then
                     BodyType = BoltBodyTypes.Shoulder
                 End If
@@ -831,15 +831,15 @@ Imports ZenraRa.Fastener
 
             ' Drawing flags, the thread callout and the override length exist only from tags 114,
             ' 115 and 116 onward. Older data keeps the current values.
-            If blnReturn And lngVersion >= 114 Then
+            If blnReturn And lngVersion >= VERSION_BOLT_TRANSFER_BITS Then
                 m_lDwgTransferFlags = pSet.Variable(1, 13S).Value
             End If
 
-            If blnReturn And lngVersion >= 115 Then
+            If blnReturn And lngVersion >= VERSION_BOLT_CALLOUT Then
                 m_szThreadDesignation = pSet.Variable(2, 14S).Value
             End If
 
-            If blnReturn And lngVersion >= 116 Then
+            If blnReturn And lngVersion >= VERSION_BOLT_THREAD_LENGTH Then
                 dblOverrideThreadLength = pSet.Variable(1, 15S).Value
             End If
         Else

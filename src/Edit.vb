@@ -117,7 +117,7 @@ Module Edit
         ' stays False and objParentShape is not set here; the bolt edited is the one clicked.
         objEditFastener = objBolt
         objEditBolt = objBolt
-        If ((lngOrder >= 112) And (lngOrder < 1112)) Then
+        If ((lngOrder >= VERSION_BOLT_ORIGINAL) And (lngOrder < VERSION_BOLT_PARENT_ORIGINAL)) Then
             'Catalog item
             ' Determine if we are working with a version of V4 software
             lngCatalogOrder = objVarGroup.Variable(1, VAR_UNIQUE_ID).Value
@@ -167,7 +167,7 @@ Module Edit
                     End If
                 End If
             End If
-        ElseIf (lngOrder >= 1112) Then
+        ElseIf (lngOrder >= VERSION_BOLT_PARENT_ORIGINAL) Then
             ' Newer style: the bolt part lives inside this shape's history and is found by the
             ' catalog order, so position and objEditBolt come from that inner shape while sizes
             ' are still read from objBolt.

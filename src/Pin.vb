@@ -280,7 +280,7 @@ Imports ZenraRa.Utils
 		
         ' A value of 512 in slot (1,0) marks the shape as a pin. GetPinData ignores any shape
         ' whose value there is below 512.
-        objPinComp.Variable(1, 0S).Value = 512S
+        objPinComp.Variable(1, 0S).Value = VERSION_PIN_CURRENT
         objPinComp.Variable(1, 1S).Value = lngPinType
         objPinComp.Variable(1, 3S).Value = dblNominalSize
         objPinComp.Variable(1, 2S).Value = dblLength
@@ -305,7 +305,7 @@ Imports ZenraRa.Utils
 			objPinComp = objShape.Components(EyeShapeComponentTypes.eyeUserDefinedComponent).Item(1)
             ' Does nothing unless the first user defined component carries the pin marker. A shape
             ' without one keeps all current field values.
-            If CInt(objPinComp.Variable(1, 0S).Value) >= 512 Then
+            If CInt(objPinComp.Variable(1, 0S).Value) >= VERSION_PIN_ORIGINAL Then
                 objPin = objShape
                 lngPinType = objPinComp.Variable(1, 1S).Value
                 dblNominalSize = objPinComp.Variable(1, 3S).Value

@@ -257,7 +257,7 @@ Imports ICAOStandard.Globals_Renamed
         End If
 
         'Specify the ICAO Ring attributes for storage.
-        eyeRing.Variable(FastenerHeader, eyeClassID).Value = CType(612, Short)
+        eyeRing.Variable(FastenerHeader, eyeClassID).Value = VERSION_RING_CURRENT
         eyeRing.Variable(FastenerHeader, RingCode).Value = lngRingType
         ' ExtDiam holds the housing diameter and IntDiam holds the shaft diameter. GetRingData
         ' reads them back in the same pairing.
@@ -288,7 +288,7 @@ Imports ICAOStandard.Globals_Renamed
 
         eyeRing = objShape.Components(eyeFastenerModelComponent).Item(1)
 
-        If CType(eyeRing.Variable(FastenerHeader, eyeClassID).Value, Integer) < 612 Then
+        If CType(eyeRing.Variable(FastenerHeader, eyeClassID).Value, Integer) < VERSION_RING_ORIGINAL Then
             Exit Sub
         End If
 

@@ -1307,7 +1307,7 @@ Public Class Screw
             ' every field at its earlier value. The later blocks read only fields that exist from
             ' the version named in each test, so older shapes keep defaults for transfer flags,
             ' callout and override length.
-            If lngVersionNumber >= 212 Then
+            If lngVersionNumber >= VERSION_SCREW_ORIGINAL Then
                 objScrew = objShape
 
                 lngHeadType = Part.Variable(1, UDScrewHeadType).Value
@@ -1350,7 +1350,7 @@ Public Class Screw
             ' For version prior to 213 must change screw body to shoulder
             ' to maintain consistent graphical appearance
             '
-            If GetScrewData = True And lngVersionNumber < 213 Then
+            If GetScrewData = True And lngVersionNumber < VERSION_SCREW_COSMETIC_THREAD Then
                 ' Only a Standard body is switched to Shoulder when loading shapes older than 213.
                 ' Other body types keep their stored value.
                 If BodyType = ScrewBodyTypes.Standard Then
@@ -1361,15 +1361,15 @@ Public Class Screw
             '
             ' Get transfer flags if version number is greater than 213
             '
-            If GetScrewData = True And lngVersionNumber >= 214 Then
+            If GetScrewData = True And lngVersionNumber >= VERSION_SCREW_TRANSFER_BITS Then
                 m_lDwgTransferFlags = Part.Variable(1, UDScrewTransferFlags).Value
             End If
 
-            If GetScrewData = True And lngVersionNumber >= 215 Then
+            If GetScrewData = True And lngVersionNumber >= VERSION_SCREW_CALLOUT Then
                 m_szThreadDesignation = Part.Variable(2, UDScrewThreadCallout).Value
             End If
 
-            If GetScrewData = True And lngVersionNumber >= 216 Then
+            If GetScrewData = True And lngVersionNumber >= VERSION_SCREW_THREAD_LENGTH Then
                 dblOverrideThreadLength = Part.Variable(1, UDOverrideThreadLength).Value
             End If
         Else

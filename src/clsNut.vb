@@ -510,7 +510,7 @@ Imports ICAOStandard
         ' least 312, the transfer flags only from 314, and the thread designation only from 315.
         ' If fields are added, raise this value and gate the new reads the same way, or older
         ' parts will stop reading back.
-        objCompVars.Variable(1, 0S).Value = 316S
+        objCompVars.Variable(1, 0S).Value = VERSION_NUT_CURRENT
         objCompVars.Variable(1, 1S).Value = lngNutType
         objCompVars.Variable(1, 2S).Value = lngNutSize
         objCompVars.Variable(1, 3S).Value = dblNominalSize
@@ -551,7 +551,7 @@ Imports ICAOStandard
 
             ' A record with a lower marker is refused. The method returns False and changes none
             ' of the nut's fields, and objNut is not set.
-            If intVersion >= 312 Then
+            If intVersion >= VERSION_NUT_ORIGINAL Then
 
                 objNut = objShape
 
@@ -596,13 +596,13 @@ Imports ICAOStandard
 
             ' Records below 314 do not carry transfer flags, so m_lDwgTransferFlags keeps whatever
             ' value it already had instead of being reset.
-            If GetNutData And intVersion >= 314 Then
+            If GetNutData And intVersion >= VERSION_NUT_TRANSFER_BITS Then
 
                 m_lDwgTransferFlags = objCompVars.Variable(1, 6S).Value
 
             End If
 
-            If GetNutData And intVersion >= 315 Then
+            If GetNutData And intVersion >= VERSION_NUT_CALLOUT Then
 
                 m_szThreadDesignation = objCompVars.Variable(2, 7S).Value
 
