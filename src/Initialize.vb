@@ -124,32 +124,32 @@ Module Initialize
             'For Bolts
             CurrentBoltData.dblNominalSize = dblDiameter
             g_pDlgInstance.cboBParamNSize.Text = CStr(dblDiameter)
-            g_pDlgInstance.SetFieldValue(1, dblDiameter)
+            g_pDlgInstance.SetFieldValue(FIELD_BOLT_NSIZE, dblDiameter)
 
             'For Nuts
             CurrentNutData.dblNominalSize = dblNut
             g_pDlgInstance.cboNSizeNSize.Text = CStr(dblNut)
-            g_pDlgInstance.SetFieldValue(9, dblNut)
+            g_pDlgInstance.SetFieldValue(FIELD_NUT_NSIZE, dblNut)
 
             'For Washers
             CurrentWasherData.dblNominalSize = dblNut
             g_pDlgInstance.cboWSizeNSize.Text = CStr(dblNut)
-            g_pDlgInstance.SetFieldValue(11, dblNut)
+            g_pDlgInstance.SetFieldValue(FIELD_WASHER_NSIZE, dblNut)
 
             'For Pins
             CurrentPinData.dblNominalSize = dblDiameter
             g_pDlgInstance.cboPSizeNSize.Text = CStr(dblDiameter)
-            g_pDlgInstance.SetFieldValue(12, dblDiameter)
+            g_pDlgInstance.SetFieldValue(FIELD_PIN_NSIZE, dblDiameter)
 
             'For Rings
             CurrentRingData.dblShaftDiameter = dblNut
             g_pDlgInstance.cboRSizeShaftDiameter.Text = CStr(dblNut)
-            g_pDlgInstance.SetFieldValue(14, dblNut)
+            g_pDlgInstance.SetFieldValue(FIELD_RING_SHAFT_DIAMETER, dblNut)
 
             'For Screws
             CurrentScrewData.dblNominalSize = dblDiameter
             g_pDlgInstance.cboSParamNSize.Text = CStr(dblDiameter)
-            g_pDlgInstance.SetFieldValue(5, dblDiameter)
+            g_pDlgInstance.SetFieldValue(FIELD_SCREW_NSIZE, dblDiameter)
 
             If bOnFastener Then
                 ' The tab control is switched only in EditMode 0. SelectedTab and the nut type

@@ -156,24 +156,24 @@ Partial Friend Class UIForm
         ' Square is at index 4 and slotted castle at 5 in this list. The nut-type buttons above
         ' are in a different order, so index-to-type mapping for the added nut cannot be shared
         ' with those buttons.
-        cboBParamAddNut.Items(0) = My.Resources.IDS_DG_NUTS_OPT_STANDARD
-        cboBParamAddNut.Items(1) = My.Resources.IDS_DG_NUTS_OPT_WASHER_FACE
-        cboBParamAddNut.Items(2) = My.Resources.IDS_DG_NUTS_OPT_INSERT_LOCKING
-        cboBParamAddNut.Items(3) = My.Resources.IDS_DG_NUTS_OPT_SELF_LOCKING
-        cboBParamAddNut.Items(4) = My.Resources.IDS_DG_NUTS_OPT_SQUARE
-        cboBParamAddNut.Items(5) = My.Resources.IDS_DG_NUTS_OPT_SLOTTED_CASTLE
-        cboBParamAddNut.Items(6) = My.Resources.IDS_DG_NUTS_OPT_DOME
-        cboBParamAddNut.Items(7) = My.Resources.IDS_DG_NUTS_OPT_WING
+        cboBParamAddNut.Items(INDEX_BN_STANDARD) = My.Resources.IDS_DG_NUTS_OPT_STANDARD
+        cboBParamAddNut.Items(INDEX_BN_WASHER_FACE) = My.Resources.IDS_DG_NUTS_OPT_WASHER_FACE
+        cboBParamAddNut.Items(INDEX_BN_INSERT_LOCKING) = My.Resources.IDS_DG_NUTS_OPT_INSERT_LOCKING
+        cboBParamAddNut.Items(INDEX_BN_SELF_LOCKING) = My.Resources.IDS_DG_NUTS_OPT_SELF_LOCKING
+        cboBParamAddNut.Items(INDEX_BN_SQUARE) = My.Resources.IDS_DG_NUTS_OPT_SQUARE
+        cboBParamAddNut.Items(INDEX_BN_SLOTTED_CASTLE) = My.Resources.IDS_DG_NUTS_OPT_SLOTTED_CASTLE
+        cboBParamAddNut.Items(INDEX_BN_DOME) = My.Resources.IDS_DG_NUTS_OPT_DOME
+        cboBParamAddNut.Items(INDEX_BN_WING) = My.Resources.IDS_DG_NUTS_OPT_WING
 
-        cboBParamAddWasher.Items(0) = My.Resources.IDS_DG_WASHERS_OPT_PLAIN
-        cboBParamAddWasher.Items(1) = My.Resources.IDS_DG_WASHERS_OPT_CHAMFERED
-        cboBParamAddWasher.Items(2) = My.Resources.IDS_DG_WASHERS_OPT_SINGLE_COIL
-        cboBParamAddWasher.Items(3) = My.Resources.IDS_DG_WASHERS_OPT_DOUBLE_COIL
-        cboBParamAddWasher.Items(4) = My.Resources.IDS_DG_WASHERS_OPT_ROUND_TAPER
-        cboBParamAddWasher.Items(5) = My.Resources.IDS_DG_WASHERS_OPT_EXTERNAL_TEETH
-        cboBParamAddWasher.Items(6) = My.Resources.IDS_DG_WASHERS_OPT_INTERNAL_TEETH
-        cboBParamAddWasher.Items(7) = My.Resources.IDS_DG_WASHERS_OPT_CRINKLE
-        cboBParamAddWasher.Items(8) = My.Resources.IDS_DG_WASHERS_OPT_SQUARE
+        cboBParamAddWasher.Items(INDEX_BW_PLAIN) = My.Resources.IDS_DG_WASHERS_OPT_PLAIN
+        cboBParamAddWasher.Items(INDEX_BW_CHAMFERED) = My.Resources.IDS_DG_WASHERS_OPT_CHAMFERED
+        cboBParamAddWasher.Items(INDEX_BW_SINGLE_COIL) = My.Resources.IDS_DG_WASHERS_OPT_SINGLE_COIL
+        cboBParamAddWasher.Items(INDEX_BW_DOUBLE_COIL) = My.Resources.IDS_DG_WASHERS_OPT_DOUBLE_COIL
+        cboBParamAddWasher.Items(INDEX_BW_ROUND_TAPER) = My.Resources.IDS_DG_WASHERS_OPT_ROUND_TAPER
+        cboBParamAddWasher.Items(INDEX_BW_EXTERNAL_TEETH) = My.Resources.IDS_DG_WASHERS_OPT_EXTERNAL_TEETH
+        cboBParamAddWasher.Items(INDEX_BW_INTERNAL_TEETH) = My.Resources.IDS_DG_WASHERS_OPT_INTERNAL_TEETH
+        cboBParamAddWasher.Items(INDEX_BW_CRINKLE) = My.Resources.IDS_DG_WASHERS_OPT_CRINKLE
+        cboBParamAddWasher.Items(INDEX_BW_SQUARE) = My.Resources.IDS_DG_WASHERS_OPT_SQUARE
 
     End Sub
     ''' <summary>

@@ -26,8 +26,7 @@ Module UIHelper
     'Extended field IDs
     Public Const FIELD_BOLT_NSIZE As Short = 1
     ''' <summary>
-    ''' These are the field user IDs passed to GetFieldValue and SetFieldValue. LoadFormData uses
-    ''' the same numbers as literals (1 to 17), so renumbering means changing both places.
+    ''' These are the field user IDs passed to GetFieldValue and SetFieldValue.
     ''' </summary>
     Public Const FIELD_BOLT_BDIAMETER As Short = 2
     Public Const FIELD_BOLT_THREADS As Short = 3
@@ -50,8 +49,7 @@ Module UIHelper
     Public Const FIELD_RING_HOUSE_DIAMETER As Short = 15
 
     ''' <summary>
-    ''' The override thread length fields are numbered after the ring fields. LoadFormData sets them
-    ''' as 16 and 17.
+    ''' The override thread length fields are numbered after the ring fields.
     ''' </summary>
     Public Const FIELD_BOLT_THREAD_LENGTH As Short = 16
     Public Const FIELD_SCREW_THREAD_LENGTH As Short = 17
@@ -67,8 +65,7 @@ Module UIHelper
     'Button indexes
     Public Const INDEX_BN_STANDARD As Short = 0
     ''' <summary>
-    ''' These are positions in cboBParamAddNut. GetBoltNut and SetBoltNut use the same positions as
-    ''' literals, so the item order, these constants and both routines must change together.
+    ''' These are positions in cboBParamAddNut.
     ''' </summary>
     Public Const INDEX_BN_WASHER_FACE As Short = 1
     Public Const INDEX_BN_INSERT_LOCKING As Short = 2
@@ -79,8 +76,7 @@ Module UIHelper
     Public Const INDEX_BN_WING As Short = 7
 
     ''' <summary>
-    ''' These are positions in cboBParamAddWasher and are used as literals by GetBoltWasher and
-    ''' SetBoltWasher.
+    ''' These are positions in cboBParamAddWasher.
     ''' </summary>
     Public Const INDEX_BW_PLAIN As Short = 0
     Public Const INDEX_BW_CHAMFERED As Short = 1
@@ -1274,11 +1270,11 @@ Module UIHelper
 
                 ' The literal IDs are 3 threads, 1 nominal size, 4 length, 2 body diameter and 16
                 ' override thread length.
-                g_pDlgInstance.SetFieldValue(3, dblThreadCount)
-                g_pDlgInstance.SetFieldValue(1, CurrentBoltData.dblNominalSize)
-                g_pDlgInstance.SetFieldValue(4, CurrentBoltData.dblLength)
-                g_pDlgInstance.SetFieldValue(2, CurrentBoltData.dblBodyDiameter)
-                g_pDlgInstance.SetFieldValue(16, CurrentBoltData.dblOverrideThreadLength)
+                g_pDlgInstance.SetFieldValue(FIELD_BOLT_THREADS, dblThreadCount)
+                g_pDlgInstance.SetFieldValue(FIELD_BOLT_NSIZE, CurrentBoltData.dblNominalSize)
+                g_pDlgInstance.SetFieldValue(FIELD_BOLT_LENGTH, CurrentBoltData.dblLength)
+                g_pDlgInstance.SetFieldValue(FIELD_BOLT_BDIAMETER, CurrentBoltData.dblBodyDiameter)
+                g_pDlgInstance.SetFieldValue(FIELD_BOLT_THREAD_LENGTH, CurrentBoltData.dblOverrideThreadLength)
 
                 SetBoltHeadType(CurrentBoltData.lngHeadType)
                 SetBoltBodyType(CurrentBoltData.lngBodyType)
@@ -1329,10 +1325,10 @@ Module UIHelper
                 ' The IDs are 6 threads, 5 nominal size, 7 length and 17 override thread length.
                 ' Body diameter (8) is set after UpdateNominalSize, so the saved value replaces
                 ' the copy that UpdateNominalSize makes.
-                g_pDlgInstance.SetFieldValue(6, dblThreadCount)
-                g_pDlgInstance.SetFieldValue(5, CurrentScrewData.dblNominalSize)
-                g_pDlgInstance.SetFieldValue(7, CurrentScrewData.dblLength)
-                g_pDlgInstance.SetFieldValue(17, CurrentScrewData.dblOverrideThreadLength)
+                g_pDlgInstance.SetFieldValue(FIELD_SCREW_THREADS, dblThreadCount)
+                g_pDlgInstance.SetFieldValue(FIELD_SCREW_NSIZE, CurrentScrewData.dblNominalSize)
+                g_pDlgInstance.SetFieldValue(FIELD_SCREW_LENGTH, CurrentScrewData.dblLength)
+                g_pDlgInstance.SetFieldValue(FIELD_SCREW_THREAD_LENGTH, CurrentScrewData.dblOverrideThreadLength)
 
                 SetScrewHead(CurrentScrewData.lngHeadType)
                 ' SetScrewBodyType also calls ClickScrewBodyType, which locks or unlocks the body
@@ -1342,7 +1338,7 @@ Module UIHelper
                 SetScrewPointType(CurrentScrewData.lngPointType)
 
                 UpdateNominalSize(1)
-                g_pDlgInstance.SetFieldValue(8, CurrentScrewData.dblBodyDiameter)
+                g_pDlgInstance.SetFieldValue(FIELD_SCREW_BDIAMETER, CurrentScrewData.dblBodyDiameter)
 
                 If (CurrentScrewData.lDwgTransferFlags And 2) Then       'Transfer the call out
                     SetControlValue(g_pDlgInstance.chkSTransferCallout, CheckState.Checked, g_pDlgInstance.lblSCallout, g_pDlgInstance.cboSCallout)
@@ -1372,8 +1368,8 @@ Module UIHelper
                 bUserSetThreadPerInch = True
 
                 ' The IDs are 10 threads and 9 nominal size.
-                g_pDlgInstance.SetFieldValue(10, dblThreadCount)
-                g_pDlgInstance.SetFieldValue(9, CurrentNutData.dblNominalSize)
+                g_pDlgInstance.SetFieldValue(FIELD_NUT_THREADS, dblThreadCount)
+                g_pDlgInstance.SetFieldValue(FIELD_NUT_NSIZE, CurrentNutData.dblNominalSize)
 
                 SetNutType(CurrentNutData.lngNutType)
                 SetNutSize(CurrentNutData.lngNutSize)
@@ -1395,7 +1391,7 @@ Module UIHelper
 
             Case 3      'Washer
                 LoadNominalSizes(g_pDlgInstance.cboWSizeNSize, intUnits)
-                g_pDlgInstance.SetFieldValue(11, CurrentWasherData.dblNominalSize)
+                g_pDlgInstance.SetFieldValue(FIELD_WASHER_NSIZE, CurrentWasherData.dblNominalSize)
                 SetWasherSize(CurrentWasherData.lngWasherSize)
                 SetWasherType(CurrentWasherData.lngWasherType)
 
@@ -1406,8 +1402,8 @@ Module UIHelper
                 LoadNominalSizes(g_pDlgInstance.cboPSizeNSize, intUnits)
 
                 ' The IDs are 12 nominal size and 13 length.
-                g_pDlgInstance.SetFieldValue(12, CurrentPinData.dblNominalSize)
-                g_pDlgInstance.SetFieldValue(13, CurrentPinData.dblLength)
+                g_pDlgInstance.SetFieldValue(FIELD_PIN_NSIZE, CurrentPinData.dblNominalSize)
+                g_pDlgInstance.SetFieldValue(FIELD_PIN_LENGTH, CurrentPinData.dblLength)
 
             Case 5      'Ring
                 ' Both ring diameter boxes are filled from the nominal size list.
@@ -1416,8 +1412,8 @@ Module UIHelper
 
                 SetRingType(CurrentRingData.lngRingType)
                 ' The IDs are 14 shaft diameter and 15 housing diameter.
-                g_pDlgInstance.SetFieldValue(14, CurrentRingData.dblShaftDiameter)
-                g_pDlgInstance.SetFieldValue(15, CurrentRingData.dblHousingDiameter)
+                g_pDlgInstance.SetFieldValue(FIELD_RING_SHAFT_DIAMETER, CurrentRingData.dblShaftDiameter)
+                g_pDlgInstance.SetFieldValue(FIELD_RING_HOUSE_DIAMETER, CurrentRingData.dblHousingDiameter)
 
         End Select
 
@@ -1732,27 +1728,26 @@ Module UIHelper
     End Function
 
     ''' <summary>
-    ''' An unchecked box or no selection (-1) gives NoNut. The index order must match INDEX_BN_ and
-    ''' SetBoltNut.
+    ''' An unchecked box or no selection (-1) gives NoNut.
     ''' </summary>
     Public Function GetBoltNut() As Integer
         If g_pDlgInstance.chkBParamAddNut.CheckState = CheckState.Checked Then
             Select Case g_pDlgInstance.cboBParamAddNut.SelectedIndex
-                Case 0
+                Case INDEX_BN_STANDARD
                     GetBoltNut = Fastener.NutTypes.Standard
-                Case 1
+                Case INDEX_BN_WASHER_FACE
                     GetBoltNut = Fastener.NutTypes.WasherFace
-                Case 2
+                Case INDEX_BN_INSERT_LOCKING
                     GetBoltNut = Fastener.NutTypes.InsertLocking
-                Case 3
+                Case INDEX_BN_SELF_LOCKING
                     GetBoltNut = Fastener.NutTypes.SelfLocking
-                Case 4
+                Case INDEX_BN_SQUARE
                     GetBoltNut = Fastener.NutTypes.Square
-                Case 5
+                Case INDEX_BN_SLOTTED_CASTLE
                     GetBoltNut = Fastener.NutTypes.SlottedCastle
-                Case 6
+                Case INDEX_BN_DOME
                     GetBoltNut = Fastener.NutTypes.Dome
-                Case 7
+                Case INDEX_BN_WING
                     GetBoltNut = Fastener.NutTypes.Wing
                 Case Else
                     GetBoltNut = Fastener.NutTypes.NoNut
@@ -1777,50 +1772,49 @@ Module UIHelper
 
         Select Case lngNut
             Case Fastener.NutTypes.Standard
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 0
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_STANDARD
             Case Fastener.NutTypes.WasherFace
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 1
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_WASHER_FACE
             Case Fastener.NutTypes.InsertLocking
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 2
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_INSERT_LOCKING
             Case Fastener.NutTypes.SelfLocking
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 3
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_SELF_LOCKING
             Case Fastener.NutTypes.Square
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 4
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_SQUARE
             Case Fastener.NutTypes.SlottedCastle
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 5
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_SLOTTED_CASTLE
             Case Fastener.NutTypes.Dome
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 6
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_DOME
             Case Fastener.NutTypes.Wing
-                g_pDlgInstance.cboBParamAddNut.SelectedIndex = 7
+                g_pDlgInstance.cboBParamAddNut.SelectedIndex = INDEX_BN_WING
             Case Fastener.NutTypes.NoNut
                 g_pDlgInstance.cboBParamAddNut.SelectedIndex = -1
         End Select
     End Sub
 
     ''' <summary>
-    ''' An unchecked box or no selection gives NoWasher. The index order must match INDEX_BW_ and
-    ''' SetBoltWasher.
+    ''' An unchecked box or no selection gives NoWasher.
     ''' </summary>
     Public Function GetBoltWasher() As Integer
         If g_pDlgInstance.chkBParamAddWasher.CheckState = CheckState.Checked Then
             Select Case g_pDlgInstance.cboBParamAddWasher.SelectedIndex
-                Case 0
+                Case INDEX_BW_PLAIN
                     GetBoltWasher = Fastener.WasherTypes.Plain
-                Case 1
+                Case INDEX_BW_CHAMFERED
                     GetBoltWasher = Fastener.WasherTypes.Chamfered
-                Case 2
+                Case INDEX_BW_SINGLE_COIL
                     GetBoltWasher = Fastener.WasherTypes.SingleCoil
-                Case 3
+                Case INDEX_BW_DOUBLE_COIL
                     GetBoltWasher = Fastener.WasherTypes.DoubleCoil
-                Case 4
+                Case INDEX_BW_ROUND_TAPER
                     GetBoltWasher = Fastener.WasherTypes.RoundTaper
-                Case 5
+                Case INDEX_BW_EXTERNAL_TEETH
                     GetBoltWasher = Fastener.WasherTypes.ExternalTeeth
-                Case 6
+                Case INDEX_BW_INTERNAL_TEETH
                     GetBoltWasher = Fastener.WasherTypes.InternalTeeth
-                Case 7
+                Case INDEX_BW_CRINKLE
                     GetBoltWasher = Fastener.WasherTypes.Crinkle
-                Case 8
+                Case INDEX_BW_SQUARE
                     GetBoltWasher = Fastener.WasherTypes.Square
                 Case Else
                     GetBoltWasher = Fastener.WasherTypes.NoWasher
@@ -1845,23 +1839,23 @@ Module UIHelper
 
         Select Case lngWasher
             Case Fastener.WasherTypes.Plain
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 0
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_PLAIN
             Case Fastener.WasherTypes.Chamfered
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 1
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_CHAMFERED
             Case Fastener.WasherTypes.SingleCoil
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 2
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_SINGLE_COIL
             Case Fastener.WasherTypes.DoubleCoil
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 3
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_DOUBLE_COIL
             Case Fastener.WasherTypes.RoundTaper
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 4
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_ROUND_TAPER
             Case Fastener.WasherTypes.ExternalTeeth
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 5
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_EXTERNAL_TEETH
             Case Fastener.WasherTypes.InternalTeeth
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 6
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_INTERNAL_TEETH
             Case Fastener.WasherTypes.Crinkle
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 7
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_CRINKLE
             Case Fastener.WasherTypes.Square
-                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = 8
+                g_pDlgInstance.cboBParamAddWasher.SelectedIndex = INDEX_BW_SQUARE
             Case Fastener.WasherTypes.NoWasher
                 g_pDlgInstance.cboBParamAddWasher.SelectedIndex = -1
                 g_pDlgInstance.cboBParamAddWasher.Enabled = False
