@@ -586,7 +586,6 @@ Imports ZenraRa.Fastener
     End Sub
     Private Sub SetSurfaceFinish(ByVal dblXPoint As Double, ByVal dblYPoint As Double, ByVal dblZPoint As Double)
 
-        Dim cls As New ICAOCommon.AppUtils
         Dim pImagePoint As Object
         Dim pImages As Object
         Dim dNormaldirX As Double, dNormaldirY As Double, dNormaldirZ As Double

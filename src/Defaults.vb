@@ -326,8 +326,6 @@ Module Defaults
     ''' (1)=0.25, (2)=0.5, (3)=1.
     ''' </summary>
     Public Sub StoreString(ByVal strSettings As String, ByVal lngSetting As Integer)
-        Dim lngTabPosit As Integer
-        Dim lngSearchPosit As Integer
         Dim lngReturn As Integer
         Dim lngStartPosit As Integer
         Dim strStringPart As String

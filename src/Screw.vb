@@ -211,7 +211,6 @@ Public Class Screw
 
 
     Public Sub CreateInPart(ByVal pPart As Object, ByVal bUsePosition As Boolean)
-        Dim SceneUtil As New SceneUtils
         Dim tXRecessData As typXRecessData
         '
         ' Set position info
@@ -1154,7 +1153,6 @@ Public Class Screw
     End Sub
     Private Sub SetSurfaceFinish(ByVal objScrew As Object, ByVal dblXPoint As Double, ByVal dblYPoint As Double, ByVal dblZPoint As Double)
 
-        Dim AppUtil As New AppUtils
         Dim Part As Object
         Dim texture As Object
 

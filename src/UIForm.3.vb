@@ -3,11 +3,7 @@ Imports ICAOExpression
 Partial Friend Class UIForm
     Inherits System.Windows.Forms.Form
 
-    ' Flag to indicate form initialisation
-
-    ' Server for each fastener
-    
-    ' MARK:- Server event handlers
+    ' Server event handlers
     Private Sub m_cPinServer_DependentFieldEvaluationPassed(ByRef Field As Object, ByRef UserID As Integer, ByRef Value As Double, ByRef ValueOK As Boolean) Handles m_cPinServer.DependentFieldEvaluationPassed
         ' ValueOK is ByRef, so this assignment reports back to the raising server whether the
         ' evaluated value is acceptable for this field ID.
@@ -123,7 +119,7 @@ Partial Friend Class UIForm
         End If 
     End Sub
     
-    ' MARK:- Form support functions
+    ' Form support functions
     Private Sub DisplayValidationMessage(ByRef Message As String)
         ' The message is padded with a blank line above and below inside the warning box.
         MessageBox.Show(Environment.NewLine & Message & Environment.NewLine, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -410,7 +406,7 @@ Partial Friend Class UIForm
         Initialize.OnFormLoad()
     End Sub
     
-    ' MARK:- UI event handlers
+    ' UI event handlers
     Private Sub cboBParamAddNut_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamAddNut.Enter
         UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_ADD_NUT)
     End Sub

@@ -3,9 +3,7 @@ Option Explicit On
 
 
 Imports System.Runtime.InteropServices
-Imports CX_ICAOCommon
 Imports ICAOCommon
-Imports CX_ICAOStandard
 Imports ICAOStandard
 
 ''' <summary>
@@ -561,7 +559,6 @@ Public Class Washer
         'create the hidden data variables
 
         Dim objData As Object
-        Dim blnExists As Boolean = True
         'check if the data exist or not
         If objWasher.Components(Globals.eyComponentData).Count = 0 Then
 

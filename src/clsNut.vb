@@ -489,7 +489,6 @@ Imports ICAOStandard
     Private Sub SetNutData()
         'used to restore the fastener to the dialog should it be edited
 
-        Dim bVariablesAdded As Boolean = True
         Dim objCompVars As Object
 
 
