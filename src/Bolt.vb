@@ -180,7 +180,7 @@ Imports ZenraRa.Fastener
     End Property
     Public ReadOnly Property ClassID() As String
         Get
-            ClassID = GetClassID(0)
+            ClassID = GetClassID(FASTENER_BOLT)
         End Get
     End Property
     ''' <summary>
@@ -232,13 +232,13 @@ Imports ZenraRa.Fastener
 
         ' These literal checks and the NoNut/NoWasher checks in CreateParent must select the same
         ' cases. Otherwise a nut or washer could be added to a scene with no assembly to hold it.
-        If 9 <> lngNut Then
+        If NutTypes.NoNut <> lngNut Then
             ' The nut's height comes back in page units. It stays 0 when there is no nut, so the
             ' washer then sits right at the bolt's end.
             dblNutHeight = CreateNut(objTopBolt, lngUniqueID)
         End If
 
-        If 10 <> lngWasher Then
+        If WasherTypes.NoWasher <> lngWasher Then
             CreateWasher(objTopBolt, dblNutHeight, lngUniqueID)
         End If
 
@@ -253,7 +253,7 @@ Imports ZenraRa.Fastener
 
         ' When there is an assembly, it also gets the full settings (tagged as a parent) and the
         ' behavior, so editing can start from it. A lone part gets ID "0".
-        If 9 <> lngNut Or 10 <> lngWasher Then
+        If NutTypes.NoNut <> lngNut Or WasherTypes.NoWasher <> lngWasher Then
             StoreVariable(objTopBolt, VAR_UNIQUE_ID, Str(lngUniqueID))
             StoreVariable(objBoltPart, VAR_UNIQUE_ID, Str(lngUniqueID))
 
@@ -693,7 +693,7 @@ Imports ZenraRa.Fastener
         objPage = CShape.Page
         Diameter = 0
 
-        Edit.DispatchEditProcess(0, CShape)
+        Edit.DispatchEditProcess(FASTENER_BOLT, CShape)
 
         Initialize.DecrementGlobalObjectCount()
         objBolt = Nothing

@@ -252,12 +252,12 @@ Module Edit
                 icICPosition = Nothing
             Else
                 ' 9 is the value the check at the end of this routine reads as no nut.
-                CurrentBoltData.lngNut = 9
+                CurrentBoltData.lngNut = Fastener.NutTypes.NoNut
                 blnNutExists = False
             End If
 
         Else
-            CurrentBoltData.lngNut = 9
+            CurrentBoltData.lngNut = Fastener.NutTypes.NoNut
             blnNutExists = False
         End If
 
@@ -274,12 +274,12 @@ Module Edit
                 Call SetShapePosition(tWasherPosition, icWasher)
             Else
                 ' 10 is the value the check at the end of this routine reads as no washer.
-                CurrentBoltData.lngWasher = 10
+                CurrentBoltData.lngWasher = Fastener.WasherTypes.NoWasher
                 blnWasherExists = False
             End If
 
         Else
-            CurrentBoltData.lngWasher = 10
+            CurrentBoltData.lngWasher = Fastener.WasherTypes.NoWasher
             blnWasherExists = False
         End If
 
@@ -332,13 +332,13 @@ Module Edit
 
         Call SetMaterial(CurrentBoltData.strMaterial)
 
-        Call LoadFormData(0)
+        Call LoadFormData(FASTENER_BOLT)
 
         ' If a bolt is built without a nut or washer at the start,
         ' then check to ensure that the nut and washer build checkboxes
         ' are disabled.
 
-        If (((CurrentBoltData.lngNut = 9) And (CurrentBoltData.lngWasher = 10)) And (blnUseOldCode = False)) Then
+        If (((CurrentBoltData.lngNut = Fastener.NutTypes.NoNut) And (CurrentBoltData.lngWasher = Fastener.WasherTypes.NoWasher)) And (blnUseOldCode = False)) Then
             g_pDlgInstance.chkBParamAddNut.Enabled = False
             g_pDlgInstance.chkBParamAddWasher.Enabled = False
         End If

@@ -37,7 +37,7 @@ Module Initialize
             .dblLength = 4
             .lngHeadType = 1
             .lngBodyType = 1
-            .lngNut = 9 'Hex Lock
+            .lngNut = Fastener.NutTypes.NoNut
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
             ' The thread count above is as shown, not converted from a pitch by an earlier metric bolt.
             .bMetric = False
@@ -45,7 +45,7 @@ Module Initialize
             'Initialize components
             .dblOverrideThreadLength = 0
             Call ClickBoltAddNut(0)
-            .lngWasher = 10
+            .lngWasher = Fastener.WasherTypes.NoWasher
 
         End With
         Call ClickBoltAddWasher(0)
@@ -107,7 +107,7 @@ Module Initialize
         g_pDlgInstance.cboMaterial.SelectedIndex = 2
 
         'fill in the list of diameter values
-        LoadFormData(0)
+        LoadFormData(FASTENER_BOLT)
 
         'Set flags to indicate initializing is complete
         blnFormInitializing = False
@@ -154,7 +154,7 @@ Module Initialize
             If bOnFastener Then
                 ' The tab control is switched only in EditMode 0. SelectedTab and the nut type
                 ' display are set in every mode.
-                If EditMode = 0 Then
+                If EditMode = UIFormModes.MODE_CREATE Then
                     g_pDlgInstance.ctlTabs.SelectedIndex = 2       'Go directly to Nuts Page.
                 End If
                 g_pDlgInstance.SelectedTab = 2          'Display the Nuts Page.

@@ -75,7 +75,7 @@ Imports ZenraRa.Utils
 	
 	Public ReadOnly Property ClassID() As String
 		Get
-			ClassID = GetClassID(4)
+			ClassID = GetClassID(FASTENER_PIN)
 		End Get
 	End Property
 	
@@ -259,7 +259,7 @@ Imports ZenraRa.Utils
         objPage = CShape.Page
 
         Diameter = 0
-        DispatchEditProcess(4, CShape)
+        DispatchEditProcess(FASTENER_PIN, CShape)
 		
 		Initialize.DecrementGlobalObjectCount()
 		objPin = Nothing

@@ -192,7 +192,7 @@ Public Class Screw
     End Property
     Public ReadOnly Property ClassID() As String
         Get
-            ClassID = GetClassID(1)
+            ClassID = GetClassID(FASTENER_SCREW)
         End Get
     End Property
     '

@@ -161,17 +161,17 @@ Module Utils
         ' This function returns the Class ID for the specified fastener type
 
         Select Case intFastener
-            Case 0
+            Case FASTENER_BOLT
                 GetClassID = "{84A3A529-532E-4a96-AA5B-DD95115A5783}"
-            Case 1
+            Case FASTENER_SCREW
                 GetClassID = "{3E10C769-F515-4BF9-9D6A-DAA8FA5EB7AA}"
-            Case 2
+            Case FASTENER_NUT
                 GetClassID = "{952CDFC8-B41D-4341-B7E8-E5675F0952FA}"
-            Case 3
+            Case FASTENER_WASHER
                 GetClassID = "{C59A7337-E7BA-4021-99A5-E8C4B53A3862}"
-            Case 4
+            Case FASTENER_PIN
                 GetClassID = "{29690A20-E91E-4027-B092-ECB4E4DB1254}"
-            Case 5
+            Case FASTENER_RING
                 GetClassID = "{98B133CB-9F8D-445E-99E2-2CEF1A8E29CB}"
             Case Else
                 ' Types outside 0-5 return an empty string rather than raising.
@@ -232,10 +232,10 @@ Module Utils
 
         Dim objAddOn As Object
 
-        If objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Count = 0 Then
-            objAddOn = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Add
+        If objShape.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeVariableGroup).Count = 0 Then
+            objAddOn = objShape.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeVariableGroup).Add
         Else
-            objAddOn = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Item(1)
+            objAddOn = objShape.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeVariableGroup).Item(1)
         End If
         ' CDbl throws on a non-numeric or empty string, and nothing is stored then.
         objAddOn.Variable(1, intVariable).Value = CDbl(strValue)
@@ -249,10 +249,10 @@ Module Utils
         Dim objAddOn As Object
 
         ' Reading also adds the component when it is absent, so this call can change the shape.
-        If objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Count = 0 Then
-            objAddOn = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Add
+        If objShape.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeVariableGroup).Count = 0 Then
+            objAddOn = objShape.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeVariableGroup).Add
         Else
-            objAddOn = objShape.Components(CType(34, IronCADCOMInterop.EyeShapeComponentTypes)).Item(1)
+            objAddOn = objShape.Components(IronCADCOMInterop.EyeShapeComponentTypes.eyeVariableGroup).Item(1)
         End If
         GetVariable = objAddOn.Variable(1, intVariable).Value
 

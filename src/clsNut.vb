@@ -118,7 +118,7 @@ Imports ICAOStandard
     Public ReadOnly Property ClassID() As String
         Get
             'Returns the class id of this class
-            ClassID = GetClassID(2)
+            ClassID = GetClassID(FASTENER_NUT)
         End Get
     End Property
 
@@ -475,7 +475,7 @@ Imports ICAOStandard
         objPage = CShape.Page
         Diameter = 0
 
-        DispatchEditProcess(2, CShape)
+        DispatchEditProcess(FASTENER_NUT, CShape)
 
         Initialize.DecrementGlobalObjectCount()
 
