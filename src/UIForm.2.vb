@@ -174,7 +174,7 @@ Partial Friend Class UIForm
     Private Sub cboSBDiamBodyDiameter_Validating(ByVal eventSender As Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles cboSBDiamBodyDiameter.Validating
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim bValueOK As Boolean
-        m_cScrewServer.EvaluateField(8, bValueOK, False)
+        m_cScrewServer.EvaluateField(FIELD_SCREW_BDIAMETER, bValueOK, False)
         Cancel = Not bValueOK
         eventArgs.Cancel = Cancel
     End Sub

@@ -177,17 +177,17 @@ Partial Friend Class UIForm
     Function GetFastenerFromField(ByRef UserID As Integer) As Integer
         Dim iFastener As Integer
         Select Case (UserID)
-            Case 1, 2, 3, 4, 16
+            Case FIELD_BOLT_NSIZE, FIELD_BOLT_BDIAMETER, FIELD_BOLT_THREADS, FIELD_BOLT_LENGTH, FIELD_BOLT_THREAD_LENGTH
                 iFastener = ExpressionServer.EFasteners.BOLT
-            Case 5, 6, 7, 8, 17
+            Case FIELD_SCREW_NSIZE, FIELD_SCREW_THREADS, FIELD_SCREW_LENGTH, FIELD_SCREW_BDIAMETER, FIELD_SCREW_THREAD_LENGTH
                 iFastener = ExpressionServer.EFasteners.SCREW
-            Case 9, 10
+            Case FIELD_NUT_NSIZE, FIELD_NUT_THREADS
                 iFastener = ExpressionServer.EFasteners.NUT
-            Case 11
+            Case FIELD_WASHER_NSIZE
                 iFastener = ExpressionServer.EFasteners.WASHER
-            Case 12, 13
+            Case FIELD_PIN_NSIZE, FIELD_PIN_LENGTH
                 iFastener = ExpressionServer.EFasteners.PIN
-            Case 14, 15
+            Case FIELD_RING_SHAFT_DIAMETER, FIELD_RING_HOUSE_DIAMETER
                 iFastener = ExpressionServer.EFasteners.RING
         End Select
         GetFastenerFromField = iFastener
@@ -277,26 +277,26 @@ Partial Friend Class UIForm
         ' Handle member raises an error here. Reading Handle on any of these controls creates its
         ' window if it does not exist yet.
         Select Case CType(Field.Handle, IntPtr)
-            Case cboBParamNSize.Handle : iUserID = 1
-            Case cboBParamBodyDiameter.Handle : iUserID = 2
-            Case cboBParamThreads.Handle : iUserID = 3
-            Case cboBParamLength.Handle : iUserID = 4
-            Case txtBOverrideThreadLength.Handle : iUserID = 16
-            Case cboSParamNSize.Handle : iUserID = 5
+            Case cboBParamNSize.Handle : iUserID = FIELD_BOLT_NSIZE
+            Case cboBParamBodyDiameter.Handle : iUserID = FIELD_BOLT_BDIAMETER
+            Case cboBParamThreads.Handle : iUserID = FIELD_BOLT_THREADS
+            Case cboBParamLength.Handle : iUserID = FIELD_BOLT_LENGTH
+            Case txtBOverrideThreadLength.Handle : iUserID = FIELD_BOLT_THREAD_LENGTH
+            Case cboSParamNSize.Handle : iUserID = FIELD_SCREW_NSIZE
             ' Screw IDs do not follow control order: body diameter is 8 while threads and length
             ' are 6 and 7. Keep this consistent with GetFastenerFromField and
             ' InitializeExpressionServer.
-            Case cboSBDiamBodyDiameter.Handle : iUserID = 8
-            Case cboSParamThreads.Handle : iUserID = 6
-            Case cboSParamLength.Handle : iUserID = 7
-            Case txtSOverrideThreadLength.Handle : iUserID = 17
-            Case cboNSizeNSize.Handle : iUserID = 9
-            Case cboNSizeThreads.Handle : iUserID = 10
-            Case cboWSizeNSize.Handle : iUserID = 11
-            Case cboPSizeLength.Handle : iUserID = 13
-            Case cboPSizeNSize.Handle : iUserID = 12
-            Case cboRSizeHousingDiameter.Handle : iUserID = 15
-            Case cboRSizeShaftDiameter.Handle : iUserID = 14
+            Case cboSBDiamBodyDiameter.Handle : iUserID = FIELD_SCREW_BDIAMETER
+            Case cboSParamThreads.Handle : iUserID = FIELD_SCREW_THREADS
+            Case cboSParamLength.Handle : iUserID = FIELD_SCREW_LENGTH
+            Case txtSOverrideThreadLength.Handle : iUserID = FIELD_SCREW_THREAD_LENGTH
+            Case cboNSizeNSize.Handle : iUserID = FIELD_NUT_NSIZE
+            Case cboNSizeThreads.Handle : iUserID = FIELD_NUT_THREADS
+            Case cboWSizeNSize.Handle : iUserID = FIELD_WASHER_NSIZE
+            Case cboPSizeLength.Handle : iUserID = FIELD_PIN_LENGTH
+            Case cboPSizeNSize.Handle : iUserID = FIELD_PIN_NSIZE
+            Case cboRSizeHousingDiameter.Handle : iUserID = FIELD_RING_HOUSE_DIAMETER
+            Case cboRSizeShaftDiameter.Handle : iUserID = FIELD_RING_SHAFT_DIAMETER
         End Select
         GetUserIDFromField = iUserID
     End Function
@@ -308,23 +308,23 @@ Partial Friend Class UIForm
     Function GetFieldFromUserID(ByRef UserID As System.IntPtr) As Object
         GetFieldFromUserID = Nothing
         Select Case UserID.ToInt32
-            Case 1 : GetFieldFromUserID = cboBParamNSize
-            Case 2 : GetFieldFromUserID = cboBParamBodyDiameter
-            Case 3 : GetFieldFromUserID = cboBParamThreads
-            Case 4 : GetFieldFromUserID = cboBParamLength
-            Case 16 : GetFieldFromUserID = txtBOverrideThreadLength
-            Case 5 : GetFieldFromUserID = cboSParamNSize
-            Case 8 : GetFieldFromUserID = cboSBDiamBodyDiameter
-            Case 6 : GetFieldFromUserID = cboSParamThreads
-            Case 7 : GetFieldFromUserID = cboSParamLength
-            Case 17 : GetFieldFromUserID = txtSOverrideThreadLength
-            Case 9 : GetFieldFromUserID = cboNSizeNSize
-            Case 10 : GetFieldFromUserID = cboNSizeThreads
-            Case 11 : GetFieldFromUserID = cboWSizeNSize
-            Case 12 : GetFieldFromUserID = cboPSizeNSize
-            Case 13 : GetFieldFromUserID = cboPSizeLength
-            Case 14 : GetFieldFromUserID = cboRSizeShaftDiameter
-            Case 15 : GetFieldFromUserID = cboRSizeHousingDiameter
+            Case FIELD_BOLT_NSIZE : GetFieldFromUserID = cboBParamNSize
+            Case FIELD_BOLT_BDIAMETER : GetFieldFromUserID = cboBParamBodyDiameter
+            Case FIELD_BOLT_THREADS : GetFieldFromUserID = cboBParamThreads
+            Case FIELD_BOLT_LENGTH : GetFieldFromUserID = cboBParamLength
+            Case FIELD_BOLT_THREAD_LENGTH : GetFieldFromUserID = txtBOverrideThreadLength
+            Case FIELD_SCREW_NSIZE : GetFieldFromUserID = cboSParamNSize
+            Case FIELD_SCREW_BDIAMETER : GetFieldFromUserID = cboSBDiamBodyDiameter
+            Case FIELD_SCREW_THREADS : GetFieldFromUserID = cboSParamThreads
+            Case FIELD_SCREW_LENGTH : GetFieldFromUserID = cboSParamLength
+            Case FIELD_SCREW_THREAD_LENGTH : GetFieldFromUserID = txtSOverrideThreadLength
+            Case FIELD_NUT_NSIZE : GetFieldFromUserID = cboNSizeNSize
+            Case FIELD_NUT_THREADS : GetFieldFromUserID = cboNSizeThreads
+            Case FIELD_WASHER_NSIZE : GetFieldFromUserID = cboWSizeNSize
+            Case FIELD_PIN_NSIZE : GetFieldFromUserID = cboPSizeNSize
+            Case FIELD_PIN_LENGTH : GetFieldFromUserID = cboPSizeLength
+            Case FIELD_RING_SHAFT_DIAMETER : GetFieldFromUserID = cboRSizeShaftDiameter
+            Case FIELD_RING_HOUSE_DIAMETER : GetFieldFromUserID = cboRSizeHousingDiameter
         End Select
     End Function
     
@@ -364,40 +364,40 @@ Partial Friend Class UIForm
         ' different fasteners.
         Select Case Fastener
             Case ExpressionServer.EFasteners.BOLT
-                m_cBoltServer.AddField(cboBParamNSize, 1, "n")
-                m_cBoltServer.AddField(cboBParamBodyDiameter, 2, "b")
-                m_cBoltServer.AddField(cboBParamThreads, 3, "t")
-                m_cBoltServer.AddField(cboBParamLength, 4, "l")
-                m_cBoltServer.AddField(txtBOverrideThreadLength, 16, "o")
+                m_cBoltServer.AddField(cboBParamNSize, FIELD_BOLT_NSIZE, "n")
+                m_cBoltServer.AddField(cboBParamBodyDiameter, FIELD_BOLT_BDIAMETER, "b")
+                m_cBoltServer.AddField(cboBParamThreads, FIELD_BOLT_THREADS, "t")
+                m_cBoltServer.AddField(cboBParamLength, FIELD_BOLT_LENGTH, "l")
+                m_cBoltServer.AddField(txtBOverrideThreadLength, FIELD_BOLT_THREAD_LENGTH, "o")
                 ' Precision is applied after the fields are added, from the application's dialog
                 ' setting.
                 m_cBoltServer.Precision = objApp.DialogPrecision
 
             Case ExpressionServer.EFasteners.SCREW
-                m_cScrewServer.AddField(cboSParamNSize, 5, "n")
-                m_cScrewServer.AddField(cboSBDiamBodyDiameter, 8, "b")
-                m_cScrewServer.AddField(cboSParamThreads, 6, "t")
-                m_cScrewServer.AddField(cboSParamLength, 7, "l")
-                m_cScrewServer.AddField(txtSOverrideThreadLength, 17, "o")
+                m_cScrewServer.AddField(cboSParamNSize, FIELD_SCREW_NSIZE, "n")
+                m_cScrewServer.AddField(cboSBDiamBodyDiameter, FIELD_SCREW_BDIAMETER, "b")
+                m_cScrewServer.AddField(cboSParamThreads, FIELD_SCREW_THREADS, "t")
+                m_cScrewServer.AddField(cboSParamLength, FIELD_SCREW_LENGTH, "l")
+                m_cScrewServer.AddField(txtSOverrideThreadLength, FIELD_SCREW_THREAD_LENGTH, "o")
                 m_cScrewServer.Precision = objApp.DialogPrecision
 
             Case ExpressionServer.EFasteners.NUT
-                m_cNutServer.AddField(cboNSizeNSize, 9, "n")
-                m_cNutServer.AddField(cboNSizeThreads, 10, "t")
+                m_cNutServer.AddField(cboNSizeNSize, FIELD_NUT_NSIZE, "n")
+                m_cNutServer.AddField(cboNSizeThreads, FIELD_NUT_THREADS, "t")
                 m_cNutServer.Precision = objApp.DialogPrecision
 
             Case ExpressionServer.EFasteners.WASHER
-                m_cWasherServer.AddField(cboWSizeNSize, 11, "n")
+                m_cWasherServer.AddField(cboWSizeNSize, FIELD_WASHER_NSIZE, "n")
                 m_cWasherServer.Precision = objApp.DialogPrecision
 
             Case ExpressionServer.EFasteners.PIN
-                m_cPinServer.AddField(cboPSizeNSize, 12, "n")
-                m_cPinServer.AddField(cboPSizeLength, 13, "l")
+                m_cPinServer.AddField(cboPSizeNSize, FIELD_PIN_NSIZE, "n")
+                m_cPinServer.AddField(cboPSizeLength, FIELD_PIN_LENGTH, "l")
                 m_cPinServer.Precision = objApp.DialogPrecision
 
             Case ExpressionServer.EFasteners.RING
-                m_cRingServer.AddField(cboRSizeHousingDiameter, 15, "h")
-                m_cRingServer.AddField(cboRSizeShaftDiameter, 14, "s")
+                m_cRingServer.AddField(cboRSizeHousingDiameter, FIELD_RING_HOUSE_DIAMETER, "h")
+                m_cRingServer.AddField(cboRSizeShaftDiameter, FIELD_RING_SHAFT_DIAMETER, "s")
                 m_cRingServer.Precision = objApp.DialogPrecision
         End Select
     End Sub
@@ -418,74 +418,74 @@ Partial Friend Class UIForm
     Private Sub cboBParamLength_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamLength.Enter
         ' The Enter handlers use their server without checking for Nothing, so a fastener's server
         ' must be created before any of its fields can take focus.
-        m_cBoltServer.OnFieldGotFocus(4)
+        m_cBoltServer.OnFieldGotFocus(FIELD_BOLT_LENGTH)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_LENGTH)
     End Sub
     
     Private Sub cboBParamNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamNSize.Enter
-        m_cBoltServer.OnFieldGotFocus(1)
+        m_cBoltServer.OnFieldGotFocus(FIELD_BOLT_NSIZE)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_NOMINAL_SIZE)
     End Sub
     
     Private Sub cboBParamThreads_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboBParamThreads.Enter
-        m_cBoltServer.OnFieldGotFocus(3)
-        ' Units value 1 shows threads-per-inch help and 2 shows pitch help. Any other value leaves
+        m_cBoltServer.OnFieldGotFocus(FIELD_BOLT_THREADS)
+        ' Inch units show threads-per-inch help and metric units show pitch help. Any other value leaves
         ' the status text unchanged.
         Select Case UIHelper.GetCurrentUnits
-            Case 1
+            Case UIHelper.UNITS_ENGLISH
                 UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_THREADS_PER_INCH)
-            Case 2
+            Case UIHelper.UNITS_METRIC
                 UIHelper.SetDisplayText(My.Resources.IDS_SB_BOLT_PITCH)
         End Select
     End Sub
     
     Private Sub cboNSizeNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboNSizeNSize.Enter
-        m_cNutServer.OnFieldGotFocus(9)
+        m_cNutServer.OnFieldGotFocus(FIELD_NUT_NSIZE)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_NUT_NOMINAL_SIZE)
     End Sub
     
     Private Sub cboNSizeThreads_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboNSizeThreads.Enter
-        m_cNutServer.OnFieldGotFocus(10)
+        m_cNutServer.OnFieldGotFocus(FIELD_NUT_THREADS)
         Select Case UIHelper.GetCurrentUnits
-            Case 1
+            Case UIHelper.UNITS_ENGLISH
                 UIHelper.SetDisplayText(My.Resources.IDS_SB_NUT_THREADS_PER_INCH)
-            Case 2
+            Case UIHelper.UNITS_METRIC
                 UIHelper.SetDisplayText(My.Resources.IDS_SB_NUT_PITCH)
         End Select
     End Sub
     
     Private Sub cboPSizeLength_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboPSizeLength.Enter
-        m_cPinServer.OnFieldGotFocus(13)
+        m_cPinServer.OnFieldGotFocus(FIELD_PIN_LENGTH)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_PIN_LENGTH)
     End Sub
     
     Private Sub cboPSizeNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboPSizeNSize.Enter
-        m_cPinServer.OnFieldGotFocus(12)
+        m_cPinServer.OnFieldGotFocus(FIELD_PIN_NSIZE)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_PIN_NOMINAL_SIZE)
     End Sub
     
     Private Sub cboRSizeHousingDiameter_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboRSizeHousingDiameter.Enter
-        m_cRingServer.OnFieldGotFocus(15)
+        m_cRingServer.OnFieldGotFocus(FIELD_RING_HOUSE_DIAMETER)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_RING_HOUSING_DIAMETER)
     End Sub
     
     Private Sub cboRSizeShaftDiameter_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboRSizeShaftDiameter.Enter
-        m_cRingServer.OnFieldGotFocus(14)
+        m_cRingServer.OnFieldGotFocus(FIELD_RING_SHAFT_DIAMETER)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_RING_SHAFT_DIAMETER)
     End Sub
     
     Private Sub cboSBDiamBodyDiameter_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSBDiamBodyDiameter.Enter
-        m_cScrewServer.OnFieldGotFocus(8)
+        m_cScrewServer.OnFieldGotFocus(FIELD_SCREW_BDIAMETER)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_BODY_DIAMETER)
     End Sub
     
     Private Sub cboSParamLength_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamLength.Enter
-        m_cScrewServer.OnFieldGotFocus(7)
+        m_cScrewServer.OnFieldGotFocus(FIELD_SCREW_LENGTH)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_LENGTH)
     End Sub
     
     Private Sub cboSParamNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamNSize.Enter
-        m_cScrewServer.OnFieldGotFocus(5)
+        m_cScrewServer.OnFieldGotFocus(FIELD_SCREW_NSIZE)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_NOMINAL_SIZE)
     End Sub
     
@@ -494,27 +494,27 @@ Partial Friend Class UIForm
     End Sub
     
     Private Sub cboSParamThreads_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboSParamThreads.Enter
-        m_cScrewServer.OnFieldGotFocus(6)
+        m_cScrewServer.OnFieldGotFocus(FIELD_SCREW_THREADS)
         Select Case UIHelper.GetCurrentUnits
-            Case 1
+            Case UIHelper.UNITS_ENGLISH
                 UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_THREADS_PER_INCH)
-            Case 2
+            Case UIHelper.UNITS_METRIC
                 UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_PITCH)
         End Select
     End Sub
     
     Private Sub txtSOverrideThreadLength_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtSOverrideThreadLength.Enter
-        m_cScrewServer.OnFieldGotFocus(17)
+        m_cScrewServer.OnFieldGotFocus(FIELD_SCREW_THREAD_LENGTH)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_OVERRIDE_THREAD_LENGTH)
     End Sub
     
     Private Sub txtBOverrideThreadLength_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txtBOverrideThreadLength.Enter
-        m_cBoltServer.OnFieldGotFocus(16)
+        m_cBoltServer.OnFieldGotFocus(FIELD_BOLT_THREAD_LENGTH)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_SCREW_OVERRIDE_THREAD_LENGTH)
     End Sub
     
     Private Sub cboWSizeNSize_Enter(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cboWSizeNSize.Enter
-        m_cWasherServer.OnFieldGotFocus(11)
+        m_cWasherServer.OnFieldGotFocus(FIELD_WASHER_NSIZE)
         UIHelper.SetDisplayText(My.Resources.IDS_SB_WASHER_NOMINAL_SIZE)
     End Sub
     

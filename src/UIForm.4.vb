@@ -445,7 +445,7 @@ Partial Friend Class UIForm
                 ' The bSettingUnits test keeps this handler from calling SetUnits again while the
                 ' helper is itself changing the unit buttons.
                 If Not UIHelper.bSettingUnits Then
-                    UIHelper.SetUnits(1, False)
+                    UIHelper.SetUnits(UIHelper.UNITS_ENGLISH, False)
                 End If
             End If
         End If
@@ -455,7 +455,7 @@ Partial Friend Class UIForm
         If Not m_bInitializing Then
             If eventSender.Checked Then
                 If Not UIHelper.bSettingUnits Then
-                    UIHelper.SetUnits(2, False)
+                    UIHelper.SetUnits(UIHelper.UNITS_METRIC, False)
                 End If
             End If
         End If
