@@ -56,10 +56,6 @@ Module UIHelper
 
     'Standard constants for English/metric tables
     Public Const UNITS_ENGLISH As Short = 1
-    ''' <summary>
-    ''' The Create routines test the literals Case 1 and Case 2 instead of these names, so these
-    ''' values must stay 1 and 2.
-    ''' </summary>
     Public Const UNITS_METRIC As Short = 2
 
     'Button indexes
@@ -376,8 +372,8 @@ Module UIHelper
         ' If GetCurrentUnits returns 0 because neither option is checked, both Select Case blocks
         ' fall through. The ring then keeps the Ring class defaults for Metric and both diameters.
         Select Case intUnits
-            Case 1 : rRing.Metric = False         'English
-            Case 2 : rRing.Metric = True          'metric
+            Case UNITS_ENGLISH : rRing.Metric = False
+            Case UNITS_METRIC : rRing.Metric = True
         End Select
 
         'Set the position
@@ -394,10 +390,10 @@ Module UIHelper
 
         'Set the dimensions
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rRing.ShaftDiameter = CurrentRingData.dblShaftDiameter
                 rRing.HousingDiameter = CurrentRingData.dblHousingDiameter
-            Case 2      'metric
+            Case UNITS_METRIC
                 ' Metric values are divided by dblMetricConversion, while English values pass
                 ' through unchanged. The ring is thus built from values on the same scale in
                 ' either unit system. The other Create routines follow the same rule for every
@@ -426,8 +422,8 @@ Module UIHelper
         intUnits = GetCurrentUnits()
 
         Select Case intUnits
-            Case 1 : rPin.Metric = False         'English
-            Case 2 : rPin.Metric = True          'metric
+            Case UNITS_ENGLISH : rPin.Metric = False
+            Case UNITS_METRIC : rPin.Metric = True
         End Select
 
         rPin.PosX = ShapeOrigin.dblXPos
@@ -440,10 +436,10 @@ Module UIHelper
 
         rPin.PinType = CurrentPinData.lngPinType
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rPin.NominalSize = CurrentPinData.dblNominalSize
                 rPin.Length = CurrentPinData.dblLength
-            Case 2      'metric
+            Case UNITS_METRIC
                 rPin.NominalSize = CurrentPinData.dblNominalSize / dblMetricConversion
                 rPin.Length = CurrentPinData.dblLength / dblMetricConversion
         End Select
@@ -471,8 +467,8 @@ Module UIHelper
         intUnits = GetCurrentUnits()
 
         Select Case intUnits
-            Case 1 : rWasher.Metric = False         'English
-            Case 2 : rWasher.Metric = True          'metric
+            Case UNITS_ENGLISH : rWasher.Metric = False
+            Case UNITS_METRIC : rWasher.Metric = True
         End Select
 
         rWasher.PosX = ShapeOrigin.dblXPos
@@ -486,9 +482,9 @@ Module UIHelper
         rWasher.WasherType = CurrentWasherData.lngWasherType
         rWasher.WasherSize = CurrentWasherData.lngWasherSize
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rWasher.NominalSize = CurrentWasherData.dblNominalSize
-            Case 2      'metric
+            Case UNITS_METRIC
                 rWasher.NominalSize = CurrentWasherData.dblNominalSize / dblMetricConversion
         End Select
         rWasher.Material = GetMaterial()
@@ -521,8 +517,8 @@ Module UIHelper
         rNut.RotAngle = ShapeOrigin.dblRotAngle
 
         Select Case intUnits
-            Case 1 : rNut.Metric = False         'English
-            Case 2 : rNut.Metric = True          'metric
+            Case UNITS_ENGLISH : rNut.Metric = False
+            Case UNITS_METRIC : rNut.Metric = True
         End Select
 
         ' No unit conversion here. SaveFormData already stored a metric pitch as threads per inch,
@@ -530,9 +526,9 @@ Module UIHelper
         rNut.ThreadsPerInch = CurrentNutData.dblThreadsPerInch
 
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rNut.NominalSize = CurrentNutData.dblNominalSize
-            Case 2      'metric
+            Case UNITS_METRIC
                 rNut.NominalSize = CurrentNutData.dblNominalSize / dblMetricConversion
         End Select
 
@@ -581,30 +577,30 @@ Module UIHelper
         rScrew.Point = CurrentScrewData.lngPointType
 
         Select Case intUnits
-            Case 1 : rScrew.Metric = False         'English
-            Case 2 : rScrew.Metric = True          'metric
+            Case UNITS_ENGLISH : rScrew.Metric = False
+            Case UNITS_METRIC : rScrew.Metric = True
         End Select
 
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rScrew.BodyDiameter = CurrentScrewData.dblBodyDiameter
-            Case 2      'metric
+            Case UNITS_METRIC
                 rScrew.BodyDiameter = CurrentScrewData.dblBodyDiameter / dblMetricConversion
         End Select
 
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rScrew.NominalSize = CurrentScrewData.dblNominalSize
-            Case 2      'metric
+            Case UNITS_METRIC
                 rScrew.NominalSize = CurrentScrewData.dblNominalSize / dblMetricConversion
         End Select
 
         rScrew.ThreadsPerInch = CurrentScrewData.dblThreadsPerInch
 
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rScrew.Length = CurrentScrewData.dblLength
-            Case 2      'metric
+            Case UNITS_METRIC
                 rScrew.Length = CurrentScrewData.dblLength / dblMetricConversion
         End Select
 
@@ -615,9 +611,9 @@ Module UIHelper
         ' Override thread length is converted like the other lengths. 0 is the default that
         ' SetUnits sets.
         Select Case intUnits
-            Case 1      'English
+            Case UNITS_ENGLISH
                 rScrew.OverrideThreadLength = CurrentScrewData.dblOverrideThreadLength
-            Case 2      'metric
+            Case UNITS_METRIC
                 rScrew.OverrideThreadLength = CurrentScrewData.dblOverrideThreadLength / dblMetricConversion
         End Select
 
@@ -692,16 +688,16 @@ Module UIHelper
                         AssignShapePosition(tNutPosition, rNut)
 
                         Select Case intUnits
-                            Case 1 : rNut.Metric = False         'English
-                            Case 2 : rNut.Metric = True          'metric
+                            Case UNITS_ENGLISH : rNut.Metric = False
+                            Case UNITS_METRIC : rNut.Metric = True
                         End Select
 
                         rNut.ThreadsPerInch = CurrentBoltData.dblThreadsPerInch
 
                         Select Case intUnits
-                            Case 1      'English
+                            Case UNITS_ENGLISH
                                 rNut.NominalSize = CurrentBoltData.dblNominalSize
-                            Case 2      'metric
+                            Case UNITS_METRIC
                                 rNut.NominalSize = CurrentBoltData.dblNominalSize / dblMetricConversion
                         End Select
 
@@ -761,18 +757,18 @@ Module UIHelper
 
                     'set nut params
                     Select Case intUnits
-                        Case 1 : rNut.Metric = False         'English
-                        Case 2 : rNut.Metric = True          'metric
+                        Case UNITS_ENGLISH : rNut.Metric = False
+                        Case UNITS_METRIC : rNut.Metric = True
                     End Select
                     AssignShapePosition(tNutPosition, rNut)
 
                     Select Case intUnits
-                        Case 1      'English
+                        Case UNITS_ENGLISH
                             ' The bolt length is converted from inches or millimetres to the
                             ' page's preferred UI units. The nut is then moved that far down the Z
                             ' axis from tNutPosition.
                             dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
-                        Case 2      'metric
+                        Case UNITS_METRIC
                             dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
                     End Select
                     rNut.PosZ = rNut.PosZ - dblOffset
@@ -780,9 +776,9 @@ Module UIHelper
                     rNut.ThreadsPerInch = CurrentBoltData.dblThreadsPerInch
 
                     Select Case intUnits
-                        Case 1      'English
+                        Case UNITS_ENGLISH
                             rNut.NominalSize = CurrentBoltData.dblNominalSize
-                        Case 2      'metric
+                        Case UNITS_METRIC
                             rNut.NominalSize = CurrentBoltData.dblNominalSize / dblMetricConversion
                     End Select
                     rNut.NutType = CurrentBoltData.lngNut
@@ -826,17 +822,17 @@ Module UIHelper
                         AssignShapePosition(tWasherPosition, rWasher)
 
                         Select Case intUnits
-                            Case 1 : rWasher.Metric = False         'English
-                            Case 2 : rWasher.Metric = True          'metric
+                            Case UNITS_ENGLISH : rWasher.Metric = False
+                            Case UNITS_METRIC : rWasher.Metric = True
                         End Select
 
                         rWasher.WasherType = CurrentBoltData.lngWasher
                         rWasher.WasherSize = Fastener.WasherSizes.Regular
 
                         Select Case intUnits
-                            Case 1      'English
+                            Case UNITS_ENGLISH
                                 rWasher.NominalSize = CurrentBoltData.dblNominalSize
-                            Case 2      'metric
+                            Case UNITS_METRIC
                                 rWasher.NominalSize = CurrentBoltData.dblNominalSize / dblMetricConversion
                         End Select
 
@@ -890,12 +886,12 @@ Module UIHelper
                     ' English length of 2 and a nominal size of 0.5, the offset is 1.5 inches
                     ' converted to UI units. With no nut it is the full length.
                     Select Case intUnits
-                        Case 1      'English
+                        Case UNITS_ENGLISH
                             dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
                             If blnNutExists Then  'subtract the nut thickness
                                 dblOffset -= u.ConvertUnits(objPage, CurrentBoltData.dblNominalSize, UnitUtils.ICUnit.Inches, UnitUtils.ICUnit.UIPreferredUnits)
                             End If
-                        Case 2      'metric
+                        Case UNITS_METRIC
                             dblOffset = u.ConvertUnits(objPage, CurrentBoltData.dblLength, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
                             If blnNutExists Then  'subtract the nut thickness
                                 dblOffset -= u.ConvertUnits(objPage, CurrentBoltData.dblNominalSize, UnitUtils.ICUnit.Millimeters, UnitUtils.ICUnit.UIPreferredUnits)
@@ -906,17 +902,17 @@ Module UIHelper
 
                     'set washer params
                     Select Case intUnits
-                        Case 1 : rWasher.Metric = False         'English
-                        Case 2 : rWasher.Metric = True          'metric
+                        Case UNITS_ENGLISH : rWasher.Metric = False
+                        Case UNITS_METRIC : rWasher.Metric = True
                     End Select
 
                     rWasher.WasherType = CurrentBoltData.lngWasher
                     rWasher.WasherSize = Fastener.WasherSizes.Regular
 
                     Select Case intUnits
-                        Case 1      'English
+                        Case UNITS_ENGLISH
                             rWasher.NominalSize = CurrentBoltData.dblNominalSize
-                        Case 2      'metric
+                        Case UNITS_METRIC
                             rWasher.NominalSize = CurrentBoltData.dblNominalSize / dblMetricConversion
                     End Select
 
@@ -953,14 +949,14 @@ Module UIHelper
                 rBolt.HeadType = CurrentBoltData.lngHeadType
 
                 Select Case intUnits
-                    Case 1 : rBolt.Metric = False         'English
-                    Case 2 : rBolt.Metric = True          'metric
+                    Case UNITS_ENGLISH : rBolt.Metric = False
+                    Case UNITS_METRIC : rBolt.Metric = True
                 End Select
 
                 Select Case intUnits
-                    Case 1      'English
+                    Case UNITS_ENGLISH
                         rBolt.BodyDiameter = CurrentBoltData.dblBodyDiameter
-                    Case 2      'metric
+                    Case UNITS_METRIC
                         rBolt.BodyDiameter = CurrentBoltData.dblBodyDiameter / dblMetricConversion
                 End Select
 
@@ -972,18 +968,18 @@ Module UIHelper
                 End If
 
                 Select Case intUnits
-                    Case 1      'English
+                    Case UNITS_ENGLISH
                         rBolt.NominalSize = CurrentBoltData.dblNominalSize
-                    Case 2      'metric
+                    Case UNITS_METRIC
                         rBolt.NominalSize = CurrentBoltData.dblNominalSize / dblMetricConversion
                 End Select
 
                 rBolt.ThreadsPerInch = CurrentBoltData.dblThreadsPerInch
 
                 Select Case intUnits
-                    Case 1      'English
+                    Case UNITS_ENGLISH
                         rBolt.Length = CurrentBoltData.dblLength
-                    Case 2      'metric
+                    Case UNITS_METRIC
                         rBolt.Length = CurrentBoltData.dblLength / dblMetricConversion
                 End Select
 
@@ -992,9 +988,9 @@ Module UIHelper
                 rBolt.Material = GetMaterial()
 
                 Select Case intUnits
-                    Case 1      'English
+                    Case UNITS_ENGLISH
                         rBolt.OverrideThreadLength = CurrentBoltData.dblOverrideThreadLength
-                    Case 2      'metric
+                    Case UNITS_METRIC
                         rBolt.OverrideThreadLength = CurrentBoltData.dblOverrideThreadLength / dblMetricConversion
                 End Select
 
@@ -1026,13 +1022,13 @@ Module UIHelper
             rBolt.BodyType = CurrentBoltData.lngBodyType
             rBolt.HeadType = CurrentBoltData.lngHeadType
             Select Case intUnits
-                Case 1 : rBolt.Metric = False         'English
-                Case 2 : rBolt.Metric = True          'metric
+                Case UNITS_ENGLISH : rBolt.Metric = False
+                Case UNITS_METRIC : rBolt.Metric = True
             End Select
             Select Case intUnits
-                Case 1      'English
+                Case UNITS_ENGLISH
                     rBolt.BodyDiameter = CurrentBoltData.dblBodyDiameter
-                Case 2      'metric
+                Case UNITS_METRIC
                     rBolt.BodyDiameter = CurrentBoltData.dblBodyDiameter / dblMetricConversion
             End Select
             If CurrentBoltData.blnStandard = False Then
@@ -1041,22 +1037,22 @@ Module UIHelper
                 rBolt.Heavy = False
             End If
             Select Case intUnits
-                Case 1      'English
+                Case UNITS_ENGLISH
                     rBolt.NominalSize = CurrentBoltData.dblNominalSize
-                Case 2      'metric
+                Case UNITS_METRIC
                     rBolt.NominalSize = CurrentBoltData.dblNominalSize / dblMetricConversion
             End Select
             rBolt.ThreadsPerInch = CurrentBoltData.dblThreadsPerInch
             Select Case intUnits
-                Case 1      'English
+                Case UNITS_ENGLISH
                     rBolt.Length = CurrentBoltData.dblLength
-                Case 2      'metric
+                Case UNITS_METRIC
                     rBolt.Length = CurrentBoltData.dblLength / dblMetricConversion
             End Select
             Select Case intUnits
-                Case 1      'English
+                Case UNITS_ENGLISH
                     rBolt.OverrideThreadLength = CurrentBoltData.dblOverrideThreadLength
-                Case 2      'metric
+                Case UNITS_METRIC
                     rBolt.OverrideThreadLength = CurrentBoltData.dblOverrideThreadLength / dblMetricConversion
             End Select
             rBolt.Nut = CurrentBoltData.lngNut
