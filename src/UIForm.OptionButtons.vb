@@ -97,7 +97,7 @@ Partial Friend Class UIForm
     End Sub
 #End Region
 
-#Region "OPTION BUTTONS FOR SELECTION OF SCREW HEAD TAPER"
+#Region "OPTION BUTTONS FOR SELECTION OF SCREW HEAD TYPE"
 
     Private Sub optSHeadCheese_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles optSHeadCheese.CheckedChanged
 
