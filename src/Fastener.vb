@@ -78,10 +78,8 @@ Public Class Fastener
         Internal = 3
         ERing = 4
         InternalSelfLock = 5
-        InternalSheetLock = InternalSelfLock
         ISL = InternalSelfLock
         ExternalSelfLock = 6
-        ExternalSheetLock = ExternalSelfLock
         ESL = ExternalSelfLock
     End Enum
 
@@ -152,7 +150,6 @@ Public Class Fastener
         Oval = 15
         Thumb = 16
         Wing = 17
-        WindButton = Wing
         None = 18
         NoHead = None
     End Enum

@@ -129,12 +129,12 @@ Imports ICAOStandard.Globals_Renamed
         'Class ID of fastener
         odStandard.FastenerObject = ICAOStandard.FastenerClassIDs.RING
 
-        ' Only InternalSheetLock is sized by the housing diameter; every other style, including
+        ' Only InternalSelfLock is sized by the housing diameter; every other style, including
         ' Internal, is sized by the shaft diameter. An unmatched ring type leaves the size at 0.
         Select Case lngRingType
-            Case Fastener.RingTypes.External, Fastener.RingTypes.LugExternal, Fastener.RingTypes.Internal, Fastener.RingTypes.ERing, Fastener.RingTypes.ExternalSheetLock
+            Case Fastener.RingTypes.External, Fastener.RingTypes.LugExternal, Fastener.RingTypes.Internal, Fastener.RingTypes.ERing, Fastener.RingTypes.ExternalSelfLock
                 dblFastenerSize = dblShaftDiameter
-            Case Fastener.RingTypes.InternalSheetLock
+            Case Fastener.RingTypes.InternalSelfLock
                 dblFastenerSize = dblHousingDiameter
         End Select
         odStandard.NominalSize = dblFastenerSize 'icao always uses inches
@@ -208,7 +208,7 @@ Imports ICAOStandard.Globals_Renamed
                 Rings.CreateERing(objRing, dblRingThick, dblShoulderThick, dblPageRingOD, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
-            Case Fastener.RingTypes.ExternalSheetLock
+            Case Fastener.RingTypes.ExternalSelfLock
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.EXTERNAL_SHEET_LOCK
                 odStandard.SetDimensionsTable()
                 ' Sheet-lock rings read column 3 rather than column 1 for their thickness.
@@ -220,10 +220,10 @@ Imports ICAOStandard.Globals_Renamed
                 Rings.CreateExternalSL(objRing, dblRingID, dblShoulderThick, dblPageRingOD, tRingPosition)
                 SetSurfaceFinish(objRing, lngSurface)
 
-            Case Fastener.RingTypes.InternalSheetLock
+            Case Fastener.RingTypes.InternalSelfLock
                 odStandard.ObjectType = ICAOStandard.FastenerObjectTypes.INTERNAL_SHEET_LOCK
                 odStandard.SetDimensionsTable()
-                ' InternalSheetLock takes its thickness from column 4.
+                ' InternalSelfLock takes its thickness from column 4.
                 dblRingThick = odStandard.GetDimension(4)
                 dblRingOD = odStandard.GetDimension(2)
                 dblRingThick = InchesToPageUnits(dblRingThick)

@@ -2091,7 +2091,7 @@ Module UIHelper
                 g_pDlgInstance.optSHeadOval.Checked = True
             Case Fastener.HeadTypes.Thumb
                 g_pDlgInstance.optSHeadThumb.Checked = True
-            Case Fastener.HeadTypes.WindButton
+            Case Fastener.HeadTypes.Wing
                 g_pDlgInstance.optSHeadWing.Checked = True
             Case Fastener.HeadTypes.None
                 g_pDlgInstance.optSHeadNone.Checked = True
@@ -2122,7 +2122,7 @@ Module UIHelper
         ElseIf g_pDlgInstance.optSHeadThumb.Checked Then
             GetScrewHeadType = Fastener.HeadTypes.Thumb
         ElseIf g_pDlgInstance.optSHeadWing.Checked Then
-            GetScrewHeadType = Fastener.HeadTypes.WindButton
+            GetScrewHeadType = Fastener.HeadTypes.Wing
         ElseIf g_pDlgInstance.optSHeadNone.Checked Then
             GetScrewHeadType = Fastener.HeadTypes.None
         End If
@@ -2591,11 +2591,11 @@ Module UIHelper
     End Sub
 
     ''' <summary>
-    ''' Thumb heads and Fastener.HeadTypes.WindButton heads disable every cross-recess option. All
+    ''' Thumb heads and wing heads disable every cross-recess option. All
     ''' other heads enable them.
     ''' </summary>
     Public Sub ClickScrewHead(ByVal lngIndex As Integer)
-        If (lngIndex = Fastener.HeadTypes.WindButton Or lngIndex = Fastener.HeadTypes.Thumb) Then
+        If (lngIndex = Fastener.HeadTypes.Wing Or lngIndex = Fastener.HeadTypes.Thumb) Then
             DisableCrossRecesses()
         Else
             EnableCrossRecesses()
