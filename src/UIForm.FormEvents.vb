@@ -319,32 +319,32 @@ Partial Friend Class UIForm
                                           ByVal eventArgs As System.EventArgs) Handles imgBBodyReducedBody.Click
         ' Image clicks call the helper directly, without the m_bInitializing check that the option
         ' handlers use.
-        UIHelper.SetBoltBodyType(3)
+        UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Reduced)
     End Sub
 
     Private Sub imgBBodyReducedThread_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgBBodyReducedThread.Click
-        UIHelper.SetBoltBodyType(3)
+        UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Reduced)
     End Sub
 
     Private Sub imgBBodyShoulderBody_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgBBodyShoulderBody.Click
-        UIHelper.SetBoltBodyType(2)
+        UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Shoulder)
     End Sub
 
     Private Sub imgBBodyShoulderThread_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgBBodyShoulderThread.Click
-        UIHelper.SetBoltBodyType(2)
+        UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Shoulder)
     End Sub
 
     Private Sub imgBBodyStandBody_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgBBodyStandBody.Click
-        UIHelper.SetBoltBodyType(1)
+        UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Standard)
     End Sub
 
     Private Sub imgBBodyStandThread_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgBBodyStandThread.Click
-        UIHelper.SetBoltBodyType(1)
+        UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Standard)
     End Sub
 
     ''' <summary>
@@ -372,34 +372,34 @@ Partial Friend Class UIForm
     ''' </summary>
     Private Sub imgSBodyHexBody_Click(ByVal eventSender As System.Object, _
                                           ByVal eventArgs As System.EventArgs) Handles imgSBodyHexBody.Click
-        UIHelper.SetScrewBodyType(1)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Standard)
     End Sub
     Private Sub imgSBodyHexScrew_Click(ByVal eventSender As System.Object, _
                                         ByVal eventArgs As System.EventArgs) Handles imgSBodyHexScrew.Click
-        UIHelper.SetScrewBodyType(1)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Standard)
     End Sub
 
     Private Sub imgSBodyNoHead_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgSBodyNoHead.Click
-        UIHelper.SetScrewBodyType(4)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.NoBody)
     End Sub
 
     Private Sub imgSBodyReducedBody_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgSBodyReducedBody.Click
-        UIHelper.SetScrewBodyType(3)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Reduced)
     End Sub
     Private Sub imgSBodyReducedScrew_Click(ByVal eventSender As System.Object, _
                                         ByVal eventArgs As System.EventArgs) Handles imgSBodyReducedScrew.Click
-        UIHelper.SetScrewBodyType(3)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Reduced)
     End Sub
 
     Private Sub imgSBodyShoulderBody_Click(ByVal eventSender As System.Object, _
                                            ByVal eventArgs As System.EventArgs) Handles imgSBodyShoulderBody.Click
-        UIHelper.SetScrewBodyType(2)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Shoulder)
     End Sub
     Private Sub imgSBodyShoulderScrew_Click(ByVal eventSender As System.Object, _
                                             ByVal eventArgs As System.EventArgs) Handles imgSBodyShoulderScrew.Click
-        UIHelper.SetScrewBodyType(2)
+        UIHelper.SetScrewBodyType(Fastener.ScrewBodyTypes.Shoulder)
     End Sub
 
     ''' <summary>
@@ -413,7 +413,7 @@ Partial Friend Class UIForm
             ' Checked is read late-bound through Object, which compiles only because Option Strict
             ' is Off.
             If eventSender.Checked Then
-                UIHelper.SetBoltBodyType(1)
+                UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Standard)
             End If
         End If
     End Sub
@@ -422,7 +422,7 @@ Partial Friend Class UIForm
                                                 ByVal eventArgs As System.EventArgs) Handles optBBodyShoulder.CheckedChanged
         If Not m_bInitializing Then
             If eventSender.Checked Then
-                UIHelper.SetBoltBodyType(2)
+                UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Shoulder)
             End If
         End If
     End Sub
@@ -431,7 +431,7 @@ Partial Friend Class UIForm
                                                ByVal eventArgs As System.EventArgs) Handles optBBodyReduced.CheckedChanged
         If Not m_bInitializing Then
             If eventSender.Checked Then
-                UIHelper.SetBoltBodyType(3)
+                UIHelper.SetBoltBodyType(Fastener.BoltBodyTypes.Reduced)
             End If
         End If
     End Sub
@@ -467,7 +467,7 @@ Partial Friend Class UIForm
     Private Sub optRTypesERing_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optRTypesERing.CheckedChanged
         If Not m_bInitializing Then
             If eventSender.Checked Then
-                UIHelper.ClickRingType(4)
+                UIHelper.ClickRingType(Fastener.RingTypes.ERing)
             End If
         End If
     End Sub
@@ -478,7 +478,7 @@ Partial Friend Class UIForm
     Private Sub optRTypesESL_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optRTypesESL.CheckedChanged
         If Not m_bInitializing Then
             If eventSender.Checked Then
-                UIHelper.ClickRingType(6)
+                UIHelper.ClickRingType(Fastener.RingTypes.ExternalSelfLock)
             End If
         End If
     End Sub

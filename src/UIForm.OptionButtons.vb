@@ -25,7 +25,7 @@ Partial Friend Class UIForm
         If eventSender.Checked Then
             ' Ring type codes are not in button order: external 1, lug external 2, internal 3, ISL
             ' 5. Changing one means changing the matching code in UIHelper.
-            UIHelper.ClickRingType(1)
+            UIHelper.ClickRingType(Fastener.RingTypes.External)
         End If
     End Sub
 
@@ -35,7 +35,7 @@ Partial Friend Class UIForm
         If m_bInitializing Then Exit Sub
 
         If eventSender.Checked Then
-            UIHelper.ClickRingType(3)
+            UIHelper.ClickRingType(Fastener.RingTypes.Internal)
         End If
     End Sub
     Private Sub optRTypesISL_CheckedChanged _
@@ -44,7 +44,7 @@ Partial Friend Class UIForm
         If m_bInitializing Then Exit Sub
 
         If eventSender.Checked Then
-            UIHelper.ClickRingType(5)
+            UIHelper.ClickRingType(Fastener.RingTypes.InternalSelfLock)
         End If
     End Sub
 
@@ -54,7 +54,7 @@ Partial Friend Class UIForm
         If m_bInitializing Then Exit Sub
 
         If eventSender.Checked Then
-            UIHelper.ClickRingType(2)
+            UIHelper.ClickRingType(Fastener.RingTypes.LugExternal)
         End If
     End Sub
 
@@ -66,7 +66,7 @@ Partial Friend Class UIForm
         If m_bInitializing Then Exit Sub
         ' Body codes run in reverse of the handler order: standard 1, shoulder 2, reduced 3, no
         ' body 4.
-        If eventSender.Checked Then UIHelper.ClickScrewBodyType(4)
+        If eventSender.Checked Then UIHelper.ClickScrewBodyType(Fastener.ScrewBodyTypes.NoBody)
 
     End Sub
     Private Sub optSBodyReduced_CheckedChanged _
@@ -74,7 +74,7 @@ Partial Friend Class UIForm
     Handles optSBodyReduced.CheckedChanged
 
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewBodyType(3)
+        If eventSender.Checked Then UIHelper.ClickScrewBodyType(Fastener.ScrewBodyTypes.Reduced)
 
 
     End Sub
@@ -83,7 +83,7 @@ Partial Friend Class UIForm
     Handles optSBodyShoulder.CheckedChanged
 
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewBodyType(2)
+        If eventSender.Checked Then UIHelper.ClickScrewBodyType(Fastener.ScrewBodyTypes.Shoulder)
 
     End Sub
 
@@ -92,7 +92,7 @@ Partial Friend Class UIForm
     Handles optSBodyStandard.CheckedChanged
 
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewBodyType(1)
+        If eventSender.Checked Then UIHelper.ClickScrewBodyType(Fastener.ScrewBodyTypes.Standard)
 
     End Sub
 #End Region
@@ -104,7 +104,7 @@ Partial Friend Class UIForm
         If m_bInitializing Then Exit Sub
         ' Head codes are sparse (hex 1, flange 3, countersunk 9, cheese 11, fillister 12, pan 13,
         ' oval 15, none 18), so they cannot be derived from a button's position.
-        If eventSender.Checked Then UIHelper.ClickScrewHead(11)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.Cheese)
 
     End Sub
 
@@ -112,45 +112,45 @@ Partial Friend Class UIForm
        (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadCountersunk.CheckedChanged
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(9)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.Countersunk)
     End Sub
     Private Sub optSHeadFillister_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadFillister.CheckedChanged
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(12)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.Fillister)
     End Sub
     Private Sub optSHeadFlange_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadFlange.CheckedChanged
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(3)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.HexFlange)
     End Sub
     Private Sub optSHeadHex_CheckedChanged _
        (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadHex.CheckedChanged
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(1)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.Hex)
     End Sub
     Private Sub optSHeadNone_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadNone.CheckedChanged
 
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(18)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.None)
 
     End Sub
     Private Sub optSHeadOval_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadOval.CheckedChanged
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(15)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.Oval)
     End Sub
     Private Sub optSHeadPan_CheckedChanged _
         (ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) _
     Handles optSHeadPan.CheckedChanged
         If m_bInitializing Then Exit Sub
-        If eventSender.Checked Then UIHelper.ClickScrewHead(13)
+        If eventSender.Checked Then UIHelper.ClickScrewHead(Fastener.HeadTypes.Pan)
     End Sub
 
 #End Region
