@@ -149,7 +149,6 @@ Partial Friend Class UIForm
     Sub RemoveFieldFlag(ByRef UserID As Integer, ByRef Flag As ExpressionServer.EFieldFlags)
         Dim eFastener As Short = GetFastenerFromField(UserID)
         If GetServerFromFastener(eFastener) Is Nothing = False Then
-            eFastener = GetFastenerFromField(UserID)
             GetServerFromFastener(eFastener).RemoveFieldFlag(UserID, Flag)
         End If
     End Sub
@@ -157,7 +156,6 @@ Partial Friend Class UIForm
     Sub AddFieldFlag(ByRef UserID As Integer, ByRef Flag As ExpressionServer.EFieldFlags)
         Dim eFastener As Short = GetFastenerFromField(UserID)
         If GetServerFromFastener(eFastener) Is Nothing = False Then
-            eFastener = GetFastenerFromField(UserID)
             GetServerFromFastener(eFastener).AddFieldFlag(UserID, Flag)
         End If
     End Sub
@@ -201,7 +199,6 @@ Partial Friend Class UIForm
         Dim iUserID As Integer = GetUserIDFromField(Field)
         Dim eFastener As Short = GetFastenerFromField(iUserID)
         If GetServerFromFastener(eFastener) Is Nothing = False Then
-            eFastener = GetFastenerFromField(iUserID)
             GetBoxValue = GetServerFromFastener(eFastener).FieldValue(iUserID)
         End If
     End Function
@@ -221,10 +218,8 @@ Partial Friend Class UIForm
         ' its current value differs, so a matching value leaves the expression untouched by this
         ' call.
         If IsNumeric(GetFieldExpression(UserID)) = True Then
-            eFastener = GetFastenerFromField(UserID)
             GetServerFromFastener(eFastener).FieldValue(UserID) = Value
         ElseIf GetFieldValue(UserID) <> Value Then
-            eFastener = GetFastenerFromField(UserID)
             GetServerFromFastener(eFastener).FieldValue(UserID) = Value
         End If
         ' This runs whether or not a write happened above, as long as the server exists.
@@ -237,7 +232,6 @@ Partial Friend Class UIForm
     Function GetFieldValue(ByRef UserID As Integer) As Double
         Dim eFastener As Short = GetFastenerFromField(UserID)
         If GetServerFromFastener(eFastener) Is Nothing = False Then
-            eFastener = GetFastenerFromField(UserID)
             GetFieldValue = GetServerFromFastener(eFastener).FieldValue(UserID)
         End If
     End Function
@@ -249,7 +243,6 @@ Partial Friend Class UIForm
     Function GetFieldExpression(ByRef UserID As Integer) As String
         Dim eFastener As Short = GetFastenerFromField(UserID)
         If GetServerFromFastener(eFastener) Is Nothing = False Then
-            eFastener = GetFastenerFromField(UserID)
             GetFieldExpression = GetServerFromFastener(eFastener).FieldExpression(UserID)
         Else
             GetFieldExpression = String.Empty
@@ -259,7 +252,6 @@ Partial Friend Class UIForm
     Sub RedefineFieldVariableName(ByRef UserID As Integer, ByRef NewVariableName As String)
         Dim eFastener As Short = GetFastenerFromField(UserID)
         If GetServerFromFastener(eFastener) Is Nothing = False Then
-            eFastener = GetFastenerFromField(UserID)
             GetServerFromFastener(eFastener).RedefineFieldName(UserID, NewVariableName, True)
         End If
     End Sub

@@ -11,7 +11,7 @@ Imports ICAOStandard
 ''' </summary>
 Module UIHelper
     
-    'Fastener constants
+    'Editable size lists
     Public Enum FormDimensions
         ''' <summary>
         ''' Selects which editable size list AddDimensionValue extends. None (0) means the field has
@@ -58,7 +58,7 @@ Module UIHelper
     Public Const UNITS_ENGLISH As Short = 1
     Public Const UNITS_METRIC As Short = 2
 
-    'Button indexes
+    'Positions in the added nut and washer lists
     Public Const INDEX_BN_STANDARD As Short = 0
     ''' <summary>
     ''' These are positions in cboBParamAddNut.
@@ -2389,7 +2389,7 @@ Module UIHelper
 
         i = objBox.Items.Count
 
-        'save the number of nominal sizes
+        'save the threads per inch
         If i <> 0 Then
 
             Select Case intUnits
@@ -2907,7 +2907,7 @@ Module UIHelper
 
             Select Case Field
 
-                'Bolt Threads per inch
+                'Bolt nominal size and threads
                 Case FIELD_BOLT_NSIZE, FIELD_BOLT_THREADS
                     UpdateNominalSize(0)
 
@@ -2969,12 +2969,10 @@ Module UIHelper
         If dblNominalSize > 0 Then
             If dblLength < dblNominalSize Then
 
-                'Clean up any validation errors
                 MessageBox.Show(My.Resources.IDS_MB_VALIDATION_LENGTH_1 & Environment.NewLine & My.Resources.IDS_MB_VALIDATION_LENGTH_2, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 bResult = False
             End If
         Else
-            'Clean up any validation errors
             MessageBox.Show(My.Resources.IDS_MB_VALIDATION_NOMINAL_SIZE, My.Resources.IDS_MB_VALIDATION_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Information)
             bResult = False
 
