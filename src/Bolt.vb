@@ -447,7 +447,7 @@ Imports ZenraRa.Fastener
 
         ' Dimensions come back from the standards table in inches and are converted to page units
         ' before use.
-        Standards.FastenerObject = 1
+        Standards.FastenerObject = ICAOStandard.FastenerClassIDs.BOLT
         Standards.NominalSize = dblNominalSize
 
         If Metric = False Then

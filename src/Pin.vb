@@ -124,7 +124,7 @@ Imports ZenraRa.Utils
         Else
             std.StandardType = ICAOStandard.FastenerStandards.StandardSystem.Metric
         End If
-        std.FastenerObject = 4
+        std.FastenerObject = ICAOStandard.FastenerClassIDs.PIN
         std.NominalSize = dblNominalSize
 		Diameter = InchesToPageUnits(dblNominalSize)
 		

@@ -35,8 +35,8 @@ Public Class Screw
 
         lngBodyType = ScrewBodyTypes.Standard
         lngHeadType = HeadTypes.Hex
-        lngRecessType = 1
-        lngPointType = 1
+        lngRecessType = CrossRecesses.Slot
+        lngPointType = PointTypes.Flat
         strMaterialName = My.Resources.IDS_DG_CBO_MATERIAL_STAINLESS_STEEL
         Metric = False
         m_lDwgTransferFlags = 0
@@ -377,9 +377,9 @@ Public Class Screw
         ' Point length is half a thread height, in inches. At 18 TPI it is 0.0278, so the chamfer
         ' built from it is 0.0139.
         dblPointLength = ThreadHeight / 2
-        ' Body type 1 ties the body diameter to the nominal size, overwriting any BodyDiameter set
+        ' A standard body ties the body diameter to the nominal size, overwriting any BodyDiameter set
         ' by the caller.
-        If (1 = lngBodyType) Then
+        If (ScrewBodyTypes.Standard = lngBodyType) Then
             dblBodyDiameter = dblNominalSize
         End If
         dblBodyLocalRadius = dblBodyDiameter / 2
@@ -390,9 +390,9 @@ Public Class Screw
 
         ' The profile runs from the head at y = 0 down to the tip at -Length. A thread shorter
         ' than the screw leaves an unthreaded shank at the body radius, down to y = ThreadLength -
-        ' Length. When the thread is not shorter, or lngBodyType is 4, the profile starts directly
+        ' Length. When the thread is not shorter, or the screw has no body, the profile starts directly
         ' at the nominal radius.
-        If (dblThreadLength < dblScrewLengthIn) And (4 <> lngBodyType) Then
+        If (dblThreadLength < dblScrewLengthIn) And (ScrewBodyTypes.NoBody <> lngBodyType) Then
             Call profileArcs.SetStartPoint(0, 0)
             profileArcs.AddLineTo(dblBodyLocalRadius, 0)
             profileArcs.AddLineTo(dblBodyLocalRadius, dblThreadLength - dblScrewLengthIn)
@@ -407,7 +407,7 @@ Public Class Screw
         End If
 
         Select Case lngPointType
-            Case 1
+            Case PointTypes.Flat
                 DoCosmeticThreadAdjustment(profileArcs, dblNominalSizeIn / 2, -dblScrewLengthIn)
                 profileArcs.AddLineTo(0, -dblScrewLengthIn)
                 profileArcs.AddLineTo(0, 0)
@@ -571,7 +571,7 @@ Public Class Screw
             ScrewStandard.StandardType = StandardSystem.Metric
         End If
 
-        ScrewStandard.FastenerObject = 6
+        ScrewStandard.FastenerObject = ICAOStandard.FastenerClassIDs.SCREW
 
         ScrewStandard.NominalSize = dblNominalSize
 
@@ -1093,14 +1093,14 @@ Public Class Screw
         UIHelper.SetDisplayText(My.Resources.IDS_SB_CREATING_CROSS_RECESS)
 
         Select Case lngRecessType
-            Case 1
+            Case CrossRecesses.Slot
                 ' A plain slot spans the full head diameter at the standard slot width and depth.
                 dblDiameter = tXRecessData.dblHeadDiameter
                 dblWidth = tXRecessData.dblSlotWidth
                 dblDepth = tXRecessData.dblSlotDepth
                 SetPositionsEqual(tPosition, tXRecessData.tPosition)
                 CreateSlot(objParent, dblWidth, dblDepth, dblDiameter, tPosition)
-            Case 5
+            Case CrossRecesses.Type2
                 ' Types 5, 6 and 2 share one sizing rule: 70% of the head diameter, 75% of the
                 ' slot width and twice the slot depth. A head of 0.5 gives a recess diameter of
                 ' 0.35.
@@ -1109,25 +1109,25 @@ Public Class Screw
                 dblDepth = tXRecessData.dblSlotDepth * 2
                 SetPositionsEqual(tPosition, tXRecessData.tPosition)
                 CreateTypeII(objParent, dblWidth, dblDepth, dblDiameter, tPosition)
-            Case 6
+            Case CrossRecesses.Type1
                 dblDiameter = tXRecessData.dblHeadDiameter * 0.7
                 dblWidth = tXRecessData.dblSlotWidth * 0.75
                 dblDepth = tXRecessData.dblSlotDepth * 2
                 SetPositionsEqual(tPosition, tXRecessData.tPosition)
                 CreateTypeI(objParent, dblWidth, dblDepth, dblDiameter, tPosition)
-            Case 2
+            Case CrossRecesses.Type1A
                 dblDiameter = tXRecessData.dblHeadDiameter * 0.7
                 dblWidth = tXRecessData.dblSlotWidth * 0.75
                 dblDepth = tXRecessData.dblSlotDepth * 2
                 SetPositionsEqual(tPosition, tXRecessData.tPosition)
                 CreateTypeIA(objParent, dblWidth, dblDepth, dblDiameter, tPosition)
-            Case 3
+            Case CrossRecesses.Type3
                 ' Types 3 and 4 use 45% of the head diameter and ignore the slot width.
                 dblDiameter = tXRecessData.dblHeadDiameter * 0.45
                 dblDepth = tXRecessData.dblSlotDepth * 2
                 SetPositionsEqual(tPosition, tXRecessData.tPosition)
                 CreateTypeIII(objParent, dblDiameter, dblDepth, tPosition)
-            Case 4
+            Case CrossRecesses.Hex
                 dblDiameter = tXRecessData.dblHeadDiameter * 0.45
                 dblDepth = tXRecessData.dblSlotDepth * 2
                 SetPositionsEqual(tPosition, tXRecessData.tPosition)
@@ -1313,7 +1313,7 @@ Public Class Screw
                 lngRecessType = Part.Variable(1, UDScrewRecessType).Value
                 lngPointType = Part.Variable(1, UDScrewPointType).Value
 
-                dblBodyDiameter = Part.Variable(1, 5).Value
+                dblBodyDiameter = Part.Variable(1, UDScrewBodyDiameter).Value
                 dblNominalSize = Part.Variable(1, UDScrewHeadSize).Value
                 dblScrewLength = Part.Variable(1, UDScrewLength).Value
                 dblThreadsPerInch = Part.Variable(1, UDScrewThreadsPerInch).Value

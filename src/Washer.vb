@@ -158,7 +158,7 @@ Public Class Washer
 
         'define an Instance of the fastener standard class
         Dim fsWashers As New ICAOStandard.FastenerStandards
-        fsWashers.FastenerObject = Globals.FASTENER_WASHER
+        fsWashers.FastenerObject = ICAOStandard.FastenerClassIDs.WASHER
 
         '
         '   define the size needed for the fastener

@@ -204,7 +204,7 @@ Imports ICAOStandard
 
         'set the drawing standard based on the Metric flag
         oStandard = New FastenerStandards
-        oStandard.FastenerObject = 2                            'fastener is a nut
+        oStandard.FastenerObject = ICAOStandard.FastenerClassIDs.NUT
         oStandard.NominalSize = dblNominalSize
 
         If Not Metric Then
