@@ -35,8 +35,8 @@ Module Initialize
             .dblNominalSize = 0.25
             .dblThreadsPerInch = 20
             .dblLength = 4
-            .lngHeadType = 1
-            .lngBodyType = 1
+            .lngHeadType = Fastener.HeadTypes.Hex
+            .lngBodyType = Fastener.BoltBodyTypes.Standard
             .lngNut = Fastener.NutTypes.NoNut
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
             ' The thread count above is as shown, not converted from a pitch by an earlier metric bolt.
@@ -53,26 +53,26 @@ Module Initialize
         With CurrentNutData
             .dblNominalSize = 0.25
             .dblThreadsPerInch = 20
-            .lngNutSize = 2     'SAE to metric Hex
-            .lngNutType = 1
+            .lngNutSize = Fastener.NutSizes.Standard
+            .lngNutType = Fastener.NutTypes.Standard
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
             .bMetric = False
         End With
 
         With CurrentWasherData
             .dblNominalSize = 0.25
-            .lngWasherSize = 2  'SAE to metric Hex
-            .lngWasherType = 1
+            .lngWasherSize = Fastener.WasherSizes.Regular
+            .lngWasherType = Fastener.WasherTypes.Plain
         End With
 
         With CurrentPinData
             .dblLength = 1
             .dblNominalSize = 0.25
-            .lngPinType = 1
+            .lngPinType = Fastener.PinTypes.Parallel
         End With
 
         With CurrentRingData
-            .lngRingType = 1
+            .lngRingType = Fastener.RingTypes.External
             .dblShaftDiameter = 0.25
             .dblHousingDiameter = 0.3
         End With
@@ -81,10 +81,10 @@ Module Initialize
             .dblNominalSize = 0.25
             .dblThreadsPerInch = 20
             .dblLength = 4
-            .lngHeadType = 1
-            .lngBodyType = 1
-            .lngRecessType = 1
-            .lngPointType = 1
+            .lngHeadType = Fastener.HeadTypes.Hex
+            .lngBodyType = Fastener.ScrewBodyTypes.Standard
+            .lngRecessType = Fastener.CrossRecesses.Slot
+            .lngPointType = Fastener.PointTypes.Flat
             .lDwgTransferFlags = GetDefaultTransferToDrawingFlags()
             .dblBodyDiameter = 0.25
             .dblOverrideThreadLength = 0

@@ -251,7 +251,7 @@ Partial Friend Class UIForm
         'Get font
         Dim objIcSystemUtils As New ICSystemUtils
         ' Applies the default system font to the form before it is positioned and captioned.
-        objIcSystemUtils.SetDefaultSystemFont((Me), True)
+        objIcSystemUtils.SetDefaultSystemFont(Me, True)
 
         ' This is the same dialog ID that UIForm_FormClosed saves under, so the position saved on
         ' close is the one restored here.
