@@ -221,7 +221,7 @@ Public Class Washer
             '   PLAIN WASHER
             '
             Case Globals.ICAOWasherPlain
-                ' The dblPage* variables hold the same values in page units. ObjectType must be set
+                ' The dblPage* variables hold the inch sizes in page units. ObjectType must be set
                 ' before SetDimensionsTable, and the table must be set before GetDimension.
                 fsWashers.ObjectType = Globals.PLAIN_WASHER
 
